@@ -1,0 +1,641 @@
+#Region "Imports"
+
+Imports System.IO
+
+#End Region
+
+Partial Public Class OptionsForm
+    Inherits Form
+
+    Private _lastTabIndex As Integer = -1
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Try
+            ' Set while the form loads so HandleResize ignores the Resize events raised by Hide,
+            ' Show and the setup, and cannot hide the form before it is shown.
+            _isInitialized = True
+            Me.Hide()
+            InitializeView()
+            LoadScreens()
+            LoadSettingsToControls()
+            Me.Show()
+            Me.Refresh()
+            ' Cleared before ApplyImageSettings so that call runs as it would after any later
+            ' change.
+            _isInitialized = False
+            ApplyImageSettings()
+        Catch ex As Exception
+            ' Cleared on failure too, or minimising would never hide the window again.
+            _isInitialized = False
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub HandleResize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+        Try
+            ' Minimising hides the window instead of leaving it on the taskbar; _isResizing stops
+            ' re-entry while one resize is being handled.
+            If _isResizing Or _isInitialized Then Exit Sub
+            _isResizing = True
+            If Me.WindowState = FormWindowState.Minimized Then Me.Hide()
+            _isResizing = False
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        Try
+            ' Closing MainForm can bring this form's FormClosing round again; the flag makes the
+            ' save and close run once.
+            If _isClosing Then Exit Sub
+            _isClosing = True
+            SaveSettings()
+            BotConfig.OptionsWindow = Nothing
+            ' When LockPosition is on and the user closed this window, only this window closes;
+            ' any other case closes MainForm as well.
+            If SettingsManager.CurrentSettings.LockPosition AndAlso e.CloseReason = CloseReason.UserClosing Then
+            Else : My.Forms.MainForm.Close()
+            End If
+            _isClosing = False
+        Catch ex As Exception
+            _isClosing = False
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        ' Receives these keys from any focused control only because InitializeView sets
+        ' KeyPreview.
+        If (e.Control AndAlso e.KeyCode = Keys.W) Or e.KeyCode = Keys.F5 Then RunCaptures()
+    End Sub
+
+    ''' <summary>
+    ''' Tests only the top-left corner, with the working-area edges counted as inside; a form
+    ''' hanging off the right or bottom still counts as visible.
+    ''' </summary>
+    Private Function IsOnScreen(ByRef target As Form) As Boolean
+        Dim isVisible As Boolean = False
+        For Each display As Screen In Screen.AllScreens
+            If target.Left >= display.WorkingArea.Left AndAlso target.Top >= display.WorkingArea.Top AndAlso _
+            target.Left <= display.WorkingArea.Right And target.Top <= display.WorkingArea.Bottom Then
+                isVisible = True
+                Exit For
+            End If
+        Next
+        Return isVisible
+    End Function
+
+    Private Sub InitializeView()
+        Try
+            ' The box is attached before the buffer is copied in, so earlier messages show and
+            ' later writes go to the box.
+            Log.SetTextBox(InputText)
+            InputText.Text = Log.LogBuffer.ToString
+            Log.Write(AppResources.Strings2.OptionsOpenedMessage, False)
+            KeyPreview = True
+            'Ensure Form is completely viewable
+            Dim cursorScreen As Screen = Screen.FromPoint(Cursor.Position)
+            ' Puts the window in the bottom-right corner of the working area on the screen that
+            ' holds the cursor.
+            Me.Location = New Point(cursorScreen.WorkingArea.Right - Me.Width, cursorScreen.WorkingArea.Bottom - Me.Height)
+            ' The designer size becomes the smallest size the user can drag to.
+            MinimumSize = Size
+            LoadPositions()
+            LoadOutputFiles()
+            LoadHistoryFiles()
+            ScatterMinPercentCombo.SelectedIndex = 0
+            ScatterMaxPercentCombo.SelectedIndex = ScatterMaxPercentCombo.Items.Count - 1
+            VersionLabel.Text = AppResources.Strings2.VersionPrefix & My.Application.Info.Version.Major & AppResources.Strings2.VersionSeparator & My.Application.Info.Version.Minor
+            Me.CopyrightLabel.Text = My.Application.Info.Copyright
+            If TrialManager.IsLicensed() Then
+                BackgroundBotTrialLink.Visible = False
+            Else : BackgroundBotTrialLink.Text = String.Format(AppResources.Strings2.TrialStatusFormat, TrialManager.ElapsedDays(), TrialManager.TrialLength(), TrialManager.WarningDays())
+            End If
+            ' The fourth tab is kept only when StartMinimized is on.
+            If Not SettingsManager.CurrentSettings.StartMinimized Then MainTabs.TabPages.Remove(FourthTab)
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A missing folder makes GetFiles throw, which ends InitializeView and leaves the version and
+    ''' trial labels unset.
+    ''' </summary>
+    Private Sub LoadOutputFiles()
+        ItemsList.Items.Clear()
+        For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
+            ' Only names are listed, so files with the same name in different subfolders show up
+            ' more than once.
+            ItemsList.Items.Add(Path.GetFileName(filePath))
+        Next
+        If ItemsList.Items.Count > 0 Then ItemsList.SelectedIndex = 0
+    End Sub
+
+    Private Sub LoadHistoryFiles()
+        InnerImageList.Items.Clear()
+        ' Reads the same folder and pattern as LoadOutputFiles.
+        For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
+            InnerImageList.Items.Add(Path.GetFileName(filePath))
+        Next
+        If InnerImageList.Items.Count > 0 Then InnerImageList.SelectedIndex = 0
+    End Sub
+
+    Private Sub LoadPositions()
+        Dim table As PointTable = New PointTable
+        Dim positions As SortedDictionary(Of Integer, Point) = table.CreatePointTable()
+        ModeCombo.Items.Clear()
+        For Each entry As KeyValuePair(Of Integer, Point) In positions
+            Dim suffix As String = AppResources.Strings2.PositionSuffix
+            ' Keys come in ascending order from the SortedDictionary; 1 gets the plain suffix, 2
+            ' and up the plural one.
+            If entry.Key > 1 Then suffix &= AppResources.Strings2.PluralSuffix
+            ModeCombo.Items.Add(entry.Key & suffix)
+        Next
+    End Sub
+
+    Private Sub LoadScreens()
+        Try
+            For screenIndex As Integer = 0 To Screen.AllScreens.Count - 1
+                Dim display As Screen = Screen.AllScreens(screenIndex)
+                Dim screenWidth As Integer = display.Bounds.Width
+                Dim screenHeight As Integer = display.Bounds.Height
+                ExcludeList.Items.Add(String.Format(AppResources.Strings2.ScreenDescriptionFormat, screenIndex + 1, screenWidth, screenHeight))
+            Next
+            ' LoadSettingsToControls reads SelectedIndex as the screen to show, so this must run
+            ' first and leave screen 1 selected.
+            ExcludeList.SelectedIndex = 0
+            If RecordStore._records.Count = 0 Then RecordStore.Load()
+            ' When nothing is stored even after loading, a default collection on My Pictures is
+            ' created and made the current layout.
+            If RecordStore._records.Count = 0 Then
+                RecordStore.AddRecordWithRule(AppResources.Strings2.DefaultRecordName, Date.Now, Environment.GetFolderPath(Environment.SpecialFolder.MyPictures), False)
+                SettingsManager.CurrentSettings.LayoutName = AppResources.Strings2.DefaultRecordName
+            End If
+            For Each record As RecordStore.Record In RecordStore._records.Values
+                SecondCombo.Items.Add(record.Name)
+                ' The match ignores case, but the combo shows the name as stored in the settings.
+                If record.Name.ToUpper = SettingsManager.CurrentSettings.LayoutName.ToUpper Then SecondCombo.Text = SettingsManager.CurrentSettings.LayoutName
+            Next
+            If SettingsManager.CurrentSettings.IsDirty Then Call SettingsManager.CenterFormPosition(Me, AppResources.Strings2.OptionsFormKey, False)
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ScreenErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub LoadSettingsToControls()
+        Try
+            If BotConfig.FlagOne Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
+            ' Set while controls are filled from the settings and cleared even on failure.
+            _isDirty = True
+            With SettingsManager.CurrentSettings
+                ChangeBackgroundCheck.Checked = .LoopAudio
+                ' A stored interval is used only with one of the three known units and a value
+                ' above 0; anything else falls back to 30 of the default unit.
+                If .TimeUnit = AppResources.Strings2.IntervalUnit1 Then
+                    If .IntervalValue > 0 Then
+                        FirstNumeric.Value = .IntervalValue
+                        PrimaryCombo.Text = .TimeUnit
+                    Else : GoTo UseDefaultInterval
+                    End If
+                ElseIf .TimeUnit = AppResources.Strings2.IntervalUnit2 Then
+                    If .IntervalValue > 0 Then
+                        FirstNumeric.Value = .IntervalValue
+                        PrimaryCombo.Text = .TimeUnit
+                    Else : GoTo UseDefaultInterval
+                    End If
+                ElseIf .TimeUnit = AppResources.Strings2.IntervalUnit3 Then
+                    If .IntervalValue > 0 Then
+                        FirstNumeric.Value = .IntervalValue
+                        PrimaryCombo.Text = .TimeUnit
+                    Else : GoTo UseDefaultInterval
+                    End If
+                Else
+UseDefaultInterval:  FirstNumeric.Value = 30
+                    PrimaryCombo.Text = AppResources.Strings2.DefaultIntervalUnit
+                End If
+                Dim screenIndex As Integer = ExcludeList.SelectedIndex
+                LoadEntryControls(screenIndex)
+                ' Follows whether a startup entry exists, whatever was stored.
+                If BotConfig.HasStartupEntry() Then .MuteAudio = True Else .MuteAudio = False
+                ' OptionSeven can only be checked while MuteAudio is on.
+                If .MuteAudio Then OptionSeven.Checked = .ShowCursor Else OptionSeven.Checked = False
+                ' Each preview size must lie between the default PreviewWidth and the default
+                ' PreviewHeight and be a multiple of 5, or it is reset. With bounds of 10 and 90,
+                ' a width of 47 becomes 10.
+                If .PreviewWidth < SettingsManager.DefaultSettings.PreviewWidth Or .PreviewWidth > SettingsManager.DefaultSettings.PreviewHeight Or .PreviewWidth Mod 5 <> 0 Then .PreviewWidth = SettingsManager.DefaultSettings.PreviewWidth
+                If .PreviewHeight < SettingsManager.DefaultSettings.PreviewWidth Or .PreviewHeight > SettingsManager.DefaultSettings.PreviewHeight Or .PreviewHeight Mod 5 <> 0 Then .PreviewHeight = SettingsManager.DefaultSettings.PreviewHeight
+                ' Width is kept no larger than height; 80 and 20 become 20 and 80.
+                If .PreviewWidth > .PreviewHeight Then
+                    Dim temp As Integer = .PreviewWidth
+                    .PreviewWidth = .PreviewHeight
+                    .PreviewHeight = temp
+                End If
+                OptionThree.Checked = .MuteAudio
+                EncryptCheck.Checked = .ErrorReporter
+                ' A NumericUpDown throws on a value outside its Minimum to Maximum range, which
+                ' ends the whole load there and leaves later controls unset.
+                LimitInput.Value = .IdleSeconds
+                CompressCheck.Checked = .ConfirmExit
+                ShowHiddenCheck.Checked = .HighContrast
+                CacheSizeText.Text = .FadeDuration
+                EnableLogCheck.Checked = .UseAnimation
+                ConfirmCheck.Checked = .ReduceMotion
+                UseProxyCheck.Checked = .ShowPreview
+                ScatterMinPercentCombo.Text = .PreviewWidth
+                ScatterMaxPercentCombo.Text = .PreviewHeight
+                ShowLogCheck.Checked = .StartMinimized
+                OptionEight.Checked = .AutoHide
+                OptionOne.Checked = .LockPosition
+                DoubleClickCheck.Checked = .ShowHelp
+                EnableCacheCheck.Checked = .DarkMode
+                AutoRefreshCheck.Checked = .EnableHotkeys
+                BorderColorRadio.Checked = .ShowClock
+                DefaultRadio.Checked = Not .ShowClock
+                ' Text is passed ByRef, so VB writes the value back to the property after the call
+                ' returns.
+                AssignValue(ItemsList.Text, .ClockFormat)
+                SecondCaptionLabel.BackColor = .ClockColor
+                LocalRadio.Checked = .ShowSeconds
+                RemoteRadio.Checked = .ShowDate
+                InnerColorRadio.Checked = .ShowBorder
+                InnerImageRadio.Checked = Not .ShowBorder
+                AssignValue(InnerImageList.Text, .FontName)
+                FirstCaptionLabel.BackColor = .BorderColor
+                InnerImageTileRadio.Checked = .AllowDrag
+                InnerImageStretchRadio.Checked = .KeepOnTop
+                BackgroundSameAsBorderCheck.Checked = .ShowStatus
+                OptionFive.Checked = .UseAltMode
+                ThirdNumeric.Value = .OpacityLevel
+                ThirdCaptionLabel.BackColor = .BackgroundColor
+                FourthCaptionLabel.BackColor = .ForegroundColor
+                OptionSix.Checked = .ShowTitle
+                FourthNumeric.Value = .ScaleLevel
+                ErrorLabel.BackColor = .GridColor
+                WarningLabel.BackColor = .GridLineColor
+                VerboseCheck.Checked = .UseGrid
+            End With
+            _isDirty = False
+        Catch ex As Exception
+            _isDirty = False
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub LoadEntryControls(ByVal screenIndex As Integer)
+        With SettingsManager.CurrentSettings
+            ' Every per-screen array must have an entry at screenIndex.
+            MinSizeInput.Value = .TopMargins(screenIndex)
+            MaxSizeInput.Value = .BottomMargins(screenIndex)
+            LoggingCheck.Checked = .ScreenEnabled(screenIndex)
+            OptionFour.Checked = .ScreenMuted(screenIndex)
+            Try
+                ThreadCountInput.Value = .WidthLimits(screenIndex)
+                PortInput.Value = .HeightLimits(screenIndex)
+                RetryCountInput.Value = .LeftLimits(screenIndex)
+                TimeoutInput.Value = .RightLimits(screenIndex)
+            Finally : End Try
+            SecondNumeric.Value = .LeftMargins(screenIndex)
+        End With
+        ' Captions number screens from 1 while the arrays count from 0.
+        ModeGroup.Text = AppResources.Strings2.ScreenSettingsPrefix & screenIndex + 1 & AppResources.Strings2.ScreenSettingsSuffix
+        GeneralGroup.Text = AppResources.Strings2.ScreenLayoutPrefix & screenIndex + 1 & AppResources.Strings2.ScreenSettingsSuffix
+    End Sub
+
+    Private Sub AssignValue(ByRef target As Object, ByRef source As Object)
+        Try
+            target = source
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Public Sub SaveSettings()
+        Try
+            If BotConfig.FlagOne Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
+            With SettingsManager.CurrentSettings
+                .LoopAudio = ChangeBackgroundCheck.Checked
+                .TimeUnit = PrimaryCombo.Text
+                .IntervalValue = FirstNumeric.Value
+                ' Only the screen selected in the list is written back; the other screens keep the
+                ' values they were loaded with.
+                Dim screenIndex As Integer = ExcludeList.SelectedIndex
+                SaveEntryControls(screenIndex)
+                .MuteAudio = OptionThree.Checked
+                .ShowCursor = OptionSeven.Checked
+                .ErrorReporter = EncryptCheck.Checked
+                .IdleSeconds = LimitInput.Value
+                .ConfirmExit = CompressCheck.Checked
+                .HighContrast = ShowHiddenCheck.Checked
+                .FadeDuration = CacheSizeText.Text
+                .UseAnimation = EnableLogCheck.Checked
+                .ReduceMotion = ConfirmCheck.Checked
+                .ShowPreview = UseProxyCheck.Checked
+                ' The combo text is converted to a number here; if that throws, the save stops and
+                ' the fields after it keep their old values.
+                .PreviewWidth = ScatterMinPercentCombo.Text
+                .PreviewHeight = ScatterMaxPercentCombo.Text
+                .StartMinimized = ShowLogCheck.Checked
+                .AutoHide = OptionEight.Checked
+                .LockPosition = OptionOne.Checked
+                .ShowHelp = DoubleClickCheck.Checked
+                .DarkMode = EnableCacheCheck.Checked
+                .EnableHotkeys = AutoRefreshCheck.Checked
+                .ShowClock = BorderColorRadio.Checked
+                .ClockFormat = ItemsList.Text
+                .ClockColor = SecondCaptionLabel.BackColor
+                .ShowSeconds = LocalRadio.Checked
+                .ShowDate = RemoteRadio.Checked
+                .ShowBorder = InnerColorRadio.Checked
+                .FontName = InnerImageList.Text
+                .BorderColor = FirstCaptionLabel.BackColor
+                .AllowDrag = InnerImageTileRadio.Checked
+                .KeepOnTop = InnerImageStretchRadio.Checked
+                .ShowStatus = BackgroundSameAsBorderCheck.Checked
+                .UseAltMode = OptionFive.Checked
+                .OpacityLevel = ThirdNumeric.Value
+                .BackgroundColor = ThirdCaptionLabel.BackColor
+                .ForegroundColor = FourthCaptionLabel.BackColor
+                .ShowTitle = OptionSix.Checked
+                .ScaleLevel = FourthNumeric.Value
+                .GridColor = ErrorLabel.BackColor
+                .GridLineColor = WarningLabel.BackColor
+                .UseGrid = VerboseCheck.Checked
+            End With
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub SaveEntryControls(ByVal screenIndex As Integer)
+        With SettingsManager.CurrentSettings
+            .TopMargins(screenIndex) = MinSizeInput.Value
+            .BottomMargins(screenIndex) = MaxSizeInput.Value
+            .ScreenEnabled(screenIndex) = LoggingCheck.Checked
+            .ScreenMuted(screenIndex) = OptionFour.Checked
+            .WidthLimits(screenIndex) = ThreadCountInput.Value
+            .HeightLimits(screenIndex) = PortInput.Value
+            .LeftLimits(screenIndex) = RetryCountInput.Value
+            .RightLimits(screenIndex) = TimeoutInput.Value
+            .LeftMargins(screenIndex) = SecondNumeric.Value
+        End With
+    End Sub
+
+    Public Sub UpdateFileLabels()
+        ' SortOrder -1 means no sample is current; any other value must be a valid index into
+        ' SamplePaths.
+        If SettingsManager.CurrentSettings.SortOrder > -1 Then
+            ' Shows the current index against the highest index. With 5 paths and SortOrder 2,
+            ' that is 2 and 4.
+            NetworkLabel.Text = AppResources.Strings2.SampleCountPrefix & SettingsManager.CurrentSettings.SortOrder.ToString(AppResources.Strings2.CountFormat) & AppResources.Strings2.SampleCountSeparator & (SampleLoader.SamplePaths.Count - 1).ToString(AppResources.Strings2.CountFormat)
+            UserLabel.Text = Path.GetFileName(SampleLoader.SamplePaths(SettingsManager.CurrentSettings.SortOrder))
+        Else
+            NetworkLabel.Text = AppResources.Strings2.EmptyText
+            UserLabel.Text = AppResources.Strings2.EmptyText
+        End If
+        NetworkLabel.Refresh()
+        UserLabel.Refresh()
+    End Sub
+
+    Private Sub HandleStartClick(ByVal sender As Object, ByVal e As EventArgs)
+        RunCaptures()
+    End Sub
+
+    Private Sub RunCaptures()
+        Try
+            ' Any manual run stops the cycle timer first.
+            If My.Forms.MainForm.CycleTimer.Enabled Then My.Forms.MainForm.CycleTimer.Enabled = False
+            ' A disabled button means a run is already going, for example when F5 arrives during
+            ' DoEvents.
+            If Not ActionButton.Enabled Then Exit Sub
+            _isCapturing = True
+            Dim runCount As Integer = 1
+            ' Holding Ctrl asks for a run count from 1 to 100; input that is not numeric,
+            ' including a cancelled box, keeps a single run.
+            If My.Computer.Keyboard.CtrlKeyDown Then
+                Dim input As String
+                input = InputBox(AppResources.Strings2.RunCountPrompt, AppResources.Strings2.RunCountTitle, AppResources.Strings2.RunCountDefault, -1, -1)
+                If IsNumeric(input) Then
+                    ' Val gives a Double that is rounded to even on assignment, so "2.7" gives 3
+                    ' and "2.5" gives 2.
+                    runCount = Val(input)
+                    If runCount < 1 Or runCount > 100 Then
+                        MsgBox(AppResources.Strings2.RunCountOutOfRange, MsgBoxStyle.Exclamation)
+                        ' An out-of-range count runs nothing but still resumes the cycle and
+                        ' re-enables the button.
+                        GoTo SkipRun
+                    End If
+                End If
+            End If
+            ActionButton.Enabled = False
+            ' Lets the disabled button repaint before the changes start.
+            Application.DoEvents()
+            My.Forms.MainForm.PauseCycle()
+            ' Saved first so each change uses what is on screen now.
+            SaveSettings()
+            For runIndex As Integer = 1 To runCount
+                My.Forms.MainForm.ChangeBackground(False)
+            Next
+SkipRun:    My.Forms.MainForm.ResumeCycle()
+            ActionButton.Enabled = True
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            ActionButton.Enabled = True
+        Finally
+            _isCapturing = False
+        End Try
+    End Sub
+
+    Private Sub HandleSwatchClick(ByVal sender As Object, ByVal e As MouseEventArgs)
+        Try
+            If e.Button = MouseButtons.Left Then
+                ' Every swatch wired here must be a Label, or this cast throws.
+                Dim swatch As Label = sender
+                ColorPicker.Color = swatch.BackColor
+                ColorPicker.FullOpen = True
+                ColorPicker.AnyColor = True
+                ColorPicker.SolidColorOnly = False
+                ColorPicker.CustomColors = New Integer() {ColorTranslator.ToWin32(Color.FromArgb(0, 50, 75)),
+                                                ColorTranslator.ToWin32(Color.FromArgb(0, 100, 150)),
+                                                ColorTranslator.ToWin32(Color.FromArgb(40, 80, 40))}
+                If ColorPicker.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then swatch.BackColor = ColorPicker.Color
+            Else
+                Dim swatch As Label = sender
+                Select Case swatch.Name
+                    Case SecondCaptionLabel.Name : SecondCaptionLabel.BackColor = SettingsManager.DefaultSettings.ClockColor
+                    Case FirstCaptionLabel.Name : FirstCaptionLabel.BackColor = SettingsManager.DefaultSettings.BorderColor
+                    Case ErrorLabel.Name : ErrorLabel.BackColor = SettingsManager.DefaultSettings.GridColor
+                    Case WarningLabel.Name : WarningLabel.BackColor = SettingsManager.DefaultSettings.GridLineColor
+                    Case ThirdCaptionLabel.Name : ThirdCaptionLabel.BackColor = SettingsManager.DefaultSettings.BackgroundColor
+                    Case FourthCaptionLabel.Name : FourthCaptionLabel.BackColor = SettingsManager.DefaultSettings.ForegroundColor
+                End Select
+            End If
+            ' Runs after a cancelled dialog as well.
+            ApplyImageSettings()
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub SyncBackColor(ByVal sender As Object, ByVal e As EventArgs)
+        FirstCaptionLabel.BackColor = SecondCaptionLabel.BackColor
+    End Sub
+
+    Private Sub HandleTabChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ' Switching tabs also stops the cycle timer.
+            If My.Forms.MainForm.CycleTimer.Enabled Then My.Forms.MainForm.CycleTimer.Enabled = False
+            Dim tabName As String = MainTabs.SelectedTab.Name
+            Select Case tabName
+                ' Scrolls the log box to its caret so the latest messages are in view.
+                Case FourthTab.Name : InputText.Focus() : InputText.ScrollToCaret()
+                Case SixthTab.Name :
+            End Select
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+        End Try
+    End Sub
+
+    Private Sub HandleSettingsClick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            My.Forms.MainForm.PauseCycle()
+            Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Add)
+            If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            End If
+            ' Marked as changed whatever the dialog returned, cancel included.
+            RecordStore._changed = True
+            My.Forms.MainForm.ResumeCycle()
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
+        End Try
+    End Sub
+
+    Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            My.Forms.MainForm.PauseCycle()
+            Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Idle)
+            If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            End If
+            RecordStore._changed = True
+            My.Forms.MainForm.ResumeCycle()
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
+        End Try
+    End Sub
+
+    Private Sub HandlePlaceholderClick(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub HandleListOpen(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            If ItemList.SelectedItems.Count > 0 Then
+                Dim itemPath As String = ItemList.SelectedItems(0).Text
+                If Directory.Exists(itemPath) Then
+                    My.Forms.MainForm.PauseCycle()
+                    Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
+                    dialog.FolderTextBox.Text = itemPath
+                    ' Column 1 must hold text CBool accepts, such as True or False, or this
+                    ' throws.
+                    dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
+                    dialog.ShowDialog(Me)
+                    My.Forms.MainForm.ResumeCycle()
+                ElseIf File.Exists(itemPath) Then
+                    My.Forms.MainForm.PauseCycle()
+                    Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
+                    dialog.FolderTextBox.Text = itemPath
+                    dialog.IncludeSubFoldersCheckBox.Checked = False
+                    dialog.ShowDialog(Me)
+                    My.Forms.MainForm.ResumeCycle()
+                Else
+                    ' A missing path with a listed image extension is treated as a missing file,
+                    ' anything else as a missing folder. The match is ordinal, so the extension's
+                    ' case must match the list.
+                    If Path.GetExtension(itemPath) <> AppResources.Strings2.EmptyText AndAlso _
+                    AppResources.Strings2.ImageExtensions.IndexOf(Path.GetExtension(itemPath), StringComparison.Ordinal) > -1 Then
+                        My.Forms.MainForm.PauseCycle()
+                        Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
+                        dialog.FolderTextBox.Text = itemPath
+                        dialog.IncludeSubFoldersCheckBox.Checked = False
+                        dialog.ErrorLabel.Text = AppResources.Strings2.FileNotFoundMessage
+                        dialog.ErrorLabel.Visible = True
+                        dialog.ShowDialog(Me)
+                        My.Forms.MainForm.ResumeCycle()
+                    Else
+                        My.Forms.MainForm.PauseCycle()
+                        Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
+                        dialog.FolderTextBox.Text = itemPath
+                        dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
+                        dialog.ErrorLabel.Text = AppResources.Strings2.FolderNotFoundMessage
+                        dialog.ErrorLabel.Visible = True
+                        dialog.ShowDialog(Me)
+                        My.Forms.MainForm.ResumeCycle()
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
+        End Try
+    End Sub
+
+    Private Sub HandleListEdit(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ' With a single item in the list and none selected, that item is selected for the
+            ' user.
+            If ItemList.SelectedItems.Count = 0 And ItemList.Items.Count = 1 Then ItemList.Items(0).Selected = True
+            If ItemList.SelectedItems.Count > 0 Then
+                My.Forms.MainForm.PauseCycle()
+                Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Remove)
+                dialog.FolderTextBox.Text = ItemList.SelectedItems(0).Text
+                dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
+                dialog.Mode = FolderDialog.FolderDialogMode.Remove
+                If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                End If
+                My.Forms.MainForm.ResumeCycle()
+            Else
+                MsgBox(AppResources.Strings2.NoItemSelectedMessage, MsgBoxStyle.Exclamation)
+            End If
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
+        End Try
+    End Sub
+
+
+    Private Sub HandleAddClick(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            My.Forms.MainForm.PauseCycle()
+            Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Confirm)
+                If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Dim recordName As String = dialog.FolderTextBox.Text
+                    If recordName <> AppResources.Strings2.EmptyText Then
+                        ' Contains compares names exactly, so a name differing only in case
+                        ' becomes a separate collection, while LoadScreens matches names
+                        ' regardless of case.
+                        If Not SecondCombo.Items.Contains(recordName) Then
+                            SecondCombo.Items.Add(recordName)
+                            RecordStore.AddRecord(recordName)
+                            SecondCombo.Text = recordName
+                        Else
+                            ' An existing name is only selected, not added again.
+                            SecondCombo.Text = recordName
+                        End If
+                    End If
+                    ' Set after any OK, even with an empty name.
+                    RecordStore._changed = True
+                End If
+            End Using
+            My.Forms.MainForm.ResumeCycle()
+        Catch ex As Exception
+            Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
+        End Try
+    End Sub
+
+End Class
