@@ -1,0 +1,8 @@
+''' <summary>
+''' The program's only start: runs the application class with the command line.
+''' </summary>
+Friend Module Program
+    Public Sub Main(ByVal args As String())
+        Call New BotApplication().Run(args)
+    End Sub
+End Module
