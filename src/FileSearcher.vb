@@ -20,7 +20,7 @@ Public Function Search(ByVal path As String, Optional ByVal searchPattern As Str
 
 	Dim withLongPrefix As Boolean = False
 	Try
-		If path.StartsWith(AppResources.Strings2.bM()) Then
+		If path.StartsWith(AppResources.Strings2.NestedSearchMark()) Then
 			path = path.Substring(1)
 			withLongPrefix = True
 		Else
@@ -33,7 +33,7 @@ Public Function Search(ByVal path As String, Optional ByVal searchPattern As Str
 	Try
 		' Each comma-separated pattern is searched on its own, so a file matching two patterns is
 		' added twice.
-		Dim words As String() = searchPattern.Replace(AppResources.Strings2.bm(), AppResources.Strings2.bN()).Replace(AppResources.Strings2.bn(), AppResources.Strings2.bN()).Split(","c)
+		Dim words As String() = searchPattern.Replace(AppResources.Strings2.PatternSeparatorAlt1(), AppResources.Strings2.PatternListSeparator()).Replace(AppResources.Strings2.PatternSeparatorAlt2(), AppResources.Strings2.PatternListSeparator()).Split(","c)
 		For Each word As String In words
 
 			For Each file As String In Directory.GetFiles(path, word, SearchOption.TopDirectoryOnly)
@@ -67,10 +67,10 @@ Public Function Search(ByVal path As String, Optional ByVal searchPattern As Str
 		Next
 
 		If (andsub) Then
-			For Each subdir As String In Directory.GetDirectories(path, AppResources.Strings2.bO(), SearchOption.TopDirectoryOnly)
+			For Each subdir As String In Directory.GetDirectories(path, AppResources.Strings2.AllFoldersPattern(), SearchOption.TopDirectoryOnly)
 				' Keeps the message loop running during deep recursion.
 				Application.DoEvents()
-				Me.Search(AppResources.Strings2.bM() & subdir, searchPattern, andsub, containsIsInsluded, containsIsExcluded)
+				Me.Search(AppResources.Strings2.NestedSearchMark() & subdir, searchPattern, andsub, containsIsInsluded, containsIsExcluded)
 			Next
 		End If
 

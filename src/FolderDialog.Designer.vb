@@ -42,7 +42,7 @@ Partial Class FolderDialog
         'AddEditRemoveButton
         '
         Me.AddEditRemoveButton.Location = New System.Drawing.Point(114, 99)
-        Me.AddEditRemoveButton.Name = Strings2.k()
+        Me.AddEditRemoveButton.Name = Strings2.AddEditRemoveButtonName()
         Me.AddEditRemoveButton.Size = New System.Drawing.Size(94, 26)
         Me.AddEditRemoveButton.TabIndex = 4
         Me.AddEditRemoveButton.Text = Strings2.B
@@ -52,7 +52,7 @@ Partial Class FolderDialog
         '
         Me.CancelButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.CancelButton.Location = New System.Drawing.Point(214, 99)
-        Me.CancelButton.Name = Strings2.L()
+        Me.CancelButton.Name = Strings2.CancelButtonName()
         Me.CancelButton.Size = New System.Drawing.Size(94, 26)
         Me.CancelButton.TabIndex = 5
         Me.CancelButton.Text = Strings2.l
@@ -61,7 +61,7 @@ Partial Class FolderDialog
         'FolderLabelCaption
         '
         Me.FolderLabelCaption.Location = New System.Drawing.Point(8, 44)
-        Me.FolderLabelCaption.Name = Strings2.M()
+        Me.FolderLabelCaption.Name = Strings2.FolderLabelCaptionName()
         Me.FolderLabelCaption.Size = New System.Drawing.Size(100, 13)
         Me.FolderLabelCaption.TabIndex = 0
         Me.FolderLabelCaption.Text = Strings2.m
@@ -72,7 +72,7 @@ Partial Class FolderDialog
         Me.FolderTextBox.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.FolderTextBox.Location = New System.Drawing.Point(114, 41)
-        Me.FolderTextBox.Name = Strings2.N()
+        Me.FolderTextBox.Name = Strings2.FolderTextBoxName()
         Me.FolderTextBox.Size = New System.Drawing.Size(493, 20)
         Me.FolderTextBox.TabIndex = 1
         '
@@ -81,7 +81,7 @@ Partial Class FolderDialog
         Me.BrowseButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.BrowseButton.Font = New System.Drawing.Font(Strings2.n, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.BrowseButton.Location = New System.Drawing.Point(608, 41)
-        Me.BrowseButton.Name = Strings2.O()
+        Me.BrowseButton.Name = Strings2.BrowseButtonName()
         Me.BrowseButton.Size = New System.Drawing.Size(33, 20)
         Me.BrowseButton.TabIndex = 2
         Me.BrowseButton.Text = Strings2.o
@@ -91,7 +91,7 @@ Partial Class FolderDialog
         '
         Me.IncludeSubFoldersCheckBox.AutoSize = True
         Me.IncludeSubFoldersCheckBox.Location = New System.Drawing.Point(114, 67)
-        Me.IncludeSubFoldersCheckBox.Name = Strings2.P()
+        Me.IncludeSubFoldersCheckBox.Name = Strings2.IncludeSubFoldersCheckBoxName()
         Me.IncludeSubFoldersCheckBox.Size = New System.Drawing.Size(117, 17)
         Me.IncludeSubFoldersCheckBox.TabIndex = 3
         Me.IncludeSubFoldersCheckBox.Text = Strings2.p
@@ -113,7 +113,7 @@ Partial Class FolderDialog
         Me.FolderGroupBox.Controls.Add(Me.CancelButton)
         Me.FolderGroupBox.Controls.Add(Me.AddEditRemoveButton)
         Me.FolderGroupBox.Location = New System.Drawing.Point(12, 6)
-        Me.FolderGroupBox.Name = Strings2.Q()
+        Me.FolderGroupBox.Name = Strings2.FolderGroupBoxName()
         Me.FolderGroupBox.Size = New System.Drawing.Size(650, 157)
         Me.FolderGroupBox.TabIndex = 0
         Me.FolderGroupBox.TabStop = False
@@ -137,7 +137,7 @@ Partial Class FolderDialog
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ErrorLabel.Font = New System.Drawing.Font(Strings2.n, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ErrorLabel.Location = New System.Drawing.Point(114, 16)
-        Me.ErrorLabel.Name = Strings2.R()
+        Me.ErrorLabel.Name = Strings2.ErrorLabelName()
         Me.ErrorLabel.Size = New System.Drawing.Size(527, 20)
         Me.ErrorLabel.TabIndex = 6
         Me.ErrorLabel.Text = Strings2.r
@@ -151,7 +151,7 @@ Partial Class FolderDialog
         Me.ErrorTemplateLabel.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.ErrorTemplateLabel.Font = New System.Drawing.Font(Strings2.n, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.ErrorTemplateLabel.Location = New System.Drawing.Point(8, 128)
-        Me.ErrorTemplateLabel.Name = Strings2.S()
+        Me.ErrorTemplateLabel.Name = Strings2.ErrorTemplateLabelName()
         Me.ErrorTemplateLabel.Size = New System.Drawing.Size(88, 20)
         Me.ErrorTemplateLabel.TabIndex = 8
         Me.ErrorTemplateLabel.Text = Strings2.r
@@ -177,10 +177,10 @@ Partial Class FolderDialog
         MyBase.CancelButton = Me.CancelButton
         Me.ClientSize = New System.Drawing.Size(674, 175)
         Me.Controls.Add(Me.FolderGroupBox)
-        Me.Icon = CType(resources.GetObject(Strings2.t), System.Drawing.Icon)
+        Me.Icon = CType(resources.GetObject(Strings2.FormIconKey), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = Strings2.U()
+        Me.Name = Strings2.FolderDialogName()
         Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual

@@ -49,7 +49,7 @@ Public Class FolderDialog
         Try
             Select Case Mode
                 Case FolderDialogMode.Add
-                    Me.Text = Strings2.V & RecordStore._selectedName & Strings2.v
+                    Me.Text = Strings2.V & RecordStore._selectedName & Strings2.AddTitleSuffix
                     FolderTextBox.Enabled = True
                     BrowseButton.Enabled = True
                     IncludeSubFoldersCheckBox.Enabled = True
@@ -62,7 +62,7 @@ Public Class FolderDialog
                     FolderLabelCaption.Text = Strings2.m
                     BrowseButton.Enabled = True
                     IncludeSubFoldersCheckBox.Enabled = True
-                    AddEditRemoveButton.Text = Strings2.w
+                    AddEditRemoveButton.Text = Strings2.EditButtonText
                     FolderTextBox.Focus()
                 Case FolderDialogMode.Remove
                     Me.Text = Strings2.V & RecordStore._selectedName & Strings2.X
@@ -78,13 +78,13 @@ Public Class FolderDialog
                     FolderLabel.Visible = True
                     BrowseButton.Enabled = False
                     IncludeSubFoldersCheckBox.Enabled = False
-                    ShowInfo(Strings2.x)
+                    ShowInfo(Strings2.RemoveFolderInfo)
                     AddEditRemoveButton.Text = Strings2.Y
                     CancelButton.Focus()
                 Case FolderDialogMode.Idle
                 Case FolderDialogMode.Closed
                 Case FolderDialogMode.Locked
-                    Me.Text = Strings2.V & RecordStore._selectedName & Strings2.y
+                    Me.Text = Strings2.V & RecordStore._selectedName & Strings2.LockedTitleSuffix
                     FolderLabelCaption.Text = Strings2.Z
                     FolderTextBox.Enabled = False
                     FolderTextBox.Visible = False
@@ -96,11 +96,11 @@ Public Class FolderDialog
                     IncludeSubFoldersCheckBox.Enabled = False
                     IncludeSubFoldersCheckBox.Checked = False
                     AddEditRemoveButton.Text = Strings2.Y
-                    ShowInfo(Strings2.z)
+                    ShowInfo(Strings2.LockedFolderInfo)
                     CancelButton.Focus()
                     CancelButton.Focus()
                 Case FolderDialogMode.Confirm
-                    Me.Text = Strings2.aA
+                    Me.Text = Strings2.ConfirmTitle
                     FolderLabelCaption.Text = Strings2.aa
                     FolderTextBox.Enabled = True
                     BrowseButton.Enabled = False
@@ -119,7 +119,7 @@ Public Class FolderDialog
                     MyBase.CancelButton = CancelButton
                     FolderTextBox.Focus()
                 Case FolderDialogMode.Copy
-                    Me.Text = Strings2.aB
+                    Me.Text = Strings2.CopyTitle
                     FolderLabelCaption.Text = Strings2.aa
                     FolderTextBox.Enabled = True
                     FolderTextBox.Visible = True
@@ -136,7 +136,7 @@ Public Class FolderDialog
                     FolderTextBox.Focus()
                     FolderTextBox.SelectAll()
                 Case FolderDialogMode.Failed
-                    Me.Text = Strings2.aC
+                    Me.Text = Strings2.FailedTitle
                     FolderLabelCaption.Text = Strings2.aa
                     FolderTextBox.Enabled = False
                     FolderTextBox.Visible = False
@@ -172,14 +172,14 @@ Public Class FolderDialog
                         FolderTextBox.Focus()
                         Exit Sub
                     Else
-                        RecordStore._selected.A(FolderTextBox.Text, IncludeSubFoldersCheckBox.Checked)
+                        RecordStore._selected.UpsertRule(FolderTextBox.Text, IncludeSubFoldersCheckBox.Checked)
 
                         Dim fiNewItem As New ListViewItem
                         fiNewItem.Text = FolderTextBox.Text
                         ' The second column stores the subfolder flag as "True" or "False". Edit
                         ' rewrites it through SubItems(1).
                         fiNewItem.SubItems.Add(CStr(IncludeSubFoldersCheckBox.Checked))
-                        BotConfig.OptionsWindow.h.Items.Add(fiNewItem)
+                        BotConfig.OptionsWindow.ItemList.Items.Add(fiNewItem)
 
                         RecordStore._changed = True
                         SettingsManager.ShowBalloonTips = True
@@ -194,9 +194,9 @@ Public Class FolderDialog
                         ' This call gets the text of the list's selected row, not the edited path.
                         ' If no row is selected, SelectedItems(0) throws. The Catch logs the
                         ' exception and the dialog stays open without a result.
-                        RecordStore._selected.A(BotConfig.OptionsWindow.h.SelectedItems(0).Text)
-                        RecordStore._selected.A(FolderTextBox.Text, IncludeSubFoldersCheckBox.Checked)
-                        Dim fiNewItem As ListViewItem = BotConfig.OptionsWindow.h.SelectedItems(0)
+                        RecordStore._selected.RemoveRule(BotConfig.OptionsWindow.ItemList.SelectedItems(0).Text)
+                        RecordStore._selected.UpsertRule(FolderTextBox.Text, IncludeSubFoldersCheckBox.Checked)
+                        Dim fiNewItem As ListViewItem = BotConfig.OptionsWindow.ItemList.SelectedItems(0)
                         fiNewItem.Text = FolderTextBox.Text
                         fiNewItem.SubItems(1).Text = CStr(IncludeSubFoldersCheckBox.Checked)
                         RecordStore._changed = True
@@ -207,8 +207,8 @@ Public Class FolderDialog
                     ' Remove uses the path given at construction, since the text box is hidden. It
                     ' does not check that the folder still exists, so a missing folder can still
                     ' be removed.
-                    RecordStore._selected.A(FolderTextBox.Text)
-                    Dim fiNewItem As ListViewItem = BotConfig.OptionsWindow.h.SelectedItems(0)
+                    RecordStore._selected.RemoveRule(FolderTextBox.Text)
+                    Dim fiNewItem As ListViewItem = BotConfig.OptionsWindow.ItemList.SelectedItems(0)
                     fiNewItem.Remove()
 
                     RecordStore._changed = True
@@ -224,7 +224,7 @@ Public Class FolderDialog
                     ' Only the default value is rejected here. Any other text is accepted without
                     ' a directory check.
                     If FolderTextBox.Text = Strings2.H Then
-                        ShowError(Strings2.ad)
+                        ShowError(Strings2.MsgNameRequired)
                         FolderTextBox.Focus()
                         Exit Sub
                     Else

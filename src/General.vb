@@ -50,7 +50,7 @@ Public Class TrialManager
     Public Shared Function ElapsedDays() As Integer
         ' Adds 1 so the first-run date itself counts as used. With a day interval, the first
         ' day gives 1 and RemainingDays gives 29.
-        Return CInt(DateDiff(AppResources.Strings2.Cg(), GetFirstRunDate(), DateTime.Today) + 1)
+        Return CInt(DateDiff(AppResources.Strings2.DayInterval(), GetFirstRunDate(), DateTime.Today) + 1)
     End Function
 
     Public Shared Function TrialLength() As Integer

@@ -37,7 +37,7 @@ Shared Sub New()
 			Directory.CreateDirectory(Path.GetDirectoryName(LogFile))
 		End If
 		'- Days to keep log files
-		keepDays = CInt(GetAppSetting(AppResources.Strings2.bP(), AppResources.Strings2.bp()))
+		keepDays = CInt(GetAppSetting(AppResources.Strings2.bP(), AppResources.Strings2.DefaultLogKeepDays()))
 		'- Delete log files older than keepDays days
 		DeleteOldLogFiles()
 	Catch ex As Exception
@@ -58,7 +58,7 @@ Public Shared Sub Write(ByVal value As String, Optional ByVal isMessageBoxText A
 		Dim logMessage As String
 		' A single character found in Strings2.bQ() (past index 0) becomes an 80-character
 		' separator line with no timestamp.
-		If value.Length = 1 AndAlso AppResources.Strings2.bQ().IndexOf(value) > 0 Then
+		If value.Length = 1 AndAlso AppResources.Strings2.SeparatorChars().IndexOf(value) > 0 Then
 			logMessage = New String(CChar(value), 80)
 
 			' Only consecutive repeats are dropped. The raw value is compared, not the stamped
@@ -95,7 +95,7 @@ End Sub
 Public Shared Sub Write(ByVal value As String)
 	Try
 
-		If (Not value.ToUpper.StartsWith(AppResources.Strings2.br())) Then
+		If (Not value.ToUpper.StartsWith(AppResources.Strings2.ErrorWord())) Then
 			value = (AppResources.Strings2.bS() & value)
 		End If
 
@@ -165,21 +165,21 @@ Public Shared ReadOnly Property LogFile() As String
 		' The name is resolved once and cached. A date pattern (Strings2.bt()) is filled with the
 		' time of first access, so one run keeps writing to one file.
 		If logFileName = AppResources.Strings2.H() Then
-			logFileName = GetAppSetting(AppResources.Strings2.bs(), AppResources.Strings2.H())
+			logFileName = GetAppSetting(AppResources.Strings2.LogFileSettingKey(), AppResources.Strings2.H())
 			If logFileName = AppResources.Strings2.H() OrElse logFileName Is Nothing Then
 				' With no configured name, the file sits next to the executable.
 				Dim FileFullpath = Application.ExecutablePath
 				If FileFullpath.ToUpper.EndsWith(AppResources.Strings2.I()) Then
 					FileFullpath = FileFullpath.Substring(0, FileFullpath.Length - 4)
 				End If
-				logFileName = FileFullpath & AppResources.Strings2.bT()
+				logFileName = FileFullpath & AppResources.Strings2.LogFileSuffix()
 			End If
-			If logFileName.Contains(AppResources.Strings2.bt()) Then
+			If logFileName.Contains(AppResources.Strings2.DatePatternMark()) Then
 				logFileName = String.Format(logFileName, DateTime.Now)
 			End If
 			' Names that do not start with Strings2.bU() and contain no Strings2.bL() are taken as
 			' relative to the executable's folder.
-			If Not logFileName.StartsWith(AppResources.Strings2.bU()) AndAlso Not logFileName.Contains(AppResources.Strings2.bL()) Then
+			If Not logFileName.StartsWith(AppResources.Strings2.NetworkPathPrefix()) AndAlso Not logFileName.Contains(AppResources.Strings2.bL()) Then
 				logFileName = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), logFileName)
 			End If
 		End If
@@ -254,16 +254,16 @@ Public Shared Function FormatElapsed() As String
 	End If
 
 	If differenzTage > 0 Then
-		ShowString = ShowString & AppResources.Strings2.bu() & differenzTage.ToString & AppResources.Strings2.bV() & IIf(differenzTage = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
+		ShowString = ShowString & AppResources.Strings2.bu() & differenzTage.ToString & AppResources.Strings2.UnitDay() & IIf(differenzTage = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
 	End If
 	If differenzStunden > 0 Then
-		ShowString = ShowString & AppResources.Strings2.bu() & differenzStunden.ToString & AppResources.Strings2.bW() & IIf(differenzStunden = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
+		ShowString = ShowString & AppResources.Strings2.bu() & differenzStunden.ToString & AppResources.Strings2.UnitHour() & IIf(differenzStunden = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
 	End If
 	If differenzMinuten > 0 Then
 		ShowString = ShowString & AppResources.Strings2.bu() & differenzMinuten.ToString & AppResources.Strings2.bw() & IIf(differenzMinuten = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
 	End If
 	If sekundenGesamt > 0 Then
-		ShowString = ShowString & AppResources.Strings2.bu() & sekundenGesamt.ToString & AppResources.Strings2.bX() & IIf(sekundenGesamt = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
+		ShowString = ShowString & AppResources.Strings2.bu() & sekundenGesamt.ToString & AppResources.Strings2.UnitSecond() & IIf(sekundenGesamt = 1, AppResources.Strings2.H(), AppResources.Strings2.bv()).ToString
 	End If
 	If ShowString.StartsWith(AppResources.Strings2.bu()) Then
 		ShowString = ShowString.Substring(2)

@@ -138,9 +138,9 @@ Public Class SettingsStore
     ''' </summary>
     Private Sub FormatKeyName(ByVal KeyName As String, ByRef HKey As Microsoft.Win32.RegistryKey, ByRef NewName As String)
         Dim HKeyNames() As String = New String() {AppResources.Strings2.Ca(), _
-                            AppResources.Strings2.CB(), AppResources.Strings2.Cb(), _
-                            AppResources.Strings2.CC(), AppResources.Strings2.Cc(), _
-                            AppResources.Strings2.CD(), AppResources.Strings2.Cd(), AppResources.Strings2.CE()}
+                            AppResources.Strings2.HiveClassesRootShort(), AppResources.Strings2.Cb(), _
+                            AppResources.Strings2.HiveCurrentUserShort(), AppResources.Strings2.Cc(), _
+                            AppResources.Strings2.HiveLocalMachineShort(), AppResources.Strings2.Cd(), AppResources.Strings2.HiveUsersShort()}
         Dim BaseKey() As Microsoft.Win32.RegistryKey = New Microsoft.Win32.RegistryKey() _
                 {Microsoft.Win32.Registry.ClassesRoot, Microsoft.Win32.Registry.ClassesRoot, _
                 Microsoft.Win32.Registry.CurrentUser, Microsoft.Win32.Registry.CurrentUser, _
@@ -291,9 +291,9 @@ Public Class SettingsStore
 
                 ' The whole line must equal the header after upper-casing, so a header with
                 ' leading or trailing spaces is not found.
-                If UCase(Line) = AppResources.Strings2.Bm() & UCase(Section) & AppResources.Strings2.be() Then
+                If UCase(Line) = AppResources.Strings2.Bm() & UCase(Section) & AppResources.Strings2.IniSectionEnd() Then
                     InSection = True
-                ElseIf Trim(Left(Line, 1)) = AppResources.Strings2.Bm() And Trim(Right(Line, 1)) = AppResources.Strings2.be() Then
+                ElseIf Trim(Left(Line, 1)) = AppResources.Strings2.Bm() And Trim(Right(Line, 1)) = AppResources.Strings2.IniSectionEnd() Then
                     InSection = False
                 ElseIf InSection Then
                     Result = Result & Line & AppResources.Strings2.CG()

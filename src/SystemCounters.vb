@@ -11,14 +11,14 @@ Private Shared memoryCounter As PerformanceCounter
 ''' </summary>
 Public Shared Function GetCpuUsage() As Double
 	If cpuCounter Is Nothing Then
-		cpuCounter = New PerformanceCounter(AppResources.Strings2.bY(), AppResources.Strings2.by(), AppResources.Strings2.bZ())
+		cpuCounter = New PerformanceCounter(AppResources.Strings2.CpuCategory(), AppResources.Strings2.by(), AppResources.Strings2.CpuInstance())
 	End If
 	Return cpuCounter.NextValue()
 End Function
 
 Public Shared Function GetMemoryUsage() As Int32
 	If memoryCounter Is Nothing Then
-		memoryCounter = New PerformanceCounter(AppResources.Strings2.bz(), AppResources.Strings2.CA())
+		memoryCounter = New PerformanceCounter(AppResources.Strings2.bz(), AppResources.Strings2.MemoryCounterName())
 	End If
 	Return CInt(memoryCounter.NextValue)
 End Function

@@ -24,15 +24,15 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 		End If
 
 		If i > 0 Then
-			If (words(i - 1)).StartsWith(AppResources.Strings2.bi()) AndAlso Not (words(i - 1)).EndsWith(AppResources.Strings2.bi()) Then
-				words(i) = words(i - 1) & AppResources.Strings2.bJ() & words(i)
+			If (words(i - 1)).StartsWith(AppResources.Strings2.DoubleQuote()) AndAlso Not (words(i - 1)).EndsWith(AppResources.Strings2.DoubleQuote()) Then
+				words(i) = words(i - 1) & AppResources.Strings2.WordJoiner() & words(i)
 				words(i - 1) = AppResources.Strings2.H()
 			End If
 			' j counts the Strings2.bi() marks in the previous word. An odd count means the group
 			' is still open, so the current word is joined onto it.
-			j = words(i - 1).Length - words(i - 1).Replace(AppResources.Strings2.bi(), AppResources.Strings2.H()).Length
+			j = words(i - 1).Length - words(i - 1).Replace(AppResources.Strings2.DoubleQuote(), AppResources.Strings2.H()).Length
 			If j Mod 2 Then
-				words(i) = words(i - 1) & AppResources.Strings2.bJ() & words(i)
+				words(i) = words(i - 1) & AppResources.Strings2.WordJoiner() & words(i)
 				words(i - 1) = AppResources.Strings2.H()
 			End If
 		End If
@@ -44,15 +44,15 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 			Dim value As String = AppResources.Strings2.H()
 			Dim withParameter As Boolean = False
 
-			If words(i).StartsWith(AppResources.Strings2.bj()) Then
+			If words(i).StartsWith(AppResources.Strings2.LongSwitchPrefix()) Then
 				words(i) = words(i).Substring(2)
 			End If
-			If words(i).StartsWith(AppResources.Strings2.bK()) OrElse words(i).StartsWith(AppResources.Strings2.ax()) Then
+			If words(i).StartsWith(AppResources.Strings2.SwitchPrefix()) OrElse words(i).StartsWith(AppResources.Strings2.ax()) Then
 				words(i) = words(i).Substring(1)
 				withParameter = True
 				' Strings2.bk() is the preferred separator, and Strings2.bL() is used only when bk
 				' is absent. A separator at index 0 leaves the whole word as the name.
-				Dim j1 = (words(i)).IndexOf(AppResources.Strings2.bk())
+				Dim j1 = (words(i)).IndexOf(AppResources.Strings2.NameValueSeparator())
 				Dim j2 = (words(i)).IndexOf(AppResources.Strings2.bL())
 				If j1 = -1 And j2 <> -1 Then
 					j1 = j2
@@ -68,11 +68,11 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 			End If
 			If bWithoutFirstItem Then
 				If value = AppResources.Strings2.H() Then
-					If (name.StartsWith(AppResources.Strings2.bi()) And name.EndsWith(AppResources.Strings2.bi())) OrElse (name.StartsWith(AppResources.Strings2.bl()) And name.EndsWith(AppResources.Strings2.bl())) Then
+					If (name.StartsWith(AppResources.Strings2.DoubleQuote()) And name.EndsWith(AppResources.Strings2.DoubleQuote())) OrElse (name.StartsWith(AppResources.Strings2.SingleQuote()) And name.EndsWith(AppResources.Strings2.SingleQuote())) Then
 						name = name.Substring(1, name.Length - 2)
 					End If
 				End If
-				If value.StartsWith(AppResources.Strings2.bi()) And value.EndsWith(AppResources.Strings2.bi()) OrElse (value.StartsWith(AppResources.Strings2.bl()) And value.EndsWith(AppResources.Strings2.bl())) Then
+				If value.StartsWith(AppResources.Strings2.DoubleQuote()) And value.EndsWith(AppResources.Strings2.DoubleQuote()) OrElse (value.StartsWith(AppResources.Strings2.SingleQuote()) And value.EndsWith(AppResources.Strings2.SingleQuote())) Then
 					value = value.Substring(1, value.Length - 2)
 				End If
 			End If

@@ -55,7 +55,7 @@ Public Class RecordStore
     Public Shared Function AddRecord(ByVal recordName As String) As Boolean
         Try
             If recordName = AppResources.Strings2.H Then
-                Log.Write(AppResources.Strings2.BB)
+                Log.Write(AppResources.Strings2.MsgEmptyRecordName)
                 Return False
             End If
             For Each recordTmp As Record In _records.Values
@@ -221,7 +221,7 @@ Public Class RecordStore
                     Continue For
                 End If
 
-                Dim dtMtmp As String = GetAttribute(xnaTmp, AppResources.Strings2.Bc)
+                Dim dtMtmp As String = GetAttribute(xnaTmp, AppResources.Strings2.GalleryDateAttribute)
                 ' CStr and CDate use the current culture. A date saved under another culture
                 ' may fail IsDate and be replaced by the current time.
                 If Not IsDate(dtMtmp) Then
@@ -245,7 +245,7 @@ Public Class RecordStore
                 Next
 
                 Dim tagsTmp As New List(Of String)
-                For Each XnaOnit As XmlNode In xnaTmp.SelectNodes(AppResources.Strings2.Bd)
+                For Each XnaOnit As XmlNode In xnaTmp.SelectNodes(AppResources.Strings2.GalleryTagElement)
                     If CBool(HasAttribute(XnaOnit, AppResources.Strings2.BC)) Then
                         Dim tag As String = GetAttribute(XnaOnit, AppResources.Strings2.BC)
                         tagsTmp.Add(tag)
@@ -269,7 +269,7 @@ Public Class RecordStore
             Next
 
         Catch ex As Exception
-            MsgBox(AppResources.Strings2.Be & ex.Message, MsgBoxStyle.Exclamation)
+            MsgBox(AppResources.Strings2.MsgGalleryLoadFailed & ex.Message, MsgBoxStyle.Exclamation)
             Log.Write(ex.Message)
         End Try
     End Sub
@@ -285,13 +285,13 @@ Public Class RecordStore
             ' The old file is moved aside before writing. If writing then fails, the moved
             ' copy still holds the last saved content.
             If System.IO.File.Exists(BotConfig.SettingString7) Then
-                strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BF) & AppResources.Strings2.Bf))
+                strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BF) & AppResources.Strings2.GalleryBackupExtension))
 
                 ' If a backup with the first timestamp format already exists, the name is
                 ' built again with format BG. Any file still at that name is deleted, because
                 ' File.Move throws when the target exists.
                 If File.Exists(strFileMonitorHistor) Then
-                    strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BG) & AppResources.Strings2.Bf))
+                    strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BackupTimestampFormat) & AppResources.Strings2.GalleryBackupExtension))
                     If File.Exists(strFileMonitorHistor) Then File.Delete(strFileMonitorHistor)
                 End If
                 File.Move(BotConfig.SettingString7, strFileMonitorHistor)
@@ -308,11 +308,11 @@ Public Class RecordStore
                 .WriteStartElement(AppResources.Strings2.Bg)
 
                 For Each record As Record In _records.Values
-                    .WriteStartElement(AppResources.Strings2.BH)
+                    .WriteStartElement(AppResources.Strings2.GalleryRecordElement)
                     .WriteAttributeString(AppResources.Strings2.BC, record.Name)
                     ' The date is written with the current culture's format, and Load reads it
                     ' back with IsDate and CDate.
-                    .WriteAttributeString(AppResources.Strings2.Bc, CStr(record.Date))
+                    .WriteAttributeString(AppResources.Strings2.GalleryDateAttribute, CStr(record.Date))
 
 
                     For Each unh As Record.Rule In record.Rules
@@ -325,7 +325,7 @@ Public Class RecordStore
                     Next
 
                     For Each strMOnit As String In record.Tags
-                        .WriteStartElement(AppResources.Strings2.Bd)
+                        .WriteStartElement(AppResources.Strings2.GalleryTagElement)
                         .WriteAttributeString(AppResources.Strings2.BC, strMOnit)
                         .WriteEndElement()
                     Next
@@ -494,7 +494,7 @@ Public Class PointTable
             pointX = dictTmp.Item(CInt(key)).X
             Return True
         Catch ex As Exception
-            Log.Write(AppResources.Strings2.Bk & ex.Message, False)
+            Log.Write(AppResources.Strings2.MsgPointNotFound & ex.Message, False)
             Return False
         End Try
     End Function
