@@ -381,7 +381,7 @@ Partial Class OptionsForm
         '
         Me.PrimaryCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.PrimaryCombo.FormattingEnabled = True
-        Me.PrimaryCombo.Items.AddRange(New Object() {"Top left", "Bottom left", "Top right"})
+        Me.PrimaryCombo.Items.AddRange(New Object() {AppResources.Strings2.IntervalUnit1, AppResources.Strings2.IntervalUnit2, AppResources.Strings2.IntervalUnit3})
         Me.PrimaryCombo.Location = New System.Drawing.Point(230, 10)
         Me.PrimaryCombo.Name = "cbPetWnds"
         Me.PrimaryCombo.Size = New System.Drawing.Size(75, 21)
@@ -1303,7 +1303,7 @@ Partial Class OptionsForm
         '
         Me.ScatterMaxPercentCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ScatterMaxPercentCombo.FormattingEnabled = True
-        Me.ScatterMaxPercentCombo.Items.AddRange(New Object() {"Channel", "404", "500", "503", "a", "b", "c", "d", "e", "f", "g", "i", "All"})
+        Me.ScatterMaxPercentCombo.Items.AddRange(New Object() {"20", "25", "30", "35", "40"})
         Me.ScatterMaxPercentCombo.Location = New System.Drawing.Point(236, 172)
         Me.ScatterMaxPercentCombo.MaxDropDownItems = 13
         Me.ScatterMaxPercentCombo.Name = "cbiFL"
@@ -1314,7 +1314,7 @@ Partial Class OptionsForm
         '
         Me.ScatterMinPercentCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ScatterMinPercentCombo.FormattingEnabled = True
-        Me.ScatterMinPercentCombo.Items.AddRange(New Object() {"Channel", "404", "500", "503", "a", "b", "c", "d", "e", "f", "g", "i", "All"})
+        Me.ScatterMinPercentCombo.Items.AddRange(New Object() {"20", "25", "30", "35", "40"})
         Me.ScatterMinPercentCombo.Location = New System.Drawing.Point(160, 172)
         Me.ScatterMinPercentCombo.MaxDropDownItems = 13
         Me.ScatterMinPercentCombo.Name = "cboFL"

@@ -7,7 +7,7 @@ Partial Public Class OptionsForm
 
 #Region "Playlists"
 
-    Private Sub EditItem(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EditItem(ByVal sender As Object, ByVal e As EventArgs) Handles GalleryRenameButton.Click
 
         Try
 
@@ -58,7 +58,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub DeleteItem(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DeleteItem(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
 
         Try
 
@@ -97,7 +97,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnResetClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnResetClick(ByVal sender As Object, ByVal e As EventArgs) Handles LogApplyButton.Click
         ResetSettings()
     End Sub
 
@@ -138,16 +138,16 @@ Partial Public Class OptionsForm
 
 #Region "Form controls: Playing"
 
-    Private Sub OnOptionOneChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOptionOneChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionThree.CheckedChanged
 
         Try
 
             ' The setting is copied before the guard, so it is kept even when the startup entry is
             ' not updated.
-            SettingsManager.CurrentSettings.RunAtStartup = OptionThree.Checked
+            SettingsManager.CurrentSettings.MuteAudio = OptionThree.Checked
             If _isInitialized Then Return
 
-            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.RunAtStartup, SettingsManager.CurrentSettings.StartMinimized)
+            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.MuteAudio, SettingsManager.CurrentSettings.ShowCursor)
 
         Catch ex As System.Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
@@ -159,16 +159,16 @@ Partial Public Class OptionsForm
 
 #Region "Form controls: Desktop"
 
-    Private Sub OnOptionTwoChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOptionTwoChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionSeven.CheckedChanged
 
         Try
 
             ' As with RunAtStartup, the value is stored first and the startup entry is rewritten
             ' only when _isInitialized is not set.
-            SettingsManager.CurrentSettings.StartMinimized = OptionSeven.Checked
+            SettingsManager.CurrentSettings.ShowCursor = OptionSeven.Checked
             If _isInitialized Then Return
 
-            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.RunAtStartup, SettingsManager.CurrentSettings.StartMinimized)
+            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.MuteAudio, SettingsManager.CurrentSettings.ShowCursor)
 
         Catch ex As System.Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
@@ -176,7 +176,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnItemSelected(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnItemSelected(ByVal sender As Object, ByVal e As EventArgs) Handles SecondCombo.SelectedIndexChanged
         If SecondCombo.SelectedItem Is Nothing Then Return
 
         LoadEntries(SecondCombo.Text)
@@ -188,7 +188,7 @@ Partial Public Class OptionsForm
         Try
 
             ' The name becomes current before the lookup, even if no record by that name exists.
-            SettingsManager.CurrentSettings.CurrentRecord = recordName
+            SettingsManager.CurrentSettings.LayoutName = recordName
             ' Clearing first means a missing record leaves the list empty.
             ItemList.Items.Clear()
             Dim foundRecord As RecordStore.Record = RecordStore.FindRecord(recordName)
@@ -215,7 +215,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OpenInfoDialog(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenInfoDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpButton.Click
 
         Try
 
@@ -232,7 +232,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub SwapFirstColors(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SwapFirstColors(ByVal sender As Object, ByVal e As EventArgs) Handles HintValueLabel.Click
 
         Dim swapColor As Color = ThirdCaptionLabel.BackColor
 
@@ -241,7 +241,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub SwapSecondColors(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SwapSecondColors(ByVal sender As Object, ByVal e As EventArgs) Handles DescriptionLabel.Click
 
         Dim swapColor As Color = ErrorLabel.BackColor
 
@@ -250,7 +250,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
 
         Try
             ' Control values are copied into the settings before they are saved, otherwise stale
@@ -264,7 +264,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub ToggleOpacity(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleOpacity(ByVal sender As Object, ByVal e As EventArgs) Handles WhatsNewButton.Click
 
         ' Only the exact values 1 and 0.6 are matched. Any other opacity is left unchanged.
         Select Case Me.Opacity
@@ -276,7 +276,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub CenterNumericBoxes(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CenterNumericBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles ToggleButton.Click
         Try
 
             ' The result does not depend on the screen: (W - (W - 520)) \ 2 + 1 is always 260 + 1
@@ -304,14 +304,14 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub SelectAllOnEnter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectAllOnEnter(ByVal sender As Object, ByVal e As EventArgs) Handles ThreadCountInput.Enter, PortInput.Enter, RetryCountInput.Enter, TimeoutInput.Enter
         ' The sender must be a NumericUpDown, otherwise DirectCast throws.
         Dim box As NumericUpDown = DirectCast(sender, NumericUpDown)
         ' The selection length comes from Value, so the whole number is selected for typing over.
         box.Select(0, box.Value.ToString.Length)
     End Sub
 
-    Private Sub ParseSizeText(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ParseSizeText(ByVal sender As Object, ByVal e As EventArgs) Handles ModeCombo.SelectedIndexChanged
 
         If GetModeCombo().Text = AppResources.Strings2.EmptyString Then Return
 
@@ -337,7 +337,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub SetEnabledFromCheckbox(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SetEnabledFromCheckbox(ByVal sender As Object, ByVal e As EventArgs) Handles LoggingCheck.CheckedChanged
 
         SecondNumeric.Enabled = Not GetLoggingCheck().Checked
 
@@ -349,31 +349,31 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub SelectFirstTextOnFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectFirstTextOnFocus(ByVal sender As Object, ByVal e As EventArgs) Handles FirstNumeric.Enter
 
         FirstNumeric.Select(0, FirstNumeric.Text.Length)
 
     End Sub
 
-    Private Sub SelectMinimumOnFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectMinimumOnFocus(ByVal sender As Object, ByVal e As EventArgs) Handles MinSizeInput.Enter
 
         GetMinSizeInput().Select(0, GetMinSizeInput().Text.Length)
 
     End Sub
 
-    Private Sub SelectMaximumOnFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectMaximumOnFocus(ByVal sender As Object, ByVal e As EventArgs) Handles MaxSizeInput.Enter
 
         GetMaxSizeInput().Select(0, GetMaxSizeInput().Text.Length)
 
     End Sub
 
-    Private Sub SelectSecondTextOnFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SelectSecondTextOnFocus(ByVal sender As Object, ByVal e As EventArgs) Handles SecondNumeric.Enter
 
         SecondNumeric.Select(0, SecondNumeric.Text.Length)
 
     End Sub
 
-    Private Sub OnTabIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTabIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ExcludeList.SelectedIndexChanged
 
         If _isInitialized = False Then
             ' Values shown for the previously selected entry are written back before the new
@@ -418,7 +418,7 @@ Partial Public Class OptionsForm
                     GetPreviewPicture().Load(borderImagePath)
                     ' The combo text is stored, not the resolved path, and only when the file was
                     ' found.
-                    SettingsManager.CurrentSettings.BorderImagePath = GetItemsList().Text
+                    SettingsManager.CurrentSettings.ClockFormat = GetItemsList().Text
                 End If
             End If
 
@@ -444,7 +444,7 @@ Partial Public Class OptionsForm
 
                     If IO.File.Exists(innerImagePath) Then
                         GetBackgroundPicture().Load(innerImagePath)
-                        SettingsManager.CurrentSettings.InnerImagePath = GetInnerImageList().Text
+                        SettingsManager.CurrentSettings.FontName = GetInnerImageList().Text
                     End If
                 End If
             End If
@@ -467,36 +467,36 @@ Partial Public Class OptionsForm
 
 #Region "Controls: Desktop"
 
-    Private Sub OnBackgroundModeChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnBackgroundModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BorderColorRadio.CheckedChanged, BorderImageRadio.CheckedChanged
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnBackgroundPathChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnBackgroundPathChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ItemsList.SelectedIndexChanged
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnLayoutChanged(ByVal sender As Object, ByVal e As EventArgs)
-
-        ApplyImageSettings()
-    End Sub
-
-    Private Sub OnPreviewChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnLayoutChanged(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageTileRadio.CheckedChanged, InnerImageStretchRadio.CheckedChanged
 
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnStretchChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPreviewChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BackgroundSameAsBorderCheck.CheckedChanged
+
+        ApplyImageSettings()
+    End Sub
+
+    Private Sub OnStretchChanged(ByVal sender As Object, ByVal e As EventArgs) Handles RemoteRadio.CheckedChanged
 
 
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnTileChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnTileChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LocalRadio.CheckedChanged
 
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnImageFileChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnImageFileChanged(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageList.SelectedIndexChanged
 
         ApplyImageSettings()
     End Sub
@@ -506,39 +506,39 @@ Partial Public Class OptionsForm
         ApplyImageSettings()
     End Sub
 
-    Private Sub OnColorChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnColorChanged(ByVal sender As Object, ByVal e As EventArgs) Handles InnerColorRadio.CheckedChanged, InnerImageRadio.CheckedChanged
 
         ApplyImageSettings()
     End Sub
 
-    Private Sub ShowAboutInfo(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowAboutInfo(ByVal sender As Object, ByVal e As EventArgs) Handles BorderImageBrowseButton.Click
         MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.SettingString2, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub ShowPathInfo(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowPathInfo(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageBrowseButton.Click
         MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.SettingString2, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub OpenFirstLink(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Private Sub OpenFirstLink(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles BackgroundBotHelpLink.LinkClicked
 
         Process.Start(AppResources.Strings2.HelpLinkUrl)
 
     End Sub
 
-    Private Sub OpenSecondLink(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Private Sub OpenSecondLink(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles BackgroundBotTrialLink.LinkClicked
 
         Process.Start(AppResources.Strings2.TrialLinkUrl)
 
     End Sub
 
-    Private Sub OpenContainingFolder(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OpenContainingFolder(ByVal sender As Object, ByVal e As EventArgs) Handles OpenOptionsFolderButton.Click
 
         ' This opens the folder that contains the file, not the file itself.
         Process.Start(IO.Path.GetDirectoryName(BotConfig.SettingString6))
 
     End Sub
 
-    Private Sub ToggleTabVisibility(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleTabVisibility(ByVal sender As Object, ByVal e As EventArgs) Handles ShowLogCheck.CheckedChanged
 
         If _isDirty Then Return
 
@@ -553,22 +553,22 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnOptionNChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnOptionNChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DoubleClickCheck.CheckedChanged
 
         If _isDirty Then Return
-        SettingsManager.CurrentSettings.UseDoubleClick = GetDoubleClickCheck().Checked
+        SettingsManager.CurrentSettings.ShowHelp = GetDoubleClickCheck().Checked
 
     End Sub
 
-    Private Sub OnGroupToggled(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnGroupToggled(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeBackgroundCheck.CheckedChanged
 
         ' The setting is written only when neither flag is set. The enabled states below follow
         ' the stored setting, not the checkbox.
-        If Not _isInitialized And Not _isDirty Then SettingsManager.CurrentSettings.ChangeBackground = GetChangeBackgroundCheck().Checked
+        If Not _isInitialized And Not _isDirty Then SettingsManager.CurrentSettings.LoopAudio = GetChangeBackgroundCheck().Checked
 
-        GetChangeBackgroundLabel().Enabled = SettingsManager.CurrentSettings.ChangeBackground
-        FirstNumeric.Enabled = SettingsManager.CurrentSettings.ChangeBackground
-        PrimaryCombo.Enabled = SettingsManager.CurrentSettings.ChangeBackground
+        GetChangeBackgroundLabel().Enabled = SettingsManager.CurrentSettings.LoopAudio
+        FirstNumeric.Enabled = SettingsManager.CurrentSettings.LoopAudio
+        PrimaryCombo.Enabled = SettingsManager.CurrentSettings.LoopAudio
         ' The timer is started on every toggle, whether or not the setting changed.
         My.Forms.MainForm.StartTimer()
 

@@ -144,5 +144,218 @@ Partial Class OptionsForm
     Friend WithEvents lblScatterPercent As System.Windows.Forms.Label
     Friend WithEvents lblScatterImagesPercent As System.Windows.Forms.Label
 
+    Friend WithEvents MainTabs As System.Windows.Forms.TabControl
+    Friend WithEvents FirstTab As System.Windows.Forms.TabPage
+    Friend WithEvents NetworkGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents ExcludeList As System.Windows.Forms.ListBox
+    Friend WithEvents ModeGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents OptionFour As System.Windows.Forms.CheckBox
+    Friend WithEvents LoggingCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents SecondNumeric As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TitleLabel As System.Windows.Forms.Label
+    Friend WithEvents MaxSizeInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ModeLabel As System.Windows.Forms.Label
+    Friend WithEvents MinSizeInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PathLabel As System.Windows.Forms.Label
+    Friend WithEvents ModeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents FooterLabel As System.Windows.Forms.Label
+    Friend WithEvents IconPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents PrimaryCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents FirstNumeric As System.Windows.Forms.NumericUpDown
+    Friend WithEvents SecondTab As System.Windows.Forms.TabPage
+    Friend Shadows WithEvents HelpButton As System.Windows.Forms.Button
+    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents ApplyButton As System.Windows.Forms.Button
+    Friend Shadows WithEvents CancelButton As System.Windows.Forms.Button
+    Friend WithEvents ItemList As System.Windows.Forms.ListView
+    Friend WithEvents NameColumn As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ValueColumn As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ResetButton As System.Windows.Forms.Button
+    Friend WithEvents GalleryRenameButton As System.Windows.Forms.Button
+    Friend WithEvents BrowseButton As System.Windows.Forms.Button
+    Friend WithEvents SecondCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents AdvancedTab As System.Windows.Forms.TabPage
+    Friend WithEvents InnerTabs As System.Windows.Forms.TabControl
+    Friend WithEvents GeneralTab As System.Windows.Forms.TabPage
+    Friend WithEvents ItemsList As System.Windows.Forms.ListBox
+    Friend WithEvents StorageGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents RemoteRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents LocalRadio As System.Windows.Forms.RadioButton
+    Friend WithEvents SlotStatusLabel As System.Windows.Forms.Label
+    Friend WithEvents SecondCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents HistoryList As System.Windows.Forms.ListBox
+    Friend WithEvents InnerImageBrowseButton As System.Windows.Forms.Button
+    Friend WithEvents FirstCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents PreviewPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents FifthTab As System.Windows.Forms.TabPage
+    Friend WithEvents DetailsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents VerboseCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
+    Friend WithEvents WarningLabel As System.Windows.Forms.Label
+    Friend WithEvents NoteLabel As System.Windows.Forms.Label
+    Friend WithEvents ErrorLabel As System.Windows.Forms.Label
+    Friend WithEvents UnitLabel As System.Windows.Forms.Label
+    Friend WithEvents FourthNumeric As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ValueLabel As System.Windows.Forms.Label
+    Friend WithEvents OptionSix As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents HintValueLabel As System.Windows.Forms.Label
+    Friend WithEvents FourthCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents FifthCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents ThirdCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents HintLabel As System.Windows.Forms.Label
+    Friend WithEvents ThirdNumeric As System.Windows.Forms.NumericUpDown
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents OptionFive As System.Windows.Forms.CheckBox
+    Friend WithEvents GeneralGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents TimeoutLabel As System.Windows.Forms.Label
+    Friend WithEvents TimeoutInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents RetryCountLabel As System.Windows.Forms.Label
+    Friend WithEvents RetryCountInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ToggleButton As System.Windows.Forms.Button
+    Friend WithEvents ThreadCountInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ThreadCountLabel As System.Windows.Forms.Label
+    Friend WithEvents PortInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PortLabel As System.Windows.Forms.Label
+    Friend WithEvents BannerPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents ThirdTab As System.Windows.Forms.TabPage
+    Friend WithEvents OpenOptionsFolderButton As System.Windows.Forms.Button
+    Friend WithEvents AutoRefreshCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents LogApplyButton As System.Windows.Forms.Button
+    Friend WithEvents SaveButton As System.Windows.Forms.Button
+    Friend WithEvents ScatterImagesPercentLabel As System.Windows.Forms.Label
+    Friend WithEvents ScatterPercentAndLabel As System.Windows.Forms.Label
+    Friend WithEvents ScatterPercentLabel As System.Windows.Forms.Label
+    Friend WithEvents ScatterMaxPercentCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents ScatterMinPercentCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents EnableCacheCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents DoubleClickCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionOne As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionEight As System.Windows.Forms.CheckBox
+    Friend WithEvents ShowLogCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents UseProxyCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents ConfirmCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents EnableLogCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents CacheSizeLabel As System.Windows.Forms.Label
+    Friend WithEvents CacheSizeText As System.Windows.Forms.TextBox
+    Friend WithEvents ShowHiddenCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionTwo As System.Windows.Forms.CheckBox
+    Friend WithEvents CompressCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents LimitInput As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PasswordLabel As System.Windows.Forms.Label
+    Friend WithEvents EncryptCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionSeven As System.Windows.Forms.CheckBox
+    Friend WithEvents OptionThree As System.Windows.Forms.CheckBox
+    Friend WithEvents FourthTab As System.Windows.Forms.TabPage
+    Friend WithEvents InputText As System.Windows.Forms.TextBox
+    Friend WithEvents SixthTab As System.Windows.Forms.TabPage
+    Friend WithEvents VersionLabel As System.Windows.Forms.Label
+    Friend WithEvents UserLabel As System.Windows.Forms.Label
+    Friend WithEvents NetworkLabel As System.Windows.Forms.Label
+    Friend WithEvents WhatsNewButton As System.Windows.Forms.Button
+    Friend WithEvents ActionButton As System.Windows.Forms.Button
+    Friend WithEvents ColorPicker As System.Windows.Forms.ColorDialog
+    Friend WithEvents HelpTips As System.Windows.Forms.ToolTip
+
     Private _isClosing As Boolean
+
+#Region "Control access"
+
+    Friend Function GetThreadCountInput() As System.Windows.Forms.NumericUpDown
+        Return ThreadCountInput
+    End Function
+
+    Friend Function GetRetryCountInput() As System.Windows.Forms.NumericUpDown
+        Return RetryCountInput
+    End Function
+
+    Friend Function GetPortInput() As System.Windows.Forms.NumericUpDown
+        Return PortInput
+    End Function
+
+    Friend Function GetTimeoutInput() As System.Windows.Forms.NumericUpDown
+        Return TimeoutInput
+    End Function
+
+    Friend Function GetModeCombo() As System.Windows.Forms.ComboBox
+        Return ModeCombo
+    End Function
+
+    Friend Function GetMinSizeInput() As System.Windows.Forms.NumericUpDown
+        Return MinSizeInput
+    End Function
+
+    Friend Function GetMaxSizeInput() As System.Windows.Forms.NumericUpDown
+        Return MaxSizeInput
+    End Function
+
+    Friend Function GetLoggingCheck() As System.Windows.Forms.CheckBox
+        Return LoggingCheck
+    End Function
+
+    Friend Function GetExcludeList() As System.Windows.Forms.ListBox
+        Return ExcludeList
+    End Function
+
+    Friend Function GetBorderColorRadio() As System.Windows.Forms.RadioButton
+        Return BorderColorRadio
+    End Function
+
+    Friend Function GetPreviewPicture() As System.Windows.Forms.PictureBox
+        Return PreviewPicture
+    End Function
+
+    Friend Function GetItemsList() As System.Windows.Forms.ListBox
+        Return ItemsList
+    End Function
+
+    Friend Function GetRemoteRadio() As System.Windows.Forms.RadioButton
+        Return RemoteRadio
+    End Function
+
+    Friend Function GetBackgroundSameAsBorderCheck() As System.Windows.Forms.CheckBox
+        Return BackgroundSameAsBorderCheck
+    End Function
+
+    Friend Function GetInnerColorRadio() As System.Windows.Forms.RadioButton
+        Return InnerColorRadio
+    End Function
+
+    Friend Function GetBackgroundPicture() As System.Windows.Forms.PictureBox
+        Return BackgroundPicture
+    End Function
+
+    Friend Function GetInnerImageList() As System.Windows.Forms.ListBox
+        Return InnerImageList
+    End Function
+
+    Friend Function GetCopyInnerColorLabel() As System.Windows.Forms.Label
+        Return CopyInnerColorLabel
+    End Function
+
+    Friend Function GetInnerImageRadio() As System.Windows.Forms.RadioButton
+        Return InnerImageRadio
+    End Function
+
+    Friend Function GetBackgroundTileStretchGroup() As System.Windows.Forms.GroupBox
+        Return BackgroundTileStretchGroup
+    End Function
+
+    Friend Function GetShowLogCheck() As System.Windows.Forms.CheckBox
+        Return ShowLogCheck
+    End Function
+
+    Friend Function GetDoubleClickCheck() As System.Windows.Forms.CheckBox
+        Return DoubleClickCheck
+    End Function
+
+    Friend Function GetChangeBackgroundCheck() As System.Windows.Forms.CheckBox
+        Return ChangeBackgroundCheck
+    End Function
+
+    Friend Function GetChangeBackgroundLabel() As System.Windows.Forms.Label
+        Return ChangeBackgroundLabel
+    End Function
+
+#End Region
 End Class

@@ -10,6 +10,9 @@ Partial Public Class OptionsForm
     Private _lastTabIndex As Integer = -1
 
     Public Sub New()
+        ' Handlers wired with Handles already fire while InitializeComponent sets the designer's
+        ' values; the flag keeps them from writing those values into the settings.
+        _isInitialized = True
         InitializeComponent()
     End Sub
 
@@ -256,7 +259,7 @@ UseDefaultInterval:  FirstNumeric.Value = 30
                 EnableCacheCheck.Checked = .DarkMode
                 AutoRefreshCheck.Checked = .EnableHotkeys
                 BorderColorRadio.Checked = .ShowClock
-                DefaultRadio.Checked = Not .ShowClock
+                BorderImageRadio.Checked = Not .ShowClock
                 ' Text is passed ByRef, so VB writes the value back to the property after the call
                 ' returns.
                 AssignValue(ItemsList.Text, .ClockFormat)
@@ -401,7 +404,7 @@ UseDefaultInterval:  FirstNumeric.Value = 30
         UserLabel.Refresh()
     End Sub
 
-    Private Sub HandleStartClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleStartClick(ByVal sender As Object, ByVal e As EventArgs) Handles ActionButton.Click
         RunCaptures()
     End Sub
 
@@ -450,7 +453,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleSwatchClick(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub HandleSwatchClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles SecondCaptionLabel.MouseClick, FirstCaptionLabel.MouseClick, ThirdCaptionLabel.MouseClick, FourthCaptionLabel.MouseClick, ErrorLabel.MouseClick, WarningLabel.MouseClick
         Try
             If e.Button = MouseButtons.Left Then
                 ' Every swatch wired here must be a Label, or this cast throws.
@@ -481,11 +484,11 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub SyncBackColor(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SyncBackColor(ByVal sender As Object, ByVal e As EventArgs) Handles CopyInnerColorLabel.Click
         FirstCaptionLabel.BackColor = SecondCaptionLabel.BackColor
     End Sub
 
-    Private Sub HandleTabChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleTabChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MainTabs.SelectedIndexChanged
         Try
             ' Switching tabs also stops the cycle timer.
             If My.Forms.MainForm.CycleTimer.Enabled Then My.Forms.MainForm.CycleTimer.Enabled = False
@@ -500,7 +503,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleSettingsClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleSettingsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ApplyButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
             Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Add)
@@ -515,7 +518,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles CloseButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
             Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Idle)
@@ -532,7 +535,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
     Private Sub HandlePlaceholderClick(ByVal sender As Object, ByVal e As EventArgs)
     End Sub
 
-    Private Sub HandleListOpen(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleListOpen(ByVal sender As Object, ByVal e As EventArgs) Handles ItemList.DoubleClick
         Try
             If ItemList.SelectedItems.Count > 0 Then
                 Dim itemPath As String = ItemList.SelectedItems(0).Text
@@ -584,7 +587,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleListEdit(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleListEdit(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         Try
             ' With a single item in the list and none selected, that item is selected for the
             ' user.
@@ -608,7 +611,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
     End Sub
 
 
-    Private Sub HandleAddClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HandleAddClick(ByVal sender As Object, ByVal e As EventArgs) Handles BrowseButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
             Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Confirm)
