@@ -30,6 +30,34 @@ Public Class ScreenshotCapturer
     Private intCanvasOverlayBorderThickness As Integer
     Private intCloneMargin As Integer
 
+    ' Texts of the log and the drawing. strMsgUnknown is the value that stands for "no picture".
+    Private Const strMsgUnknown As String = ""
+    Private Const strMsgExceptionMessage As String = ": "
+    Private ReadOnly strMsgLayoutFont As String = FontFamily.GenericSansSerif.Name
+    Private Const strMsgDivider As String = "-"
+    Private Const strMsgRenderStart As String = "Composing the wallpaper"
+    Private Const strMsgRenderStartDebug As String = "Composing with debug output"
+    Private Const strMsgSetRenderThread As String = "Screen "
+    Private Const strMsgRenderTile As String = "Picture "
+    Private Const strMsgTileNumberFormat As String = "00"
+    Private Const strMsgRenderTileSeparator As String = ": "
+    Private Const strMsgRenderWidth As String = "Grid width: "
+    Private Const strMsgRenderHeight As String = "Grid height: "
+    Private Const strMsgRenderRemainderWidth As String = "Width left over: "
+    Private Const strMsgRenderRemainderHeight As String = "Height left over: "
+    Private Const strMsgRenderMaxWidth As String = "Widest picture: "
+    Private Const strMsgRenderMaxHeight As String = "Tallest picture: "
+    Private Const strMsgRenderCompleteMsgPreDesc As String = "Wallpaper composed in "
+    Private Const strMsgRenderLoadingWallpaper As String = "Adding to the saved canvas"
+    Private Const strMsgBGChoiceInvalid As String = "Background picture not found: "
+    Private Const strMsgRandomPadWidth As String = "Cell width: "
+    Private Const strMsgRandomPadHeight As String = "Cell height: "
+    Private Const strMsgRandomPadMultipleWidth As String = "Canvas width: "
+    Private Const strMsgRandomPadMultipleHeight As String = "Canvas height: "
+    Private Const strMsgRandomPadMinWidth As String = "Width raised to the smallest size: "
+    Private Const strMsgRandomPadMinHeight As String = "Height raised to the smallest size: "
+    Private Const strMsgTimeTimeTill As String = "Trial day {0} of {1}"
+
 #End Region
 
     'returns True if the composite was successfully created and saved
@@ -56,7 +84,7 @@ Public Class ScreenshotCapturer
             Using bmpComposite As Bitmap = New Bitmap(rect.Width, rect.Height)
                 Using g As Graphics = Graphics.FromImage(bmpComposite)
 
-                    g.Clear(SettingsManager.CurrentSettings.iLayoutBgMainColour)
+                    g.Clear(SettingsManager.CurrentSettings.ClockColor)
 
                     ' Remove every screen's saved canvas before any screen is drawn, so free
                     ' placement starts from an empty canvas.
@@ -76,22 +104,22 @@ Public Class ScreenshotCapturer
                         Log.Write(strMsgSetRenderThread & CStr(iScreenNumber + 1), False)
 
                         'just temp vars...
-                        Dim intCanvasBorderL As Integer = SettingsManager.CurrentSettings.iCanvasOverlayBorderL(iScreenNumber)
-                        Dim intCanvasBorderT As Integer = SettingsManager.CurrentSettings.iCanvasOverlayBorderT(iScreenNumber)
-                        Dim intCanvasBorderR As Integer = SettingsManager.CurrentSettings.iCanvasOverlayBorderR(iScreenNumber)
-                        Dim intCanvasBorderB As Integer = SettingsManager.CurrentSettings.iCanvasOverlayBorderB(iScreenNumber)
+                        Dim intCanvasBorderL As Integer = SettingsManager.CurrentSettings.WidthLimits(iScreenNumber)
+                        Dim intCanvasBorderT As Integer = SettingsManager.CurrentSettings.HeightLimits(iScreenNumber)
+                        Dim intCanvasBorderR As Integer = SettingsManager.CurrentSettings.LeftLimits(iScreenNumber)
+                        Dim intCanvasBorderB As Integer = SettingsManager.CurrentSettings.RightLimits(iScreenNumber)
 
-                        Dim intImageRows As Integer = SettingsManager.CurrentSettings.iLayoutRows(iScreenNumber)
-                        Dim intImageCols As Integer = SettingsManager.CurrentSettings.iLayoutCols(iScreenNumber)
+                        Dim intImageRows As Integer = SettingsManager.CurrentSettings.TopMargins(iScreenNumber)
+                        Dim intImageCols As Integer = SettingsManager.CurrentSettings.BottomMargins(iScreenNumber)
 
-                        Dim intLayoutImagePadding As Integer = SettingsManager.CurrentSettings.iLayoutImagePadding(iScreenNumber)
-                        Dim bNoExifOrientPaddingL As Boolean = SettingsManager.CurrentSettings.bLayoutNoExifImagePaddingL(iScreenNumber)
+                        Dim intLayoutImagePadding As Integer = SettingsManager.CurrentSettings.LeftMargins(iScreenNumber)
+                        Dim bNoExifOrientPaddingL As Boolean = SettingsManager.CurrentSettings.ScreenEnabled(iScreenNumber)
 
                         Dim strSaveBgTempJpg As String = strMsgUnknown
                         ' The per-screen file inserts the screen index before the extension,
                         ' so "wall.bmp" becomes "wall1.bmp" for the second screen. The value
                         ' stays strMsgUnknown when the DefaultValue file does not exist.
-                        If File.Exists(BotConfig.DefaultValue) Then strSaveBgTempJpg = Path.Combine(Path.GetDirectoryName(BotConfig.DefaultValue), Path.GetFileNameWithoutExtension(BotConfig.DefaultValue) & CStr(iScreenNumber) & Path.GetExtension(BotConfig.DefaultValue))
+                        If BotConfig.DefaultValue <> strMsgUnknown Then strSaveBgTempJpg = Path.Combine(Path.GetDirectoryName(BotConfig.DefaultValue), Path.GetFileNameWithoutExtension(BotConfig.DefaultValue) & CStr(iScreenNumber) & Path.GetExtension(BotConfig.DefaultValue))
 
                         ' Grid mode removes this screen's saved canvas, so a later
                         ' free-placement run does not pick up an old one.
@@ -199,7 +227,7 @@ Public Class ScreenshotCapturer
                                     'add to the list
                                     alTiles.Add(lxg)
 
-                                    If SettingsManager.CurrentSettings.bLayoutLogTiles Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & lxg.Path, False)
+                                    If SettingsManager.CurrentSettings.UseAnimation Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & lxg.Path, False)
 
                                 End Using
                                 '-
@@ -425,11 +453,11 @@ Public Class ScreenshotCapturer
 
                         Using gSingleScreen As Graphics = Graphics.FromImage(imgComposite)
 
-                            gSingleScreen.Clear(SettingsManager.CurrentSettings.iLayoutBgMainColour)
+                            gSingleScreen.Clear(SettingsManager.CurrentSettings.ClockColor)
                             gSingleScreen.InterpolationMode = InterpolationMode.HighQualityBicubic
 
                             'only draw a background picture if the user hasn't chosen a plain colour backdrop and a picture is set...
-                            If Not SettingsManager.CurrentSettings.bLayoutBgPicMasterSwitch AndAlso SettingsManager.CurrentSettings.strLayoutBgPicPath <> strMsgUnknown Then
+                            If Not SettingsManager.CurrentSettings.ShowClock AndAlso SettingsManager.CurrentSettings.ClockFormat <> strMsgUnknown Then
 
                                 'get a validated path
                                 Dim strBg As String
@@ -437,7 +465,7 @@ Public Class ScreenshotCapturer
 
                                 If strBg <> strMsgUnknown Then
 
-                                    Dim bmpBg As Bitmap = mtdLoadWholeDesktopHT(strBg, intOriginWidth, intOriginHeight, SettingsManager.CurrentSettings.bLayoutBgFreeformPicTile)
+                                    Dim bmpBg As Bitmap = mtdLoadWholeDesktopHT(strBg, intOriginWidth, intOriginHeight, SettingsManager.CurrentSettings.ShowSeconds)
 
                                     If bmpBg IsNot Nothing Then
                                         gSingleScreen.DrawImage(bmpBg, 0, 0)
@@ -461,21 +489,21 @@ Public Class ScreenshotCapturer
                             Using gCanvas As Graphics = Graphics.FromImage(imgTileWallpaper)
 
                                 'draw a coloured canvas background only if no background picture was drawn
-                                If Not SettingsManager.CurrentSettings.bLayoutCanvasTransparentBG AndAlso SettingsManager.CurrentSettings.bLayoutCanvasBgRect AndAlso Not bNoExifOrientPaddingL AndAlso Not bBgDrawn Then
-                                    gCanvas.Clear(SettingsManager.CurrentSettings.iLayoutBgCanvasColour)
+                                If Not SettingsManager.CurrentSettings.ShowStatus AndAlso SettingsManager.CurrentSettings.ShowBorder AndAlso Not bNoExifOrientPaddingL AndAlso Not bBgDrawn Then
+                                    gCanvas.Clear(SettingsManager.CurrentSettings.BorderColor)
                                 End If
 
                                 'canvas background picture
                                 Dim bCentreBgDrawn As Boolean
                                 ' A canvas picture is used only when neither a colour
                                 ' rectangle nor transparency is chosen.
-                                If Not SettingsManager.CurrentSettings.bLayoutCanvasBgRect AndAlso Not SettingsManager.CurrentSettings.bLayoutCanvasTransparentBG AndAlso SettingsManager.CurrentSettings.strLayoutBgPicCentrePath <> strMsgUnknown Then
+                                If Not SettingsManager.CurrentSettings.ShowBorder AndAlso Not SettingsManager.CurrentSettings.ShowStatus AndAlso SettingsManager.CurrentSettings.FontName <> strMsgUnknown Then
 
                                     Dim strBgCentre As String = mtdCalcWallpaperBgCentre()
 
                                     If strBgCentre <> strMsgUnknown Then
 
-                                        Dim bmpBgCentre As Bitmap = mtdLoadWholeDesktopHT(strBgCentre, intImgCentrePadX, intImgCentrePadY, SettingsManager.CurrentSettings.bLayoutBgCentrePicTile)
+                                        Dim bmpBgCentre As Bitmap = mtdLoadWholeDesktopHT(strBgCentre, intImgCentrePadX, intImgCentrePadY, SettingsManager.CurrentSettings.AllowDrag)
 
                                         If bmpBgCentre IsNot Nothing Then
                                             gCanvas.DrawImage(bmpBgCentre, 0, 0)
@@ -503,20 +531,20 @@ Public Class ScreenshotCapturer
                                     GC.Collect()
 
                                     With eachImg
-                                        If SettingsManager.CurrentSettings.bLayoutPhotoFilenameToggle Then
+                                        If SettingsManager.CurrentSettings.ScreenMuted(iScreenNumber) Then
                                             ' The caption sits directly below the photo.
                                             mtdTextNameSizeLayoutCentre(imgTileWallpaper, .Attempts + .Top, .Margin + .Right + .ScaledHeight, strMsgLayoutFont, 10, Color.Gainsboro, Path.GetFileName(alTiles.Item(q).Path))
                                         End If
 
-                                        If SettingsManager.CurrentSettings.bLayoutPhotoBorderToggle Then
+                                        If SettingsManager.CurrentSettings.ShowTitle Then
                                             ' Size minus one makes the right and bottom lines,
                                             ' drawn at x + w and y + h, land on the photo's last
                                             ' column and row.
-                                            mtdDrawEdgeBorderClone(gCanvas, SettingsManager.CurrentSettings.iLayoutBorderColour, SettingsManager.CurrentSettings.iLayoutBorderColourInner, SettingsManager.CurrentSettings.iLayoutBorderWidth, .Attempts + .Top, .Margin + .Right, .ScaledWidth - 1, .ScaledHeight - 1)
+                                            mtdDrawEdgeBorderClone(gCanvas, SettingsManager.CurrentSettings.GridColor, SettingsManager.CurrentSettings.GridLineColor, SettingsManager.CurrentSettings.ScaleLevel, .Attempts + .Top, .Margin + .Right, .ScaledWidth - 1, .ScaledHeight - 1)
                                         End If
 
                                         'draw clone margin
-                                        If Not bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.bLayoutImagePadding Then
+                                        If Not bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.UseGrid Then
                                             If bOrphanCase AndAlso intImageRows * intImageCols = 4 Then
                                                 mtdDrawEdgeBorderClone(gCanvas, Color.DarkGray, Color.DarkGray, 1, .Attempts, .Margin, .ScaledWidth, .ScaledHeight)
                                             Else
@@ -533,7 +561,7 @@ Public Class ScreenshotCapturer
 
                                 Next
 
-                                If bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.bLayoutPhotoFilenameToggle Then
+                                If bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.ScreenMuted(iScreenNumber) Then
                                     ' In free placement, only the last placed tile's file name
                                     ' is captioned.
                                     mtdTextNameSizeCentre(imgComposite, intCanvasBorderL, intImgCentrePadY - 20 - 5, strMsgLayoutFont, 10, Color.Gainsboro, Path.GetFileName(alTiles.Item(alTiles.Count - 1).Path))
@@ -573,9 +601,9 @@ Public Class ScreenshotCapturer
                             End Using
 
                             ' The outer border is drawn after the canvas so it lies on top.
-                            If SettingsManager.CurrentSettings.bCanvasOverlayBorderToggle Then
+                            If SettingsManager.CurrentSettings.UseAltMode Then
                                 '//add an outer border around the canvas
-                                mtdDrawEdgeBorderClone(gSingleScreen, SettingsManager.CurrentSettings.iCanvasOverlayBorderColour, SettingsManager.CurrentSettings.iCanvasOverlayBorderInnerColour, SettingsManager.CurrentSettings.iCanvasOverlayBorderThickness, intCanvasBorderL, intCanvasBorderT, intImgCentrePadX, intImgCentrePadY)
+                                mtdDrawEdgeBorderClone(gSingleScreen, SettingsManager.CurrentSettings.BackgroundColor, SettingsManager.CurrentSettings.ForegroundColor, SettingsManager.CurrentSettings.OpacityLevel, intCanvasBorderL, intCanvasBorderT, intImgCentrePadX, intImgCentrePadY)
                             End If
                         End Using
                         '-
@@ -584,7 +612,7 @@ Public Class ScreenshotCapturer
                         g.DrawImage(imgComposite, New Rectangle(intOriginLeftPrimary, intOriginTopPrimary, intOriginWidth, intOriginHeight))
 
                         ' This counts rows x cols per screen, in free placement too.
-                        SettingsManager.CurrentSettings.lRunningTotal += CLng(intImageRows * intImageCols)
+                        SettingsManager.CurrentSettings.ElapsedTicks += CLng(intImageRows * intImageCols)
 
                         Dim i As Integer
                         For i = 0 To alTiles.Count - 1
@@ -633,12 +661,12 @@ Public Class ScreenshotCapturer
 
         ' Try the app's BG folder first, unless the value contains "<Previous>". A return of
         ' strMsgUnknown means no picture, and the caller skips drawing.
-        If Not SettingsManager.CurrentSettings.strLayoutBgPicPath.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.strLayoutBgPicPath)) Then
-            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.strLayoutBgPicPath)
-        ElseIf File.Exists(SettingsManager.CurrentSettings.strLayoutBgPicPath) Then
-            strReturnVar = SettingsManager.CurrentSettings.strLayoutBgPicPath
+        If Not SettingsManager.CurrentSettings.ClockFormat.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.ClockFormat)) Then
+            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.ClockFormat)
+        ElseIf File.Exists(SettingsManager.CurrentSettings.ClockFormat) Then
+            strReturnVar = SettingsManager.CurrentSettings.ClockFormat
         Else
-            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.strLayoutBgPicPath)
+            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.ClockFormat)
         End If
 
         Return strReturnVar
@@ -650,12 +678,12 @@ Public Class ScreenshotCapturer
 
         Dim strReturnVar As String = strMsgUnknown
 
-        If Not SettingsManager.CurrentSettings.strLayoutBgPicCentrePath.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.strLayoutBgPicCentrePath)) Then
-            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.strLayoutBgPicCentrePath)
-        ElseIf File.Exists(SettingsManager.CurrentSettings.strLayoutBgPicCentrePath) Then
-            strReturnVar = SettingsManager.CurrentSettings.strLayoutBgPicCentrePath
+        If Not SettingsManager.CurrentSettings.FontName.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.FontName)) Then
+            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.FontName)
+        ElseIf File.Exists(SettingsManager.CurrentSettings.FontName) Then
+            strReturnVar = SettingsManager.CurrentSettings.FontName
         Else
-            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.strLayoutBgPicCentrePath)
+            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.FontName)
         End If
 
         Return strReturnVar
@@ -764,19 +792,19 @@ Public Class ScreenshotCapturer
 
             'free placement: random size within the configured percentages
 
-            canvasW = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.percentMinimum * 0.01)), CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.percentMaximum * 0.01)))), -1))
-            canvasH = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.percentMinimum * 0.01)), CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.percentMaximum * 0.01)))), -1))
+            canvasW = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.PreviewWidth * 0.01)), CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.PreviewHeight * 0.01)))), -1))
+            canvasH = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.PreviewWidth * 0.01)), CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.PreviewHeight * 0.01)))), -1))
 
             ' The minimum is applied after rounding, so it always wins over the percentage
             ' range.
-            If canvasW < SettingsManager.CurrentSettings.iCimgBgMinimum Then
-                canvasW = SettingsManager.CurrentSettings.iCimgBgMinimum
-                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.iCimgBgMinimum), False)
+            If canvasW < SettingsManager.CurrentSettings.FadeDuration Then
+                canvasW = SettingsManager.CurrentSettings.FadeDuration
+                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
             End If
 
-            If canvasH < SettingsManager.CurrentSettings.iCimgBgMinimum Then
-                canvasH = SettingsManager.CurrentSettings.iCimgBgMinimum
-                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.iCimgBgMinimum), False)
+            If canvasH < SettingsManager.CurrentSettings.FadeDuration Then
+                canvasH = SettingsManager.CurrentSettings.FadeDuration
+                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
             End If
 
         End If
@@ -787,7 +815,7 @@ Public Class ScreenshotCapturer
     ''' Scales by the smaller ratio, keeping the aspect ratio, and enlarges when both ratios
     ''' exceed 1. 4000 x 3000 into 800 x 800 gives 0.2, so 800 x 600.
     ''' </summary>
-    Private Function mtdCalcScale(intMaxW As Integer, intMaxH As Integer, ByRef intActualW As Integer, ByRef intActualH As Integer, bEnlarge As Boolean, bCaching As Boolean) As Boolean
+    Friend Shared Function mtdCalcScale(intMaxW As Integer, intMaxH As Integer, ByRef intActualW As Integer, ByRef intActualH As Integer, bEnlarge As Boolean, bCaching As Boolean) As Boolean
 
         'scales the size by the smaller of the width and height ratios
 
@@ -890,7 +918,7 @@ Public Class ScreenshotCapturer
             Dim b As New Bitmap(strFileSourcePath)
 
             Using g As Graphics = Graphics.FromImage(imgBg)
-                g.Clear(SettingsManager.CurrentSettings.iLayoutBgCanvasColour)
+                g.Clear(SettingsManager.CurrentSettings.BorderColor)
 
                 ' Tiles run from 0 up to and including the full width and height, so the last
                 ' row and column are clipped. The stretch branch below ignores the aspect
