@@ -17,7 +17,7 @@ Partial Friend Class BotApplication
             If parser.Arguments.Count > 0 Then SettingsManager.ParseEntries(parser)
 
             If SettingsManager.PauseWhenFullscreen Then
-                My.Forms.MainForm.ChangeWallpaper(True)
+                My.Forms.MainForm.ChangeBackground(True)
             Else
                 BotConfig.MainWindow.ShowWallpaperForm()
             End If
@@ -49,5 +49,6 @@ Partial Friend Class BotApplication
 
     Protected Overrides Sub OnCreateMainForm()
         Me.MainForm = My.Forms.MainForm
+        My.Forms.MainForm.CommandLine = Me.CommandLineArgs
     End Sub
 End Class

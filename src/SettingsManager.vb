@@ -492,14 +492,14 @@ Public Class SettingsManager
                 Dim isFile As Boolean = False
                 Dim isFolder As Boolean = False
 
-                strCMD = parser.Arguments(i).strCMD
-                strArg = parser.Arguments(i).strArg
+                strCMD = parser.Arguments(i).Name
+                strArg = parser.Arguments(i).Value
 
                 strNxtCMD = Strings2.NullString()
                 strNxtArg = Strings2.NullString()
                 If i < parser.Arguments.Count - 1 Then
-                    strNxtCMD = parser.Arguments(i + 1).strCMD
-                    strNxtArg = parser.Arguments(i + 1).strArg
+                    strNxtCMD = parser.Arguments(i + 1).Name
+                    strNxtArg = parser.Arguments(i + 1).Value
                 End If
 
                 ' Each alias becomes one canonical command, so the If chain below needs a single
