@@ -57,6 +57,7 @@ Public Class SampleLoader
                 Log.Write(SamplePaths(index) & AppResources.Strings2.ErrorSeparator & ex.Message)
             End Try
         Next
+        Log.Write("No picture of the gallery could be read: " & SettingsManager.CurrentSettings.LayoutName)
         Return Nothing
     End Function
 

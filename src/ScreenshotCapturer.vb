@@ -568,7 +568,7 @@ Public Class ScreenshotCapturer
                                 End If
 
                                 'save the canvas so the next run can add to it
-                                If bNoExifOrientPaddingL Then imgTileWallpaper.Save(strSaveBgTempJpg, ImageFormat.Bmp)
+                                If bNoExifOrientPaddingL Then imgTileWallpaper.Save(strSaveBgTempJpg, ImageFormat.Png)
 
                                 ' The trial band is 24 px tall (twice font size 12), black at
                                 ' alpha 64 of 255, along the canvas bottom.
