@@ -1,0 +1,105 @@
+Imports System.IO
+Imports System.Threading
+Imports App.Backgrounds
+
+''' <summary>
+''' Starts the program once through Sub Main, as a user does, with its home and data folders in a
+''' temporary folder and a folder of coloured pictures on the command line.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "appbg-test-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Pictures As String = Path.Combine(Root, "pictures")
+    Public ReadOnly ExtraFile As String = Path.Combine(Root, "extra", "purple.png")
+    Private ReadOnly uiThread As Thread
+
+    Public Sub New()
+        Environment.SetEnvironmentVariable("HOME", Root)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Root, ".config"))
+        MakePicture(Path.Combine(Pictures, "red.png"), Color.Red, 400, 300)
+        MakePicture(Path.Combine(Pictures, "green.png"), Color.Lime, 300, 400)
+        MakePicture(Path.Combine(Pictures, "sub", "blue.png"), Color.Blue, 200, 200)
+        MakePicture(ExtraFile, Color.Purple, 100, 100)
+        Dim args As String() = {Pictures, ExtraFile, "-seconds=99999", "-minutes=15"}
+        uiThread = New Thread(Sub() Program.Main(args))
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        WaitFor(Function() BotConfig.OptionsWindow IsNot Nothing AndAlso OnUi(Function() BotConfig.OptionsWindow.Visible))
+        StartSettings = SettingsManager.CurrentSettings
+    End Sub
+
+    ''' <summary>
+    ''' The settings as the start left them, before any test changed them.
+    ''' </summary>
+    Public StartSettings As SettingsManager.SettingsSnapshot
+
+    Public Shared Sub MakePicture(ByVal fileName As String, ByVal colour As Color, ByVal width As Integer, ByVal height As Integer)
+        Directory.CreateDirectory(Path.GetDirectoryName(fileName))
+        Using picture As New Bitmap(width, height)
+            Using g As Graphics = Graphics.FromImage(picture)
+                g.Clear(colour)
+            End Using
+            picture.Save(fileName, Imaging.ImageFormat.Png)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs f on the program's UI thread.
+    ''' </summary>
+    Public Function OnUi(Of T)(ByVal f As Func(Of T)) As T
+        Return CType(BotConfig.MainWindow.Invoke(f), T)
+    End Function
+
+    Public Sub OnUi(ByVal a As Action)
+        BotConfig.MainWindow.Invoke(a)
+    End Sub
+
+    Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(seconds)
+        Do Until condition()
+            If DateTime.Now > deadline Then Throw New TimeoutException()
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Waits for a modal dialog of type TForm to open and returns it.
+    ''' </summary>
+    Public Function WaitForDialog(Of TForm As Form)() As TForm
+        Dim found As TForm = Nothing
+        WaitFor(Function()
+                    found = OnUi(Function() Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(f) f.Visible))
+                    Return found IsNot Nothing
+                End Function)
+        Return found
+    End Function
+
+    ''' <summary>
+    ''' Starts an action on the UI thread that opens a modal dialog, without waiting for it.
+    ''' </summary>
+    Public Sub Start(ByVal a As Action)
+        BotConfig.MainWindow.BeginInvoke(a)
+    End Sub
+
+    ''' <summary>
+    ''' Raises a control's event as a user's click or double-click does, through its On method.
+    ''' </summary>
+    Public Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)
+        OnUi(Sub() GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e}))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Start(Sub() BotConfig.MainWindow.Close())
+            uiThread.Join(10000)
+        Catch
+        End Try
+    End Sub
+End Class
+
+<CollectionDefinition("program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
