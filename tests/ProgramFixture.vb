@@ -77,11 +77,17 @@ Public Class ProgramFixture
     End Function
 
     ''' <summary>
-    ''' Starts an action on the UI thread that opens a modal dialog, without waiting for it.
+    ''' Starts an action on the UI thread that opens a modal dialog, without waiting for it; the
+    ''' returned event is set when the action has finished.
     ''' </summary>
-    Public Sub Start(ByVal a As Action)
-        BotConfig.MainWindow.BeginInvoke(a)
-    End Sub
+    Public Function Start(ByVal a As Action) As ManualResetEvent
+        Dim done As New ManualResetEvent(False)
+        BotConfig.MainWindow.BeginInvoke(Sub()
+                                             a()
+                                             done.Set()
+                                         End Sub)
+        Return done
+    End Function
 
     ''' <summary>
     ''' Raises a control's event as a user's click or double-click does, through its On method.
@@ -90,8 +96,18 @@ Public Class ProgramFixture
         OnUi(Sub() GetType(Control).GetMethod(onMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e}))
     End Sub
 
+    ''' <summary>
+    ''' The data of the last program run, for the start that follows it.
+    ''' </summary>
+    Public Shared LastRoot As String
+
+    ''' <summary>
+    ''' Leaves the command line's gallery chosen, then exits as the tray's Exit does.
+    ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        LastRoot = Root
         Try
+            OnUi(Sub() BotConfig.OptionsWindow.SecondCombo.Text = AppResources.Strings2.RecordFolders)
             Start(Sub() BotConfig.MainWindow.Close())
             uiThread.Join(10000)
         Catch

@@ -1,0 +1,75 @@
+Imports System.IO
+Imports Microsoft.Win32
+Imports App.Backgrounds
+
+''' <summary>
+''' MainForm as Sub Main brings it up: the command line, changes, the timer.
+''' </summary>
+<Collection("program")>
+Public Class MainFormTests
+    Private ReadOnly app As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        app = fixture
+    End Sub
+
+    Private Shared Function Launch(ParamArray args As String()) As Process
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppBackgrounds.exe") & """ " & String.Join(" ", args))
+        start.UseShellExecute = False
+        Return Process.Start(start)
+    End Function
+
+    <Fact>
+    Public Sub CommandLineReachesTheSettingsTheGalleriesAndTheWindow()
+        ' -minutes=15 is taken, -seconds=99999 is out of range: logged and ignored.
+        Assert.Equal(AppResources.Strings2.UnitMinutes, app.StartSettings.TimeUnit)
+        Assert.Equal(15, app.StartSettings.IntervalValue)
+        Assert.Contains(AppResources.Strings2.MsgInvalidSeconds, Log.LogBuffer.ToString())
+        ' The folder went into the command line's gallery, which became the current one.
+        Assert.Equal(AppResources.Strings2.RecordFolders, app.StartSettings.LayoutName)
+        Assert.Contains(app.Pictures, RecordStore.FindRecord(AppResources.Strings2.RecordFolders).Rules.Select(Function(r) r.Name))
+        Assert.Contains(app.ExtraFile, SettingsManager.WatchedFiles)
+        Assert.Contains(AppResources.Strings2.RecordFolders, app.OnUi(Function() BotConfig.OptionsWindow.SecondCombo.Items.Cast(Of String)().ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub SecondLaunchWithTheChangeSwitchChangesTheWallpaperInTheRunningCopy()
+        If File.Exists(BotConfig.DefaultValue) Then File.Delete(BotConfig.DefaultValue)
+        Using second As Process = Launch("-change", "-minimized")
+            Assert.True(second.WaitForExit(30000))
+        End Using
+        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue))
+        Assert.True(SettingsManager.PauseWhenFullscreen)
+        Assert.True(SettingsManager.MinimizeOnStart)
+    End Sub
+
+    <Fact>
+    Public Sub ChangeButtonWritesTheWallpaperAndTheDesktopValues()
+        Dim w As OptionsForm = BotConfig.OptionsWindow
+        If File.Exists(BotConfig.DefaultValue) Then File.Delete(BotConfig.DefaultValue)
+        app.OnUi(Sub() w.ActionButton.PerformClick())
+        Using wallpaper As New Bitmap(New MemoryStream(File.ReadAllBytes(BotConfig.DefaultValue)))
+            Assert.Equal(Screen.PrimaryScreen.Bounds.Size, wallpaper.Size)
+        End Using
+        Dim desktop As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop")
+        Assert.Equal(BotConfig.DefaultValue, desktop.GetValue("Wallpaper"))
+        Assert.Equal("1", desktop.GetValue("TileWallpaper"))
+        Assert.Equal("0", desktop.GetValue("WallpaperStyle"))
+        Assert.Contains(app.OnUi(Function() w.UserLabel.Text), SampleLoader.SamplePaths.Select(Function(p) Path.GetFileName(p)))
+        Assert.True(app.OnUi(Function() w.ActionButton.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub TimerIsArmedForTheNextRoundTimeAndOffWhenTimedChangesAreOff()
+        Dim w As OptionsForm = BotConfig.OptionsWindow
+        app.OnUi(Sub() w.ChangeBackgroundCheck.Checked = False)
+        Assert.False(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Enabled))
+        Dim before As DateTime = DateTime.Now
+        app.OnUi(Sub() w.ChangeBackgroundCheck.Checked = True)
+        Assert.True(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Enabled))
+        Dim unit As BotConfig.TimeUnit = BotConfig.TimeUnit.Minute
+        If SettingsManager.CurrentSettings.TimeUnit = AppResources.Strings2.UnitHours Then unit = BotConfig.TimeUnit.Hour
+        Dim expected As Double = (BotConfig.RoundToInterval(before, unit, SettingsManager.CurrentSettings.IntervalValue) - before).TotalMilliseconds
+        Assert.InRange(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Interval), expected - 2000, expected + 2000)
+    End Sub
+End Class
