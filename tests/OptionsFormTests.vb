@@ -72,6 +72,21 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
+    Public Sub BuildingTheWindowLeavesTimedChangesAsTheyWereSet()
+        Dim timed As Boolean = SettingsManager.CurrentSettings.LoopAudio
+        Try
+            app.OnUi(Sub()
+                         SettingsManager.CurrentSettings.LoopAudio = False
+                         Using another As New OptionsForm
+                         End Using
+                     End Sub)
+            Assert.False(SettingsManager.CurrentSettings.LoopAudio)
+        Finally
+            SettingsManager.CurrentSettings.LoopAudio = timed
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GalleryIsAddedRenamedAndDeletedThroughTheDialogs()
         InDialog(w.BrowseButton, Sub(d) d.FolderTextBox.Text = "Holiday")
         Assert.Contains("Holiday", Galleries())
