@@ -390,6 +390,7 @@ Partial Class OptionsForm
         'FirstNumeric
         '
         Me.FirstNumeric.Location = New System.Drawing.Point(160, 10)
+        Me.FirstNumeric.Maximum = New Decimal(New Integer() {86400, 0, 0, 0})
         Me.FirstNumeric.Name = "nudMaxPets"
         Me.FirstNumeric.Size = New System.Drawing.Size(64, 20)
         Me.FirstNumeric.TabIndex = 2
@@ -1463,7 +1464,7 @@ Partial Class OptionsForm
         'LimitInput
         '
         Me.LimitInput.Location = New System.Drawing.Point(262, 31)
-        Me.LimitInput.Maximum = New Decimal(New Integer() {900, 0, 0, 0})
+        Me.LimitInput.Maximum = New Decimal(New Integer() {3600, 0, 0, 0})
         Me.LimitInput.Name = "nudDebugMode"
         Me.LimitInput.Size = New System.Drawing.Size(47, 20)
         Me.LimitInput.TabIndex = 4

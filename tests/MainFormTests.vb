@@ -21,10 +21,13 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub CommandLineReachesTheSettingsTheGalleriesAndTheWindow()
-        ' -minutes=15 is taken, -seconds=99999 is out of range: logged and ignored.
+        ' -minutes=120 and -idle=1000 are taken, -seconds=99999 is out of range: logged and ignored.
         Assert.Equal(AppResources.Strings2.UnitMinutes, app.StartSettings.TimeUnit)
-        Assert.Equal(15, app.StartSettings.IntervalValue)
+        Assert.Equal(120, app.StartSettings.IntervalValue)
+        Assert.Equal(1000, app.StartSettings.IdleSeconds)
         Assert.Contains(AppResources.Strings2.MsgInvalidSeconds, Log.LogBuffer.ToString())
+        ' The window's boxes hold them, so the load went on to rows, columns and borders.
+        Assert.Equal(app.StartStored, app.StartShown)
         ' The folder went into the command line's gallery, which became the current one.
         Assert.Equal(AppResources.Strings2.RecordFolders, app.StartSettings.LayoutName)
         Assert.Contains(app.Pictures, RecordStore.FindRecord(AppResources.Strings2.RecordFolders).Rules.Select(Function(r) r.Name))

@@ -65,8 +65,8 @@ Public Class OptionsFormTests
         Assert.Equal(25, SettingsManager.CurrentSettings.PreviewWidth)
         Assert.Equal(35, SettingsManager.CurrentSettings.PreviewHeight)
         app.OnUi(Sub()
-                     w.FirstNumeric.Value = 15
-                     w.PrimaryCombo.Text = AppResources.Strings2.UnitMinutes
+                     w.FirstNumeric.Value = app.StartSettings.IntervalValue
+                     w.PrimaryCombo.Text = app.StartSettings.TimeUnit
                      w.SaveButton.PerformClick()
                  End Sub)
     End Sub

@@ -21,14 +21,27 @@ Public Class ProgramFixture
         MakePicture(Path.Combine(Pictures, "green.png"), Color.Lime, 300, 400)
         MakePicture(Path.Combine(Pictures, "sub", "blue.png"), Color.Blue, 200, 200)
         MakePicture(ExtraFile, Color.Purple, 100, 100)
-        Dim args As String() = {Pictures, ExtraFile, "-seconds=99999", "-minutes=15"}
+        Dim args As String() = {Pictures, ExtraFile, "-seconds=99999", "-minutes=120", "-idle=1000"}
         uiThread = New Thread(Sub() Program.Main(args))
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
-        WaitFor(Function() BotConfig.OptionsWindow IsNot Nothing AndAlso OnUi(Function() BotConfig.OptionsWindow.Visible))
+        ' The window is visible while its Load still runs; Load clears _isInitialized at its end.
+        Dim loading As Reflection.FieldInfo = GetType(OptionsForm).GetField("_isInitialized", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        WaitFor(Function() BotConfig.OptionsWindow IsNot Nothing AndAlso OnUi(Function() BotConfig.OptionsWindow.Visible AndAlso Not CBool(loading.GetValue(BotConfig.OptionsWindow))))
         StartSettings = SettingsManager.CurrentSettings
+        Dim w As OptionsForm = BotConfig.OptionsWindow
+        StartShown = OnUi(Function() {w.FirstNumeric, w.LimitInput, w.MinSizeInput, w.MaxSizeInput, w.ThreadCountInput, w.PortInput, w.RetryCountInput, w.TimeoutInput}.Select(Function(n) CInt(n.Value)).ToArray())
+        With StartSettings
+            StartStored = {.IntervalValue, .IdleSeconds, .TopMargins(0), .BottomMargins(0), .WidthLimits(0), .HeightLimits(0), .LeftLimits(0), .RightLimits(0)}
+        End With
     End Sub
+
+    ''' <summary>
+    ''' Interval, idle seconds, rows, columns and borders at the start: as the window showed them,
+    ''' and as the settings held them.
+    ''' </summary>
+    Public StartShown, StartStored As Integer()
 
     ''' <summary>
     ''' The settings as the start left them, before any test changed them.

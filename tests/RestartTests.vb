@@ -24,6 +24,11 @@ Public Class RestartTests
         Dim root As String = ProgramFixture.LastRoot
         Assert.True(File.Exists(BotConfig.SettingString6))
         Assert.True(File.Exists(BotConfig.SettingString7))
+        ' Closing saved what the window showed: the start's -minutes=120 and -idle=1000.
+        SettingsManager.LoadSettings()
+        Assert.Equal(120, SettingsManager.CurrentSettings.IntervalValue)
+        Assert.Equal(AppResources.Strings2.UnitMinutes, SettingsManager.CurrentSettings.TimeUnit)
+        Assert.Equal(1000, SettingsManager.CurrentSettings.IdleSeconds)
         File.Delete(BotConfig.DefaultValue)
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppBackgrounds.exe")
         Dim logFile As String = Path.ChangeExtension(exe, ".log")
