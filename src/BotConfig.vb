@@ -60,6 +60,10 @@ Public Class BotConfig
                 ' leave the Run key untouched.
                 If command <> current Then store.WriteValue(AppResources.Strings2.RunKey(), Application.ProductName, command)
             End Using
+        Else
+            Using store As SettingsStore = New SettingsStore()
+                store.DeleteEntry(AppResources.Strings2.RunKey(), Application.ProductName)
+            End Using
         End If
     End Sub
 

@@ -87,6 +87,21 @@ Public Class OptionsFormTests
     End Sub
 
     <Fact>
+    Public Sub RunAtStartupBoxWritesAndRemovesTheRunKeyValue()
+        Dim stored As Func(Of Object) = Function() Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run").GetValue(AppResources.Strings2.StartupEntryName)
+        app.OnUi(Sub()
+                     w.OptionSeven.Checked = True
+                     w.OptionThree.Checked = True
+                 End Sub)
+        Assert.Equal(Application.ExecutablePath & AppResources.Strings2.StartupSwitch, stored())
+        Assert.True(BotConfig.HasStartupEntry())
+        app.OnUi(Sub() w.OptionThree.Checked = False)
+        Assert.Null(stored())
+        Assert.False(BotConfig.HasStartupEntry())
+        app.OnUi(Sub() w.OptionSeven.Checked = False)
+    End Sub
+
+    <Fact>
     Public Sub GalleryIsAddedRenamedAndDeletedThroughTheDialogs()
         InDialog(w.BrowseButton, Sub(d) d.FolderTextBox.Text = "Holiday")
         Assert.Contains("Holiday", Galleries())
