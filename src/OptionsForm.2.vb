@@ -31,6 +31,7 @@ Partial Public Class OptionsForm
                             ' both stay in step. The item is replaced in place to keep its index.
                             If RecordStore.RenameRecord(SecondCombo.Text, newName) Then
                                 SecondCombo.Items.Item(SecondCombo.SelectedIndex) = newName
+                                LoadEntries(newName)
                                 RecordStore._changed = True
 
                             Else

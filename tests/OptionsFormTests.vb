@@ -107,6 +107,7 @@ Public Class OptionsFormTests
         Assert.Contains("Holiday", Galleries())
         Assert.Equal("Holiday", app.OnUi(Function() w.SecondCombo.Text))
         Assert.True(RecordStore.HasRecord("Holiday"))
+        InDialog(w.ApplyButton, Sub(d) d.FolderTextBox.Text = app.Pictures)
 
         InDialog(w.GalleryRenameButton, Sub(d)
                                             Assert.Equal("Holiday", d.FolderTextBox.Text)
@@ -116,6 +117,11 @@ Public Class OptionsFormTests
         Assert.DoesNotContain("Holiday", Galleries())
         Assert.True(RecordStore.HasRecord("Trips"))
         Assert.False(RecordStore.HasRecord("Holiday"))
+        ' The renamed gallery stays the current one, with its folder, and a change draws from it.
+        Assert.Equal("Trips", SettingsManager.CurrentSettings.LayoutName)
+        Assert.Equal({app.Pictures}, app.OnUi(Function() w.ItemList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()))
+        app.OnUi(Sub() BotConfig.MainWindow.ChangeBackground(False))
+        Assert.Contains(Path.Combine(app.Pictures, "red.png"), SampleLoader.SamplePaths)
 
         InDialog(w.ResetButton, Sub(d) Assert.Equal(FolderDialog.FolderDialogMode.Failed, d.Mode))
         Assert.DoesNotContain("Trips", Galleries())
