@@ -18,6 +18,7 @@ Partial Friend Class BotApplication
 
             If SettingsManager.PauseWhenFullscreen Then
                 My.Forms.MainForm.ChangeBackground(True)
+                SettingsManager.PauseWhenFullscreen = False
             Else
                 BotConfig.MainWindow.ShowWallpaperForm()
             End If

@@ -43,6 +43,7 @@ Public Class MainForm
         TrayIcon.Visible = True
 
         If SettingsManager.PauseWhenFullscreen Then ChangeBackground(False)
+        SettingsManager.PauseWhenFullscreen = False
         If Not (SettingsManager.MinimizeOnStart OrElse SettingsManager.ShowTrayIcon) Then ShowWallpaperForm()
         StartTimer()
     End Sub

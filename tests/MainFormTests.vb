@@ -42,8 +42,17 @@ Public Class MainFormTests
             Assert.True(second.WaitForExit(30000))
         End Using
         ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue))
-        Assert.True(SettingsManager.PauseWhenFullscreen)
+        Assert.False(SettingsManager.PauseWhenFullscreen)
         Assert.True(SettingsManager.MinimizeOnStart)
+
+        ' A later plain second launch brings the hidden window back and changes nothing.
+        File.Delete(BotConfig.DefaultValue)
+        app.OnUi(Sub() BotConfig.OptionsWindow.Hide())
+        Using plain As Process = Launch()
+            Assert.True(plain.WaitForExit(30000))
+        End Using
+        ProgramFixture.WaitFor(Function() app.OnUi(Function() BotConfig.OptionsWindow.Visible))
+        Assert.False(File.Exists(BotConfig.DefaultValue))
     End Sub
 
     <Fact>
