@@ -145,11 +145,22 @@ Public Class MainForm
     Public Sub ShowWallpaperForm()
         If BotConfig.OptionsWindow Is Nothing OrElse BotConfig.OptionsWindow.IsDisposed Then
             BotConfig.OptionsWindow = New OptionsForm
+            AddHandler BotConfig.OptionsWindow.Resize, AddressOf OptionsWindow_Resize
+            AddHandler BotConfig.OptionsWindow.FormClosed, Sub() StartTimer()
         End If
         If BotConfig.OptionsWindow.WindowState = FormWindowState.Minimized Then BotConfig.OptionsWindow.WindowState = FormWindowState.Normal
         BotConfig.OptionsWindow.Show()
         BotConfig.OptionsWindow.BringToFront()
         BotConfig.OptionsWindow.Activate()
+    End Sub
+
+    ''' <summary>
+    ''' Tabs and dialogs of the options window pause the cycle. Minimising hides the window (under
+    ''' Mono without a VisibleChanged), closing it raises FormClosed: either way the timer is
+    ''' armed again.
+    ''' </summary>
+    Private Sub OptionsWindow_Resize(ByVal sender As Object, ByVal e As EventArgs)
+        If Not CType(sender, Form).Visible Then StartTimer()
     End Sub
 
     Private Sub ChangeNow()

@@ -56,6 +56,30 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheWindowAfterATabPausedTheCycleArmsTheTimerAgain()
+        Dim interval As Integer = SettingsManager.CurrentSettings.IntervalValue
+        app.OnUi(Sub()
+                     BotConfig.OptionsWindow.ChangeBackgroundCheck.Checked = True
+                     BotConfig.OptionsWindow.MainTabs.SelectedTab = BotConfig.OptionsWindow.SixthTab
+                 End Sub)
+        Assert.False(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Enabled))
+        ' Closed with hide-on-close ticked, only the window goes.
+        app.OnUi(Sub() BotConfig.OptionsWindow.OptionOne.Checked = True)
+        Try
+            Dim before As DateTime = DateTime.Now
+            app.OnUi(Sub() BotConfig.OptionsWindow.Close())
+            Assert.True(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Enabled))
+            Dim expected As Double = (BotConfig.RoundToInterval(before, BotConfig.TimeUnit.Minute, interval) - before).TotalMilliseconds
+            Assert.InRange(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Interval), expected - 2000, expected + 2000)
+        Finally
+            app.OnUi(Sub()
+                         BotConfig.MainWindow.ShowWallpaperForm()
+                         BotConfig.OptionsWindow.OptionOne.Checked = False
+                     End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ChangeButtonWritesTheWallpaperAndTheDesktopValues()
         Dim w As OptionsForm = BotConfig.OptionsWindow
         If File.Exists(BotConfig.DefaultValue) Then File.Delete(BotConfig.DefaultValue)
