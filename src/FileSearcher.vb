@@ -41,7 +41,7 @@ Public Function Search(ByVal path As String, Optional ByVal searchPattern As Str
 					' Nothing means no include filter. An empty list includes every file.
 					Dim isIncluded As Boolean = (containsIsInsluded.Count = 0)
 					For Each containsIsInsluded_ As String In containsIsInsluded
-						If (file.ToUpper.IndexOf(containsIsInsluded_.ToUpper) > 0) Then
+						If (file.ToUpper.IndexOf(containsIsInsluded_.ToUpper) > -1) Then
 							isIncluded = True
 							Exit For
 						End If
@@ -52,7 +52,7 @@ Public Function Search(ByVal path As String, Optional ByVal searchPattern As Str
 				Dim isExcluded As Boolean = False
 				If (Not containsIsExcluded Is Nothing) Then
 					For Each s As String In containsIsExcluded
-						If (file.ToUpper.IndexOf(s.ToUpper) > 0) Then
+						If (file.ToUpper.IndexOf(s.ToUpper) > -1) Then
 							isExcluded = True
 							ExcludedCount += 1
 							Exit For

@@ -68,4 +68,34 @@ Public Class PathFilterFormTests
             SettingsManager.WatchedFiles.AddRange(watched)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub WordAtTheVeryStartOfAPathMatches()
+        Dim parent As String = Path.Combine(app.Root, "starts")
+        Dim one As String = Path.Combine(parent, "one")
+        ProgramFixture.MakePicture(Path.Combine(one, "a.png"), Color.Gray, 50, 50)
+        ProgramFixture.MakePicture(Path.Combine(parent, "two", "b.png"), Color.Gray, 50, 50)
+        app.OnUi(Sub()
+                     RecordStore.AddRecordWithRule("Starts", Date.Now, parent, True)
+                     w.SecondCombo.Items.Add("Starts")
+                     w.SecondCombo.Text = "Starts"
+                 End Sub)
+        Dim pictures As Func(Of String()) = Function() app.OnUi(Function()
+                                                                    SettingsManager.CurrentSettings.LayoutName = "Starts"
+                                                                    Call New SampleLoader().LoadSample(0, 20, 20)
+                                                                    Return SampleLoader.SamplePaths.ToArray()
+                                                                End Function)
+        Dim watched As String() = SettingsManager.WatchedFiles.ToArray()
+        SettingsManager.WatchedFiles.Clear()
+        Try
+            ' The folder's own path, as an exclude word, drops its pictures; as an include word,
+            ' it keeps only them.
+            EditWords("", one, True)
+            Assert.Equal({Path.Combine(parent, "two", "b.png")}, pictures())
+            EditWords(one, "", True)
+            Assert.Equal({Path.Combine(one, "a.png")}, pictures())
+        Finally
+            SettingsManager.WatchedFiles.AddRange(watched)
+        End Try
+    End Sub
 End Class
