@@ -13,6 +13,7 @@ Public Class StartTests
         Assert.False(app.OnUi(Function() BotConfig.MainWindow.Visible))
         Dim tabs As String() = app.OnUi(Function() BotConfig.OptionsWindow.MainTabs.TabPages.Cast(Of TabPage)().Select(Function(p) p.Name).ToArray())
         Assert.Equal(6, tabs.Length)
+        Assert.NotEqual("", app.OnUi(Function() BotConfig.OptionsWindow.CopyrightLabel.Text))
         Assert.DoesNotContain("Exception", Log.LogBuffer.ToString())
     End Sub
 End Class
