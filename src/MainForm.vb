@@ -148,8 +148,8 @@ Public Class MainForm
             AddHandler BotConfig.OptionsWindow.Resize, AddressOf OptionsWindow_Resize
             AddHandler BotConfig.OptionsWindow.FormClosed, Sub() StartTimer()
         End If
-        If BotConfig.OptionsWindow.WindowState = FormWindowState.Minimized Then BotConfig.OptionsWindow.WindowState = FormWindowState.Normal
         BotConfig.OptionsWindow.Show()
+        If BotConfig.OptionsWindow.WindowState = FormWindowState.Minimized Then BotConfig.OptionsWindow.WindowState = FormWindowState.Normal
         BotConfig.OptionsWindow.BringToFront()
         BotConfig.OptionsWindow.Activate()
     End Sub
