@@ -41,8 +41,7 @@ Public Class MainFormTests
         Using second As Process = Launch("-change", "-minimized")
             Assert.True(second.WaitForExit(30000))
         End Using
-        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue))
-        Assert.False(SettingsManager.PauseWhenFullscreen)
+        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue) AndAlso Not SettingsManager.PauseWhenFullscreen)
         Assert.True(SettingsManager.MinimizeOnStart)
 
         ' A later plain second launch brings the hidden window back and changes nothing.
