@@ -301,9 +301,7 @@ Public Class SettingsManager
         Try
             With CurrentSettings
                 .LayoutName = DefaultSettings.LayoutName
-                ' The sign is flipped, so the default -1 becomes 1 here until LoadSettings reads
-                ' the stored value.
-                .SortOrder = 0 - DefaultSettings.SortOrder
+                .SortOrder = DefaultSettings.SortOrder
                 .TimeUnit = DefaultSettings.TimeUnit
                 .IntervalValue = DefaultSettings.IntervalValue
 
@@ -332,6 +330,7 @@ Public Class SettingsManager
                 .AllowDrag = DefaultSettings.AllowDrag
                 .KeepOnTop = DefaultSettings.KeepOnTop
                 .ShowStatus = DefaultSettings.ShowStatus
+                .PlayAudio = DefaultSettings.PlayAudio
                 .LoopAudio = DefaultSettings.LoopAudio
                 .MuteAudio = DefaultSettings.MuteAudio
                 .ShowCursor = DefaultSettings.ShowCursor
@@ -398,12 +397,6 @@ Public Class SettingsManager
                 .IsDirty = DefaultSettings.IsDirty
                 .LayoutName = ReadString(Strings2.KeyLayoutName(), Strings2.DefaultLayoutName())
                 .SortOrder = CInt(ReadString(Strings2.KeySortOrder(), CStr(DefaultSettings.SortOrder)))
-                If .SortOrder >= 0 Then
-                    ' A stored non-negative sort order is raised by one on load, e.g. a stored 0
-                    ' loads as 1 and a stored 2 as 3. A missing key yields the default -1, which
-                    ' is left as it is. SaveSettings writes the in-memory value back as it stands.
-                    .SortOrder += 1
-                End If
                 .TimeUnit = ReadString(Strings2.KeyTimeUnit(), DefaultSettings.TimeUnit)
                 .IntervalValue = CInt(ReadString(Strings2.KeyInterval(), CStr(DefaultSettings.IntervalValue)))
                 ' Any unit other than seconds, minutes or hours falls back to minutes.
@@ -611,11 +604,10 @@ Public Class SettingsManager
                     End If
 
                 ElseIf strCMD = Strings2.CmdSeconds() Then
-                    ' IsNumeric accepts text such as "1.5" or a number too large for Int32, which
-                    ' Convert.ToInt32 cannot parse. The exception is caught outside the loop, so
-                    ' every entry after it is skipped. The accepted range is 1 to 86400 seconds,
-                    ' one day.
-                    If IsNumeric(strArg) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 86400 Then
+                    ' Only a whole number that fits an Int32 is taken, so "1.5" or a too large
+                    ' number is logged like one out of range. The accepted range is 1 to 86400
+                    ' seconds, one day.
+                    If Integer.TryParse(strArg, Nothing) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 86400 Then
                         CurrentSettings.TimeUnit = Strings2.UnitSeconds()
                         CurrentSettings.IntervalValue = Convert.ToInt32(strArg)
                     Else
@@ -625,7 +617,7 @@ Public Class SettingsManager
                 ElseIf strCMD = Strings2.CmdMinutes() Then
                     ' The range is 1 to 1440 minutes, one day, and the same parse rule as for
                     ' seconds applies.
-                    If IsNumeric(strArg) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 1440 Then
+                    If Integer.TryParse(strArg, Nothing) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 1440 Then
                         CurrentSettings.TimeUnit = Strings2.UnitMinutes()
                         CurrentSettings.IntervalValue = Convert.ToInt32(strArg)
                     Else
@@ -634,7 +626,7 @@ Public Class SettingsManager
 
                 ElseIf strCMD = Strings2.CmdHours() Then
                     ' The range is 1 to 168 hours, one week.
-                    If IsNumeric(strArg) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 168 Then
+                    If Integer.TryParse(strArg, Nothing) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 168 Then
                         CurrentSettings.TimeUnit = Strings2.UnitHours()
                         CurrentSettings.IntervalValue = Convert.ToInt32(strArg)
                     Else
@@ -644,7 +636,7 @@ Public Class SettingsManager
                 ElseIf strCMD = Strings2.CmdIdle() Then
                     ' Idle values from 1 to 3600 seconds, one hour, are taken. Unlike the interval
                     ' commands, a value out of range is dropped without a log entry.
-                    If IsNumeric(strArg) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 3600 Then
+                    If Integer.TryParse(strArg, Nothing) AndAlso Convert.ToInt32(strArg) >= 1 AndAlso Convert.ToInt32(strArg) <= 3600 Then
                         CurrentSettings.IdleSeconds = CInt(strArg)
                     End If
 
@@ -871,9 +863,9 @@ Public Class SettingsManager
 
             'if the key does not exist in the file then use the input as a default
             If IsNothing(n) Then
-                ' Here the fallback for a missing key, a missing value or a non-numeric value is
-                ' intMax <> 0, e.g. intMax 1 gives True and 0 gives False.
-                strResult = (intMax <> 0)
+                ' The fallback for a missing key, a missing value or a non-numeric value is
+                ' intDefault <> 0, e.g. intDefault 1 gives True and 0 gives False.
+                strResult = (intDefault <> 0)
             Else
                 If Not (IsNothing(n.Attributes(Strings2.XmlValueAttribute()))) Then
                     If IsNumeric(n.Attributes(Strings2.XmlValueAttribute()).Value) Then
@@ -881,10 +873,10 @@ Public Class SettingsManager
                         'it's numeric, convert it
                         strResult = Convert.ToBoolean(Convert.ToInt32(n.Attributes(Strings2.XmlValueAttribute()).Value))
                     Else
-                        strResult = (intMax <> 0)
+                        strResult = (intDefault <> 0)
                     End If
                 Else
-                    strResult = (intMax <> 0)
+                    strResult = (intDefault <> 0)
                 End If
             End If
 
@@ -984,7 +976,7 @@ Public Class SettingsManager
             nodeRoot = xml.SelectSingleNode(Strings2.XmlRootPath())
             If IsNothing(nodeRoot) Then
                 xml.CreateXmlDeclaration(Strings2.XmlVersion(), Strings2.XmlEncoding(), Strings2.XmlStandalone())
-                nodeRoot = xml.CreateElement(Strings2.XmlRootName())
+                nodeRoot = xml.AppendChild(xml.CreateElement(Strings2.XmlRootName()))
             End If
 
             Dim attrModified As System.Xml.XmlAttribute = xml.CreateAttribute(Strings2.XmlModifiedAttribute())
@@ -1046,7 +1038,7 @@ Public Class SettingsManager
             nodeRoot = xml.SelectSingleNode(Strings2.XmlRootPath())
             If IsNothing(nodeRoot) Then
                 xml.CreateXmlDeclaration(Strings2.XmlVersion(), Strings2.XmlEncoding(), Strings2.XmlStandalone())
-                nodeRoot = xml.CreateElement(Strings2.XmlRootName())
+                nodeRoot = xml.AppendChild(xml.CreateElement(Strings2.XmlRootName()))
             End If
 
             Dim attrModified As System.Xml.XmlAttribute = xml.CreateAttribute(Strings2.XmlModifiedAttribute())
@@ -1097,7 +1089,7 @@ Public Class SettingsManager
             nodeRoot = xml.SelectSingleNode(Strings2.XmlRootPath())
             If IsNothing(nodeRoot) Then
                 xml.CreateXmlDeclaration(Strings2.XmlVersion(), Strings2.XmlEncoding(), Strings2.XmlStandalone())
-                nodeRoot = xml.CreateElement(Strings2.XmlRootName())
+                nodeRoot = xml.AppendChild(xml.CreateElement(Strings2.XmlRootName()))
             End If
 
             Dim attrModified As System.Xml.XmlAttribute = xml.CreateAttribute(Strings2.XmlModifiedAttribute())

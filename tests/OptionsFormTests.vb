@@ -46,6 +46,7 @@ Public Class OptionsFormTests
                      w.PrimaryCombo.Text = AppResources.Strings2.UnitHours
                      w.ScatterMinPercentCombo.Text = "25"
                      w.ScatterMaxPercentCombo.Text = "35"
+                     SettingsManager.CurrentSettings.SortOrder = 1
                      w.MainTabs.SelectedTab = w.ThirdTab
                      w.SaveButton.PerformClick()
                  End Sub)
@@ -55,6 +56,7 @@ Public Class OptionsFormTests
         Assert.Equal("hours", file.SelectSingleNode("/Settings/IntervalUnit/@value").Value)
         Assert.Equal("25", file.SelectSingleNode("/Settings/ScatterMinPercent/@value").Value)
         Assert.Equal("35", file.SelectSingleNode("/Settings/ScatterMaxPercent/@value").Value)
+        Assert.Equal("1", file.SelectSingleNode("/Settings/PictureIndex/@value").Value)
         app.OnUi(Sub()
                      SettingsManager.CurrentSettings.IntervalValue = 1
                      SettingsManager.CurrentSettings.PreviewWidth = 0
@@ -64,11 +66,18 @@ Public Class OptionsFormTests
         Assert.Equal("hours", SettingsManager.CurrentSettings.TimeUnit)
         Assert.Equal(25, SettingsManager.CurrentSettings.PreviewWidth)
         Assert.Equal(35, SettingsManager.CurrentSettings.PreviewHeight)
+        ' The last picture shown loads as it was saved.
+        Assert.Equal(1, SettingsManager.CurrentSettings.SortOrder)
         app.OnUi(Sub()
                      w.FirstNumeric.Value = app.StartSettings.IntervalValue
                      w.PrimaryCombo.Text = app.StartSettings.TimeUnit
                      w.SaveButton.PerformClick()
                  End Sub)
+        ' Default options: no picture is current; the next load reads the file again.
+        app.OnUi(Sub() SettingsManager.LoadSettings(True))
+        Assert.Equal(-1, SettingsManager.CurrentSettings.SortOrder)
+        app.OnUi(Sub() SettingsManager.LoadSettings())
+        Assert.Equal(app.StartSettings.IntervalValue, SettingsManager.CurrentSettings.IntervalValue)
     End Sub
 
     <Fact>
