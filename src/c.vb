@@ -297,7 +297,7 @@ Public Class RecordStore
                 File.Move(BotConfig.SettingString7, strFileMonitorHistor)
 
             End If
-            Dim xtrFileAllMonitors As New XmlTextWriter(BotConfig.SettingString7, Encoding.UTF8) With {
+            Using xtrFileAllMonitors As New XmlTextWriter(BotConfig.SettingString7, Encoding.UTF8) With {
                 .Formatting = Formatting.Indented,
                 .Indentation = 4
             }
@@ -342,11 +342,12 @@ Public Class RecordStore
                 .Flush()
                 .Close()
             End With
+            End Using
 
             Return True
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.A & ex.Message, False)
-            Return True
+            Return False
         End Try
     End Function
     ''' <summary>

@@ -1,0 +1,29 @@
+Imports System.IO
+Imports System.Xml
+Imports App.Backgrounds
+
+''' <summary>
+''' The settings and gallery files when they can't be read or written, after the program's exit.
+''' </summary>
+<Collection("settings file")>
+Public Class SettingsFileTests
+
+    <Fact>
+    Public Sub UnreadableSettingsFileIsSavedAnewAndAFailedGallerySaveIsReported()
+        ' A settings file that can't be read, as a new start finds it: the next save writes a
+        ' whole file in its place.
+        File.WriteAllText(BotConfig.SettingString6, "<Settings><Interval value=""7""")
+        GetType(SettingsManager).GetField("xml", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        SettingsManager.LoadSettings()
+        SettingsManager.CurrentSettings.IntervalValue = 45
+        SettingsManager.SaveSettings()
+        Dim saved As New XmlDocument
+        saved.Load(BotConfig.SettingString6)
+        Assert.Equal("45", saved.SelectSingleNode("/Settings/Interval/@value").Value)
+
+        ' A gallery file whose folder is gone can't be written, and Save says so.
+        BotConfig.SettingString7 = Path.Combine(ProgramFixture.LastRoot, "gone", "gallery.xml")
+        RecordStore._changed = True
+        Assert.False(RecordStore.Save())
+    End Sub
+End Class
