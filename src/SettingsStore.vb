@@ -32,10 +32,9 @@ Public Class SettingsStore
 
             ' Delete the entire key or just the value the user wants to delete.
             If Key <> AppResources.Strings2.H() Then
-                Dim reg As Microsoft.Win32.RegistryKey
-
-                reg = HKey.OpenSubKey(KeyName, Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
-                reg.DeleteValue(Key)
+                Using reg As Microsoft.Win32.RegistryKey = HKey.OpenSubKey(KeyName, Microsoft.Win32.RegistryKeyPermissionCheck.ReadWriteSubTree)
+                    reg.DeleteValue(Key)
+                End Using
             Else
                 ' False means a missing subkey is not an error. A subkey that still has child
                 ' subkeys throws, so that case returns False.
@@ -58,7 +57,7 @@ Public Class SettingsStore
             ' Format the name of the key.
             Me.FormatKeyName(KeyName, HKey, KeyName)
 
-            Dim reg As Microsoft.Win32.RegistryKey = HKey.OpenSubKey(KeyName)
+            Using reg As Microsoft.Win32.RegistryKey = HKey.OpenSubKey(KeyName)
 
             ' If no value name was given, read the default value of the key.
             If Not IsNothing(reg) Then
@@ -70,6 +69,7 @@ Public Class SettingsStore
             Else
                 Return AppResources.Strings2.H()
             End If
+            End Using
         Catch ex As Exception
             Return AppResources.Strings2.H()
         End Try
@@ -91,7 +91,9 @@ Public Class SettingsStore
 
             ' "Save" the key and return the result of that operation.
             If Not IsNothing(reg) Then
-                reg.SetValue(KeySubName, KeyValue)
+                Using reg
+                    reg.SetValue(KeySubName, KeyValue)
+                End Using
                 Return True
             Else
                 Return False
@@ -121,7 +123,9 @@ Public Class SettingsStore
 
             ' "Save" the key and return the result of that operation.
             If Not IsNothing(reg) Then
-                Call reg.SetValue(KeySubName, KeyValue)
+                Using reg
+                    Call reg.SetValue(KeySubName, KeyValue)
+                End Using
                 Return True
             Else
                 Return False
@@ -175,10 +179,10 @@ Public Class SettingsStore
             Dim RetVal As String = New String(Chr(0), 4096)
             Dim Length As Integer
 
-            ' If the user didn't pass in a value for the Key parameter then pass 0
-            ' as the key name. Otherwise read the given key.
+            ' If the user didn't pass in a value for the Key parameter then pass a null
+            ' key name, which lists the section's keys. Otherwise read the given key.
             If Key = AppResources.Strings2.H() Then
-                Length = GetPrivateProfileString(Section, 0, DefaultValue, RetVal, _
+                Length = GetPrivateProfileString(Section, Nothing, DefaultValue, RetVal, _
                         Len(RetVal), IniPath)
             Else
                 Length = GetPrivateProfileString(Section, Key, DefaultValue, RetVal, _
@@ -189,10 +193,10 @@ Public Class SettingsStore
             If Length Then
                 Return Left(RetVal, Length)
             Else
-                Return False
+                Return AppResources.Strings2.H()
             End If
         Catch ex As Exception
-            Return False
+            Return AppResources.Strings2.H()
         End Try
     End Function
     Public Function WriteIniValue(ByVal IniPath As String, ByVal Section As String, ByVal Key As String, ByVal Value As String) As Boolean
@@ -200,14 +204,14 @@ Public Class SettingsStore
             Dim Result As Integer
 
             ' If the user didn't pass in a value for the Key parameter then
-            ' pass 0 as the key name and the value. If no value was passed
-            ' in then pass 0 as the value. Otherwise just write the key and
-            ' it's associated value.
+            ' pass a null key name and value, which deletes the section. If no
+            ' value was passed in then pass a null value, which deletes the key.
+            ' Otherwise just write the key and it's associated value.
 
             If Key = AppResources.Strings2.H() Then
-                Result = WritePrivateProfileString(Section, 0, 0, IniPath)
+                Result = WritePrivateProfileString(Section, Nothing, Nothing, IniPath)
             ElseIf Value = AppResources.Strings2.H() Then
-                Result = WritePrivateProfileString(Section, Key, 0, IniPath)
+                Result = WritePrivateProfileString(Section, Key, Nothing, IniPath)
             Else
                 Result = WritePrivateProfileString(Section, Key, Value, IniPath)
             End If
