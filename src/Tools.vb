@@ -68,11 +68,11 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 			End If
 			If bWithoutFirstItem Then
 				If value = AppResources.Strings2.H() Then
-					If (name.StartsWith(AppResources.Strings2.DoubleQuote()) And name.EndsWith(AppResources.Strings2.DoubleQuote())) OrElse (name.StartsWith(AppResources.Strings2.SingleQuote()) And name.EndsWith(AppResources.Strings2.SingleQuote())) Then
+					If name.Length > 1 AndAlso ((name.StartsWith(AppResources.Strings2.DoubleQuote()) And name.EndsWith(AppResources.Strings2.DoubleQuote())) OrElse (name.StartsWith(AppResources.Strings2.SingleQuote()) And name.EndsWith(AppResources.Strings2.SingleQuote()))) Then
 						name = name.Substring(1, name.Length - 2)
 					End If
 				End If
-				If value.StartsWith(AppResources.Strings2.DoubleQuote()) And value.EndsWith(AppResources.Strings2.DoubleQuote()) OrElse (value.StartsWith(AppResources.Strings2.SingleQuote()) And value.EndsWith(AppResources.Strings2.SingleQuote())) Then
+				If value.Length > 1 AndAlso (value.StartsWith(AppResources.Strings2.DoubleQuote()) And value.EndsWith(AppResources.Strings2.DoubleQuote()) OrElse (value.StartsWith(AppResources.Strings2.SingleQuote()) And value.EndsWith(AppResources.Strings2.SingleQuote()))) Then
 					value = value.Substring(1, value.Length - 2)
 				End If
 			End If
