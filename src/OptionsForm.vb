@@ -127,11 +127,11 @@ Partial Public Class OptionsForm
     End Sub
 
     ''' <summary>
-    ''' A missing folder makes GetFiles throw, which ends InitializeView and leaves the version and
-    ''' trial labels unset.
+    ''' A missing folder leaves the list empty.
     ''' </summary>
     Private Sub LoadOutputFiles()
         ItemsList.Items.Clear()
+        If Not Directory.Exists(BotConfig.SettingString2) Then Return
         For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
             ' Only names are listed, so files with the same name in different subfolders show up
             ' more than once.
@@ -143,6 +143,7 @@ Partial Public Class OptionsForm
     Private Sub LoadHistoryFiles()
         InnerImageList.Items.Clear()
         ' Reads the same folder and pattern as LoadOutputFiles.
+        If Not Directory.Exists(BotConfig.SettingString2) Then Return
         For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
             InnerImageList.Items.Add(Path.GetFileName(filePath))
         Next
@@ -447,6 +448,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
             ActionButton.Enabled = True
         Catch ex As Exception
             Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.ResumeCycle()
             ActionButton.Enabled = True
         Finally
             _isCapturing = False
@@ -506,9 +508,10 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
     Private Sub HandleSettingsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ApplyButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
-            Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Add)
+            Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Add)
             If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             End If
+            End Using
             ' Marked as changed whatever the dialog returned, cancel included.
             RecordStore._changed = True
             My.Forms.MainForm.ResumeCycle()
@@ -521,9 +524,10 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
     Private Sub HandleOpenClick(ByVal sender As Object, ByVal e As EventArgs) Handles CloseButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
-            Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Idle)
+            Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Idle)
             If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             End If
+            End Using
             RecordStore._changed = True
             My.Forms.MainForm.ResumeCycle()
         Catch ex As Exception
@@ -541,19 +545,21 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
                 Dim itemPath As String = ItemList.SelectedItems(0).Text
                 If Directory.Exists(itemPath) Then
                     My.Forms.MainForm.PauseCycle()
-                    Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
+                    Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
                     dialog.FolderTextBox.Text = itemPath
                     ' Column 1 must hold text CBool accepts, such as True or False, or this
                     ' throws.
                     dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
                     dialog.ShowDialog(Me)
+                    End Using
                     My.Forms.MainForm.ResumeCycle()
                 ElseIf File.Exists(itemPath) Then
                     My.Forms.MainForm.PauseCycle()
-                    Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
+                    Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
                     dialog.FolderTextBox.Text = itemPath
                     dialog.IncludeSubFoldersCheckBox.Checked = False
                     dialog.ShowDialog(Me)
+                    End Using
                     My.Forms.MainForm.ResumeCycle()
                 Else
                     ' A missing path with a listed image extension is treated as a missing file,
@@ -562,21 +568,23 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
                     If Path.GetExtension(itemPath) <> AppResources.Strings2.EmptyText AndAlso _
                     AppResources.Strings2.ImageExtensions.IndexOf(Path.GetExtension(itemPath), StringComparison.Ordinal) > -1 Then
                         My.Forms.MainForm.PauseCycle()
-                        Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
+                        Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Closed)
                         dialog.FolderTextBox.Text = itemPath
                         dialog.IncludeSubFoldersCheckBox.Checked = False
                         dialog.ErrorLabel.Text = AppResources.Strings2.FileNotFoundMessage
                         dialog.ErrorLabel.Visible = True
                         dialog.ShowDialog(Me)
+                        End Using
                         My.Forms.MainForm.ResumeCycle()
                     Else
                         My.Forms.MainForm.PauseCycle()
-                        Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
+                        Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Edit)
                         dialog.FolderTextBox.Text = itemPath
                         dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
                         dialog.ErrorLabel.Text = AppResources.Strings2.FolderNotFoundMessage
                         dialog.ErrorLabel.Visible = True
                         dialog.ShowDialog(Me)
+                        End Using
                         My.Forms.MainForm.ResumeCycle()
                     End If
                 End If
@@ -594,12 +602,13 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
             If ItemList.SelectedItems.Count = 0 And ItemList.Items.Count = 1 Then ItemList.Items(0).Selected = True
             If ItemList.SelectedItems.Count > 0 Then
                 My.Forms.MainForm.PauseCycle()
-                Dim dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Remove)
+                Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Remove)
                 dialog.FolderTextBox.Text = ItemList.SelectedItems(0).Text
                 dialog.IncludeSubFoldersCheckBox.Checked = CBool(ItemList.SelectedItems(0).SubItems(1).Text)
                 dialog.Mode = FolderDialog.FolderDialogMode.Remove
                 If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 End If
+                End Using
                 My.Forms.MainForm.ResumeCycle()
             Else
                 MsgBox(AppResources.Strings2.NoItemSelectedMessage, MsgBoxStyle.Exclamation)

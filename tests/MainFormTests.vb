@@ -92,6 +92,21 @@ Public Class MainFormTests
         Assert.Equal("0", desktop.GetValue("WallpaperStyle"))
         Assert.Contains(app.OnUi(Function() w.UserLabel.Text), SampleLoader.SamplePaths.Select(Function(p) Path.GetFileName(p)))
         Assert.True(app.OnUi(Function() w.ActionButton.Enabled))
+
+        ' Ctrl+F5 asks for a number of changes; one too large for a count ends the run in its error
+        ' path, which arms the timer again.
+        app.OnUi(Sub() w.ChangeBackgroundCheck.Checked = True)
+        Process.Start("xdotool", "key --window " & app.OnUi(Function() w.Handle).ToString() & " ctrl+F5").WaitForExit()
+        Dim box As Form = Nothing
+        ProgramFixture.WaitFor(Function()
+                                   box = app.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = AppResources.Strings2.RunCountTitle))
+                                   Return box IsNot Nothing
+                               End Function)
+        app.OnUi(Sub()
+                     box.Controls.OfType(Of TextBox)().Single().Text = "1e20"
+                     box.AcceptButton.PerformClick()
+                 End Sub)
+        ProgramFixture.WaitFor(Function() app.OnUi(Function() w.ActionButton.Enabled AndAlso BotConfig.MainWindow.CycleTimer.Enabled))
     End Sub
 
     <Fact>
