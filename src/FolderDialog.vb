@@ -252,7 +252,7 @@ Public Class FolderDialog
             ' In Idle and Closed the browse button does nothing.
             If Mode = FolderDialogMode.Idle Or Mode = FolderDialogMode.Closed Then Exit Sub
 
-            Dim fBFolder As New FolderBrowserDialog
+            Using fBFolder As New FolderBrowserDialog
             Dim fiMypics As String = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
             ' The starting folder is chosen in this order: the typed path if it exists, then
             ' SettingString9 if it exists, then My Pictures.
@@ -272,6 +272,7 @@ Public Class FolderDialog
             If fBFolder.ShowDialog(Me) = DialogResult.OK Then
                 FolderTextBox.Text = fBFolder.SelectedPath
             End If
+            End Using
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod().Name & Strings2.A & ex.Message, False)
         End Try

@@ -126,9 +126,10 @@ Private Shared Sub WriteToFile(ByVal Text As String)
 		' written.
 		If keepDays = 0 Then Exit Sub
 		' Opening and closing the file for each entry keeps it unlocked between writes.
-		Dim objWriter As New IO.StreamWriter(LogFile, True)
+		Using objWriter As New IO.StreamWriter(LogFile, True)
 		objWriter.WriteLine(Text)
 		objWriter.Close()
+		End Using
 	Catch ex As Exception
 	End Try
 End Sub

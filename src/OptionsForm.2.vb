@@ -131,6 +131,7 @@ Partial Public Class OptionsForm
 
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.StartTimer()
         End Try
 
     End Sub
@@ -222,13 +223,15 @@ Partial Public Class OptionsForm
 
             My.Forms.MainForm.StopTimer()
 
-            Dim dialog As New PathFilterForm
+            Using dialog As New PathFilterForm
 
             dialog.ShowDialog(Me)
+            End Using
             My.Forms.MainForm.StartTimer()
 
         Catch ex As System.Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
+            My.Forms.MainForm.StartTimer()
         End Try
 
     End Sub
@@ -461,6 +464,7 @@ Partial Public Class OptionsForm
             Return True
 
         Catch ex As System.Exception
+            Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
             Return False
         End Try
 
