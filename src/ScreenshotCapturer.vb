@@ -63,8 +63,8 @@ Public Class ScreenshotCapturer
     'returns True if the composite was successfully created and saved
     Public Function CaptureToFile(strFileToSaveTemp As String, Optional ByVal bSaveNew As Boolean = False) As Boolean
 
-        ' These are declared outside the screen loop, so they keep their values from one
-        ' screen to the next. iMaxW and iMaxH are the largest sizes seen on any screen so far.
+        ' These are declared outside the screen loop. iMaxW and iMaxH are set back to 0 for each
+        ' screen, so they hold the largest sizes seen on the current screen.
         Dim intTileW, intTileH, iMaxW, iMaxH As Integer
         ' This flag is not reset per screen. Once a background picture has been drawn, later
         ' screens skip the canvas colour clear.
@@ -182,6 +182,7 @@ Public Class ScreenshotCapturer
                                     ' One failed photo aborts the whole render. The function
                                     ' returns False and no composite file is written.
                                     If lxg Is Nothing Then
+                                        For Each loaded As SampleLoader.SampleResult In alTiles : loaded.Image.Dispose() : Next
                                         Return False
                                     End If
 
@@ -253,14 +254,14 @@ Public Class ScreenshotCapturer
                         If Not bNoExifOrientPaddingL Then
 
                             intRowCounter = -1
+                            iMaxW = 0
+                            iMaxH = 0
 
                             'get the max w/h for each row (and col)
                             For r = 0 To intImageRows - 1
                                 For c = 0 To intImageCols - 1
                                     intRowCounter = intRowCounter + 1
 
-                                    ' iMaxW and iMaxH are not reset here, so earlier screens'
-                                    ' photos count too.
                                     If alTiles.Item(intRowCounter).ScaledWidth > iMaxW Then iMaxW = alTiles.Item(intRowCounter).ScaledWidth
                                     If alTiles.Item(intRowCounter).ScaledHeight > iMaxH Then iMaxH = alTiles.Item(intRowCounter).ScaledHeight
 
@@ -609,7 +610,9 @@ Public Class ScreenshotCapturer
                         '-
 
                         'draw the screen composite onto the whole desktop composite...
-                        g.DrawImage(imgComposite, New Rectangle(intOriginLeftPrimary, intOriginTopPrimary, intOriginWidth, intOriginHeight))
+                        ' A screen left of or above the primary one is wrapped round to the far
+                        ' side, where the desktop's tiling from 0,0 shows it.
+                        g.DrawImage(imgComposite, New Rectangle((intOriginLeftPrimary + rect.Width) Mod rect.Width, (intOriginTopPrimary + rect.Height) Mod rect.Height, intOriginWidth, intOriginHeight))
 
                         ' This counts rows x cols per screen, in free placement too.
                         SettingsManager.CurrentSettings.ElapsedTicks += CLng(intImageRows * intImageCols)
@@ -707,10 +710,10 @@ Public Class ScreenshotCapturer
             If scrn.Bounds.Bottom > intBottom Then intBottom = scrn.Bounds.Bottom
         Next
 
-        ' Width and height receive the right and bottom extents, so bmpComposite spans from
-        ' 0,0 to the furthest screen edge. Two 1920 x 1080 screens side by side give 3840 x
-        ' 1080.
-        Return New Rectangle(intLeft, intTop, intRight, intBottom)
+        ' Width and height span from the leftmost and topmost screen edge to the furthest one, so
+        ' bmpComposite covers every screen. Two 1920 x 1080 screens side by side give 3840 x
+        ' 1080, whichever of them is the primary one.
+        Return New Rectangle(intLeft, intTop, intRight - intLeft, intBottom - intTop)
 
     End Function
     Private Function mtdLoadWallpaper(strBgTempFile As String) As Boolean
@@ -849,9 +852,9 @@ Public Class ScreenshotCapturer
     Private Sub mtdTextNameSizeLayoutCentre(ByRef g As Graphics, x As Integer, y As Integer, strTextNameSizeLayoutFont As String, intTextNameSizeLayoutFontSize As Integer, cTextNameSizeLayoutColour As Color, strTextNameSizeLayoutText As String)
         Try
             ' The size is in points.
-            Dim f As New Font(strTextNameSizeLayoutFont, intTextNameSizeLayoutFontSize)
-            Dim b As New SolidBrush(cTextNameSizeLayoutColour)
+            Using f As New Font(strTextNameSizeLayoutFont, intTextNameSizeLayoutFontSize), b As New SolidBrush(cTextNameSizeLayoutColour)
             g.DrawString(strTextNameSizeLayoutText, f, b, x, y)
+            End Using
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod().Name & strMsgExceptionMessage & ex.Message, False)
         End Try
@@ -865,8 +868,7 @@ Public Class ScreenshotCapturer
 
     Private Sub mtdTextNameSizeCentre(ByRef g As Graphics, x As Integer, y As Integer, strTextNameSizeLayoutFont As String, intTextNameSizeLayoutFontSize As Integer, cTextNameSizeLayoutColour As Color, strTextNameSizeLayoutText As String)
         Try
-            Dim f As New Font(strTextNameSizeLayoutFont, intTextNameSizeLayoutFontSize)
-            Dim b As New SolidBrush(cTextNameSizeLayoutColour)
+            Using f As New Font(strTextNameSizeLayoutFont, intTextNameSizeLayoutFontSize), b As New SolidBrush(cTextNameSizeLayoutColour)
 
             Dim sizeF As SizeF = g.MeasureString(strTextNameSizeLayoutText, f)
             ' intCloneMargin only grows, so the patch spans the widest caption drawn so far.
@@ -902,6 +904,7 @@ Public Class ScreenshotCapturer
             g.DrawImage(bmpTileOverlay, New Rectangle(x, y, w, h))
 
             g.DrawString(strTextNameSizeLayoutText, f, b, x, y)
+            End Using
 
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod().Name & strMsgExceptionMessage & ex.Message, False)
@@ -998,6 +1001,8 @@ Public Class ScreenshotCapturer
 
             gScreen.DrawLine(penToolTipBorderLight, xc, yc, wc, yc)
             gScreen.DrawLine(penToolTipBorderLight, xc, yc, xc, hc)
+            penToolTipBorderDark.Dispose()
+            penToolTipBorderLight.Dispose()
 
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod().Name & strMsgExceptionMessage & ex.Message, False)
