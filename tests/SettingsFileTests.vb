@@ -9,7 +9,7 @@ Imports App.Backgrounds
 Public Class SettingsFileTests
 
     <Fact>
-    Public Sub UnreadableSettingsFileIsSavedAnewAndAFailedGallerySaveIsReported()
+    Public Sub SettingsAndGalleryFilesThatCannotBeReadOrWritten()
         ' A settings file that can't be read, as a new start finds it: the next save writes a
         ' whole file in its place.
         File.WriteAllText(BotConfig.SettingString6, "<Settings><Interval value=""7""")
@@ -20,6 +20,10 @@ Public Class SettingsFileTests
         Dim saved As New XmlDocument
         saved.Load(BotConfig.SettingString6)
         Assert.Equal("45", saved.SelectSingleNode("/Settings/Interval/@value").Value)
+        ' An INI value that can't be read comes back empty, not as the text "False".
+        Using store As New SettingsStore
+            Assert.Equal("", store.ReadIniValue(Path.Combine(ProgramFixture.LastRoot, "none.ini"), "Section", "Key"))
+        End Using
 
         ' A gallery file whose folder is gone can't be written, and Save says so.
         BotConfig.SettingString7 = Path.Combine(ProgramFixture.LastRoot, "gone", "gallery.xml")
