@@ -97,11 +97,7 @@ Public Class MainFormTests
         ' path, which arms the timer again.
         app.OnUi(Sub() w.ChangeBackgroundCheck.Checked = True)
         Process.Start("xdotool", "key --window " & app.OnUi(Function() w.Handle).ToString() & " ctrl+F5").WaitForExit()
-        Dim box As Form = Nothing
-        ProgramFixture.WaitFor(Function()
-                                   box = app.OnUi(Function() Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = AppResources.Strings2.RunCountTitle))
-                                   Return box IsNot Nothing
-                               End Function)
+        Dim box As Form = app.WaitForDialog(Of Form)(AppResources.Strings2.RunCountTitle)
         app.OnUi(Sub()
                      box.Controls.OfType(Of TextBox)().Single().Text = "1e20"
                      box.AcceptButton.PerformClick()

@@ -78,12 +78,13 @@ Public Class ProgramFixture
     End Sub
 
     ''' <summary>
-    ''' Waits for a modal dialog of type TForm to open and returns it.
+    ''' Waits for a modal dialog of type TForm, with the given title if one is given, to open and
+    ''' returns it.
     ''' </summary>
-    Public Function WaitForDialog(Of TForm As Form)() As TForm
+    Public Function WaitForDialog(Of TForm As Form)(Optional ByVal title As String = Nothing) As TForm
         Dim found As TForm = Nothing
         WaitFor(Function()
-                    found = OnUi(Function() Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(f) f.Visible))
+                    found = OnUi(Function() Application.OpenForms.OfType(Of TForm)().FirstOrDefault(Function(f) f.Visible AndAlso (title Is Nothing OrElse f.Text = title)))
                     Return found IsNot Nothing
                 End Function)
         Return found
