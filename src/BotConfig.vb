@@ -13,7 +13,7 @@ Public Class BotConfig
     Public Shared MainWindow As MainForm
     Public Shared OptionsWindow As OptionsForm
 
-    Public Shared SettingString1, SettingString2, SettingString3, SettingString4, SettingString5, SettingString6, SettingString7, SettingString8 As String
+    Public Shared DataFolder, BackgroundFolder, SettingString3, SettingString4, SettingString5, OptionsFile, GalleryFile, SettingString8 As String
 
     'Files
     Public Const OptionsFilePath As String = "EvriZo.com\BackgroundBot\BackgroundBotOptions.xml"
@@ -21,14 +21,14 @@ Public Class BotConfig
 
     Public Const DefaultEnabled As Boolean = True
 
-    Public Shared SettingString9 As String
+    Public Shared BrowseStartFolder As String
 
     Private Const RunKeyPath As String = "HKEY_CURRENT_USER\Software\Microsoft\Windows\CurrentVersion\Run"
 
-    Public Shared FlagOne As Boolean = False
-    Public Shared FlagTwo As Boolean = False
+    Public Shared LogCalls As Boolean = False
+    Public Shared LogDetails As Boolean = False
 
-    Public Shared DefaultValue As String = AppResources.Strings2.NoValue()
+    Public Shared WallpaperFile As String = AppResources.Strings2.NoValue()
 
     Public Enum TimeUnit
         Second = 0

@@ -255,11 +255,11 @@ Public Class FolderDialog
             Using fBFolder As New FolderBrowserDialog
             Dim fiMypics As String = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
             ' The starting folder is chosen in this order: the typed path if it exists, then
-            ' SettingString9 if it exists, then My Pictures.
+            ' BrowseStartFolder if it exists, then My Pictures.
             If FolderTextBox.Text <> Strings2.H AndAlso IO.Directory.Exists(FolderTextBox.Text) Then
                 fiMypics = FolderTextBox.Text
-            ElseIf BotConfig.SettingString9 <> Strings2.H And IO.Directory.Exists(BotConfig.SettingString9) Then
-                fiMypics = BotConfig.SettingString9
+            ElseIf BotConfig.BrowseStartFolder <> Strings2.H And IO.Directory.Exists(BotConfig.BrowseStartFolder) Then
+                fiMypics = BotConfig.BrowseStartFolder
             End If
             With fBFolder
                 .Description = Strings2.aE

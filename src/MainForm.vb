@@ -23,12 +23,12 @@ Public Class MainForm
         BotConfig.MainWindow = Me
         ' The constants name their folders with backslashes; GDI+ needs real paths here.
         Dim appData As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        BotConfig.SettingString6 = Path.Combine(appData, Path.Combine(BotConfig.OptionsFilePath.Split("\"c)))
-        BotConfig.SettingString7 = Path.Combine(appData, Path.Combine(BotConfig.GalleryFilePath.Split("\"c)))
-        BotConfig.SettingString1 = Path.GetDirectoryName(BotConfig.SettingString6)
-        BotConfig.SettingString2 = Path.Combine(BotConfig.SettingString1, "BG")
-        Directory.CreateDirectory(BotConfig.SettingString2)
-        BotConfig.DefaultValue = Path.Combine(BotConfig.SettingString1, "Wallpaper.bmp")
+        BotConfig.OptionsFile = Path.Combine(appData, Path.Combine(BotConfig.OptionsFilePath.Split("\"c)))
+        BotConfig.GalleryFile = Path.Combine(appData, Path.Combine(BotConfig.GalleryFilePath.Split("\"c)))
+        BotConfig.DataFolder = Path.GetDirectoryName(BotConfig.OptionsFile)
+        BotConfig.BackgroundFolder = Path.Combine(BotConfig.DataFolder, "BG")
+        Directory.CreateDirectory(BotConfig.BackgroundFolder)
+        BotConfig.WallpaperFile = Path.Combine(BotConfig.DataFolder, "Wallpaper.bmp")
 
         SettingsManager.LoadSettings()
         RecordStore.Load()
@@ -112,9 +112,9 @@ Public Class MainForm
     ''' </summary>
     Public Sub ChangeBackground(ByVal bSaveNew As Boolean)
         Using capturer As New ScreenshotCapturer
-            If Not capturer.CaptureToFile(BotConfig.DefaultValue, bSaveNew) Then Return
+            If Not capturer.CaptureToFile(BotConfig.WallpaperFile, bSaveNew) Then Return
         End Using
-        SetDesktopWallpaper(BotConfig.DefaultValue)
+        SetDesktopWallpaper(BotConfig.WallpaperFile)
         If BotConfig.OptionsWindow IsNot Nothing Then BotConfig.OptionsWindow.UpdateFileLabels()
     End Sub
 

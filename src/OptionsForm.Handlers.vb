@@ -416,7 +416,7 @@ Partial Public Class OptionsForm
                 End If
 
                 ' A name that is not an existing file is tried again relative to the image folder.
-                If Not (IO.File.Exists(borderImagePath)) Then borderImagePath = Path.Combine(BotConfig.SettingString2, borderImagePath)
+                If Not (IO.File.Exists(borderImagePath)) Then borderImagePath = Path.Combine(BotConfig.BackgroundFolder, borderImagePath)
 
                 If IO.File.Exists(borderImagePath) Then
                     GetPreviewPicture().Load(borderImagePath)
@@ -444,7 +444,7 @@ Partial Public Class OptionsForm
 
                     ' Same fallback as for the border image: a name is resolved against the image
                     ' folder.
-                    If Not (IO.File.Exists(innerImagePath)) Then innerImagePath = Path.Combine(BotConfig.SettingString2, innerImagePath)
+                    If Not (IO.File.Exists(innerImagePath)) Then innerImagePath = Path.Combine(BotConfig.BackgroundFolder, innerImagePath)
 
                     If IO.File.Exists(innerImagePath) Then
                         GetBackgroundPicture().Load(innerImagePath)
@@ -517,11 +517,11 @@ Partial Public Class OptionsForm
     End Sub
 
     Private Sub ShowAboutInfo(ByVal sender As Object, ByVal e As EventArgs) Handles BorderImageBrowseButton.Click
-        MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.SettingString2, MsgBoxStyle.Information)
+        MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.BackgroundFolder, MsgBoxStyle.Information)
     End Sub
 
     Private Sub ShowPathInfo(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageBrowseButton.Click
-        MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.SettingString2, MsgBoxStyle.Information)
+        MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.BackgroundFolder, MsgBoxStyle.Information)
     End Sub
 
     Private Sub OpenFirstLink(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles BackgroundBotHelpLink.LinkClicked
@@ -539,7 +539,7 @@ Partial Public Class OptionsForm
     Private Sub OpenContainingFolder(ByVal sender As Object, ByVal e As EventArgs) Handles OpenOptionsFolderButton.Click
 
         ' This opens the folder that contains the file, not the file itself.
-        Process.Start(IO.Path.GetDirectoryName(BotConfig.SettingString6))
+        Process.Start(IO.Path.GetDirectoryName(BotConfig.OptionsFile))
 
     End Sub
 

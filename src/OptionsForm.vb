@@ -131,8 +131,8 @@ Partial Public Class OptionsForm
     ''' </summary>
     Private Sub LoadOutputFiles()
         ItemsList.Items.Clear()
-        If Not Directory.Exists(BotConfig.SettingString2) Then Return
-        For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
+        If Not Directory.Exists(BotConfig.BackgroundFolder) Then Return
+        For Each filePath As String In Directory.GetFiles(BotConfig.BackgroundFolder, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
             ' Only names are listed, so files with the same name in different subfolders show up
             ' more than once.
             ItemsList.Items.Add(Path.GetFileName(filePath))
@@ -143,8 +143,8 @@ Partial Public Class OptionsForm
     Private Sub LoadHistoryFiles()
         InnerImageList.Items.Clear()
         ' Reads the same folder and pattern as LoadOutputFiles.
-        If Not Directory.Exists(BotConfig.SettingString2) Then Return
-        For Each filePath As String In Directory.GetFiles(BotConfig.SettingString2, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
+        If Not Directory.Exists(BotConfig.BackgroundFolder) Then Return
+        For Each filePath As String In Directory.GetFiles(BotConfig.BackgroundFolder, AppResources.Strings2.ImageSearchPattern, SearchOption.AllDirectories)
             InnerImageList.Items.Add(Path.GetFileName(filePath))
         Next
         If InnerImageList.Items.Count > 0 Then InnerImageList.SelectedIndex = 0
@@ -194,7 +194,7 @@ Partial Public Class OptionsForm
 
     Private Sub LoadSettingsToControls()
         Try
-            If BotConfig.FlagOne Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
+            If BotConfig.LogCalls Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
             ' Set while controls are filled from the settings and cleared even on failure.
             _isDirty = True
             With SettingsManager.CurrentSettings
@@ -320,7 +320,7 @@ UseDefaultInterval:  FirstNumeric.Value = 30
 
     Public Sub SaveSettings()
         Try
-            If BotConfig.FlagOne Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
+            If BotConfig.LogCalls Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
             With SettingsManager.CurrentSettings
                 .LoopAudio = ChangeBackgroundCheck.Checked
                 .TimeUnit = PrimaryCombo.Text

@@ -208,8 +208,8 @@ Public Class RecordStore
 
             ' A missing file leaves _records as it is. Load never clears _records, so records
             ' already present stay and duplicate names are dropped by AddRecordWithData.
-            If Not File.Exists(BotConfig.SettingString7) Then Return
-            doc.Load(BotConfig.SettingString7)
+            If Not File.Exists(BotConfig.GalleryFile) Then Return
+            doc.Load(BotConfig.GalleryFile)
 
             For Each xnaTmp As XmlNode In doc.SelectNodes(AppResources.Strings2.Bb)
                 ' One list is reused for every record. This works only because
@@ -284,27 +284,27 @@ Public Class RecordStore
             Dim strFileMonitorHistor As String
             ' The old file is moved aside before writing. If writing then fails, the moved
             ' copy still holds the last saved content.
-            If System.IO.File.Exists(BotConfig.SettingString7) Then
-                strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BF) & AppResources.Strings2.GalleryBackupExtension))
+            If System.IO.File.Exists(BotConfig.GalleryFile) Then
+                strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.GalleryFile), (Path.GetFileNameWithoutExtension(BotConfig.GalleryFile) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BF) & AppResources.Strings2.GalleryBackupExtension))
 
                 ' If a backup with the first timestamp format already exists, the name is
                 ' built again with format BG. Any file still at that name is deleted, because
                 ' File.Move throws when the target exists.
                 If File.Exists(strFileMonitorHistor) Then
-                    strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.SettingString7), (Path.GetFileNameWithoutExtension(BotConfig.SettingString7) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BackupTimestampFormat) & AppResources.Strings2.GalleryBackupExtension))
+                    strFileMonitorHistor = Path.Combine(Path.GetDirectoryName(BotConfig.GalleryFile), (Path.GetFileNameWithoutExtension(BotConfig.GalleryFile) & AppResources.Strings2.ax & Date.Now.ToString(AppResources.Strings2.BackupTimestampFormat) & AppResources.Strings2.GalleryBackupExtension))
                     If File.Exists(strFileMonitorHistor) Then File.Delete(strFileMonitorHistor)
                 End If
-                File.Move(BotConfig.SettingString7, strFileMonitorHistor)
+                File.Move(BotConfig.GalleryFile, strFileMonitorHistor)
 
             End If
-            Using xtrFileAllMonitors As New XmlTextWriter(BotConfig.SettingString7, Encoding.UTF8) With {
+            Using xtrFileAllMonitors As New XmlTextWriter(BotConfig.GalleryFile, Encoding.UTF8) With {
                 .Formatting = Formatting.Indented,
                 .Indentation = 4
             }
 
             With xtrFileAllMonitors
                 .WriteStartDocument(False)
-                .WriteComment(BotConfig.SettingString7)
+                .WriteComment(BotConfig.GalleryFile)
                 .WriteStartElement(AppResources.Strings2.Bg)
 
                 For Each record As Record In _records.Values

@@ -74,7 +74,7 @@ Public Class ScreenshotCapturer
             'prep...
             Log.StartTimer()
             Log.Write(strMsgRenderStart, False)
-            If BotConfig.FlagOne Then If BotConfig.FlagTwo Then Log.Write(strMsgRenderStartDebug, False)
+            If BotConfig.LogCalls Then If BotConfig.LogDetails Then Log.Write(strMsgRenderStartDebug, False)
 
             'get rect of all screens (starting coords plus w/h)...
             Dim rect As Rectangle = mtdGetWholeDesktopSize()
@@ -118,8 +118,8 @@ Public Class ScreenshotCapturer
                         Dim strSaveBgTempJpg As String = strMsgUnknown
                         ' The per-screen file inserts the screen index before the extension,
                         ' so "wall.bmp" becomes "wall1.bmp" for the second screen. The value
-                        ' stays strMsgUnknown when the DefaultValue file does not exist.
-                        If BotConfig.DefaultValue <> strMsgUnknown Then strSaveBgTempJpg = Path.Combine(Path.GetDirectoryName(BotConfig.DefaultValue), Path.GetFileNameWithoutExtension(BotConfig.DefaultValue) & CStr(iScreenNumber) & Path.GetExtension(BotConfig.DefaultValue))
+                        ' stays strMsgUnknown when the wallpaper file does not exist.
+                        If BotConfig.WallpaperFile <> strMsgUnknown Then strSaveBgTempJpg = Path.Combine(Path.GetDirectoryName(BotConfig.WallpaperFile), Path.GetFileNameWithoutExtension(BotConfig.WallpaperFile) & CStr(iScreenNumber) & Path.GetExtension(BotConfig.WallpaperFile))
 
                         ' Grid mode removes this screen's saved canvas, so a later
                         ' free-placement run does not pick up an old one.
@@ -315,7 +315,7 @@ Public Class ScreenshotCapturer
                                 iTotalColsWidth += Me.intCanvasOverlayBorderThickness * (intImageCols + 1)
                                 iTotalRowsWidth += Me.intCanvasOverlayBorderThickness * (intImageRows + 1)
 
-                                If BotConfig.FlagTwo Then
+                                If BotConfig.LogDetails Then
                                     Log.Write(strMsgRenderWidth & CStr(iTotalColsWidth), False)
                                     Log.Write(strMsgRenderHeight & CStr(iTotalRowsWidth), False)
                                 End If
@@ -325,7 +325,7 @@ Public Class ScreenshotCapturer
                                 intTotalImgWidth = intImgCentrePadX - iTotalColsWidth
                                 intTotalImgHeight = intImgCentrePadY - iTotalRowsWidth
 
-                                If BotConfig.FlagTwo Then
+                                If BotConfig.LogDetails Then
                                     Log.Write(strMsgRenderRemainderWidth & CStr(intTotalImgWidth), False)
                                     Log.Write(strMsgRenderRemainderHeight & CStr(intTotalImgHeight), False)
                                 End If
@@ -386,7 +386,7 @@ Public Class ScreenshotCapturer
 
                             ElseIf bMaxWMaxHAligns Then
 
-                                If BotConfig.FlagTwo Then
+                                If BotConfig.LogDetails Then
                                     Log.Write(strMsgRenderMaxWidth & CStr(iMaxW), False)
                                     Log.Write(strMsgRenderMaxHeight & CStr(iMaxH), False)
                                 End If
@@ -396,7 +396,7 @@ Public Class ScreenshotCapturer
                                 intTotalImgWidth = iMaxW * intImageCols + Me.intCanvasOverlayBorderThickness * (intImageCols + 1)
                                 intTotalImgHeight = iMaxH * intImageRows + Me.intCanvasOverlayBorderThickness * (intImageRows + 1)
 
-                                If BotConfig.FlagTwo Then
+                                If BotConfig.LogDetails Then
                                     Log.Write(strMsgRenderWidth & CStr(intTotalImgWidth), False)
                                     Log.Write(strMsgRenderHeight & CStr(intTotalImgHeight), False)
                                 End If
@@ -404,7 +404,7 @@ Public Class ScreenshotCapturer
                                 intHorizSpaceRemainder = intImgCentrePadX - intTotalImgWidth
                                 intVertSpaceRemainder = intImgCentrePadY - intTotalImgHeight
 
-                                If BotConfig.FlagTwo Then
+                                If BotConfig.LogDetails Then
                                     Log.Write(strMsgRenderRemainderWidth & CStr(intHorizSpaceRemainder), False)
                                     Log.Write(strMsgRenderRemainderHeight & CStr(intVertSpaceRemainder), False)
                                 End If
@@ -664,8 +664,8 @@ Public Class ScreenshotCapturer
 
         ' Try the app's BG folder first, unless the value contains "<Previous>". A return of
         ' strMsgUnknown means no picture, and the caller skips drawing.
-        If Not SettingsManager.CurrentSettings.ClockFormat.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.ClockFormat)) Then
-            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.ClockFormat)
+        If Not SettingsManager.CurrentSettings.ClockFormat.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.ClockFormat)) Then
+            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.ClockFormat)
         ElseIf File.Exists(SettingsManager.CurrentSettings.ClockFormat) Then
             strReturnVar = SettingsManager.CurrentSettings.ClockFormat
         Else
@@ -681,8 +681,8 @@ Public Class ScreenshotCapturer
 
         Dim strReturnVar As String = strMsgUnknown
 
-        If Not SettingsManager.CurrentSettings.FontName.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.FontName)) Then
-            strReturnVar = Path.Combine(BotConfig.SettingString1, "BG", SettingsManager.CurrentSettings.FontName)
+        If Not SettingsManager.CurrentSettings.FontName.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.FontName)) Then
+            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.FontName)
         ElseIf File.Exists(SettingsManager.CurrentSettings.FontName) Then
             strReturnVar = SettingsManager.CurrentSettings.FontName
         Else
@@ -725,7 +725,7 @@ Public Class ScreenshotCapturer
                     ' A saved canvas is reused only at exactly the current canvas size. A
                     ' change of resolution or borders discards it.
                     If bgFile.Width = intImgCentrePadX AndAlso bgFile.Height = intImgCentrePadY Then
-                        If BotConfig.FlagTwo Then Log.Write(strMsgRenderLoadingWallpaper, False)
+                        If BotConfig.LogDetails Then Log.Write(strMsgRenderLoadingWallpaper, False)
                         ' Copying into a new bitmap and disposing the file-backed one releases
                         ' GDI+'s lock on the file. The canvas is later saved back to that same
                         ' path.
@@ -759,15 +759,15 @@ Public Class ScreenshotCapturer
 
         If Not bCanvasBgPicture Then
 
-            ' Grid mode deletes the DefaultValue file.
-            If File.Exists(BotConfig.DefaultValue) Then BotConfig.TryDeleteFile(BotConfig.DefaultValue)
+            ' Grid mode deletes the wallpaper file.
+            If File.Exists(BotConfig.WallpaperFile) Then BotConfig.TryDeleteFile(BotConfig.WallpaperFile)
 
             ' The cell width is the space left after cols + 1 gaps, split evenly. A 1840 wide
             ' canvas with 3 columns and gap 10 gives (1840 - 40) \ 3 = 600.
             canvasW = (intImgCentrePadX - intFullWidthNoMargin) \ intCanvasBgFreeformCols
             canvasH = (intImgCentrePadY - intFullHeightNoMargin) \ intCanvasBgFreeformRows
 
-            If BotConfig.FlagTwo Then
+            If BotConfig.LogDetails Then
                 Log.Write(strMsgRandomPadWidth & CStr(canvasW), False)
                 Log.Write(strMsgRandomPadHeight & CStr(canvasH), False)
             End If
@@ -785,7 +785,7 @@ Public Class ScreenshotCapturer
                 intMaxH(p) = intCanvasOverlayBorderThickness * (p + 1) + canvasH * p
             Next
 
-            If BotConfig.FlagTwo Then
+            If BotConfig.LogDetails Then
                 Log.Write(strMsgRandomPadMultipleWidth & CStr(intImgCentrePadX), False)
                 Log.Write(strMsgRandomPadMultipleHeight & CStr(intImgCentrePadY), False)
             End If
@@ -802,12 +802,12 @@ Public Class ScreenshotCapturer
             ' range.
             If canvasW < SettingsManager.CurrentSettings.FadeDuration Then
                 canvasW = SettingsManager.CurrentSettings.FadeDuration
-                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
+                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
             End If
 
             If canvasH < SettingsManager.CurrentSettings.FadeDuration Then
                 canvasH = SettingsManager.CurrentSettings.FadeDuration
-                If BotConfig.FlagTwo Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
+                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
             End If
 
         End If
@@ -964,7 +964,7 @@ Public Class ScreenshotCapturer
 
             Dim i As Integer
             For i = 0 To Screen.AllScreens.Count - 1
-                Dim strSaveBgTempJpg As String = Path.Combine(Path.GetDirectoryName(BotConfig.DefaultValue), Path.GetFileNameWithoutExtension(BotConfig.DefaultValue) & CStr(i) & Path.GetExtension(BotConfig.DefaultValue))
+                Dim strSaveBgTempJpg As String = Path.Combine(Path.GetDirectoryName(BotConfig.WallpaperFile), Path.GetFileNameWithoutExtension(BotConfig.WallpaperFile) & CStr(i) & Path.GetExtension(BotConfig.WallpaperFile))
 
                 If File.Exists(strSaveBgTempJpg) Then BotConfig.TryDeleteFile(strSaveBgTempJpg)
             Next

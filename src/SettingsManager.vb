@@ -123,7 +123,7 @@ Public Class SettingsManager
                 Return True
             Else
                 'if we can't see the file for any reason, start from an empty document
-                If Not System.IO.File.Exists(BotConfig.SettingString6) Then
+                If Not System.IO.File.Exists(BotConfig.OptionsFile) Then
                     If xml Is Nothing Then
                         xml = settingbase()
                     End If
@@ -134,7 +134,7 @@ Public Class SettingsManager
                 End If
 
 
-                Dim fi As New System.IO.FileInfo(BotConfig.SettingString6)
+                Dim fi As New System.IO.FileInfo(BotConfig.OptionsFile)
 
                 If xml Is Nothing OrElse fi.LastWriteTime <> lastRead Then
                     lastRead = fi.LastWriteTime
@@ -142,7 +142,7 @@ Public Class SettingsManager
                     ' If Load throws, xml is already a new empty document and lastRead is already
                     ' updated, so the early return above keeps serving that empty document.
                     ' Readers then find no keys and return their defaults.
-                    xml.Load(BotConfig.SettingString6)
+                    xml.Load(BotConfig.OptionsFile)
                 End If
                 Return True
             End If
@@ -759,10 +759,10 @@ Public Class SettingsManager
             If Not xml Is Nothing Then
                 ' This creates the settings folder on the first save, so xml.Save does not fail on
                 ' a missing directory.
-                If Not IO.Directory.Exists(IO.Path.GetDirectoryName(BotConfig.SettingString6)) Then
-                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(BotConfig.SettingString6))
+                If Not IO.Directory.Exists(IO.Path.GetDirectoryName(BotConfig.OptionsFile)) Then
+                    IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(BotConfig.OptionsFile))
                 End If
-                xml.Save(BotConfig.SettingString6)
+                xml.Save(BotConfig.OptionsFile)
             End If
         Catch ex As Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name + Strings2.LogSeparator() + ex.Message, False)
@@ -1015,8 +1015,8 @@ Public Class SettingsManager
                 nodeKey.Attributes.Append(attrValue)
             End If
 
-            If Not IO.Directory.Exists(IO.Path.GetDirectoryName(BotConfig.SettingString6)) Then
-                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(BotConfig.SettingString6))
+            If Not IO.Directory.Exists(IO.Path.GetDirectoryName(BotConfig.OptionsFile)) Then
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(BotConfig.OptionsFile))
             End If
             writesettings()
 

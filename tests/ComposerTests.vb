@@ -38,11 +38,11 @@ Public Class ComposerTests
                                     .PreviewWidth = 20 : .PreviewHeight = 30 : .FadeDuration = 48
                                 End With
                                 Using capturer As New ScreenshotCapturer
-                                    Return capturer.CaptureToFile(BotConfig.DefaultValue, saveNew)
+                                    Return capturer.CaptureToFile(BotConfig.WallpaperFile, saveNew)
                                 End Using
                             End Function)
         Finally
-            composite = If(File.Exists(BotConfig.DefaultValue), New Bitmap(New MemoryStream(File.ReadAllBytes(BotConfig.DefaultValue))), Nothing)
+            composite = If(File.Exists(BotConfig.WallpaperFile), New Bitmap(New MemoryStream(File.ReadAllBytes(BotConfig.WallpaperFile))), Nothing)
             SettingsManager.WatchedFiles.AddRange(watched)
             app.OnUi(Sub()
                          Dim restored As SettingsManager.SettingsSnapshot = saved

@@ -37,21 +37,21 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub SecondLaunchWithTheChangeSwitchChangesTheWallpaperInTheRunningCopy()
-        If File.Exists(BotConfig.DefaultValue) Then File.Delete(BotConfig.DefaultValue)
+        If File.Exists(BotConfig.WallpaperFile) Then File.Delete(BotConfig.WallpaperFile)
         Using second As Process = Launch("-change", "-minimized")
             Assert.True(second.WaitForExit(30000))
         End Using
-        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue) AndAlso Not SettingsManager.PauseWhenFullscreen)
+        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.WallpaperFile) AndAlso Not SettingsManager.PauseWhenFullscreen)
         Assert.True(SettingsManager.MinimizeOnStart)
 
         ' A later plain second launch brings the hidden window back and changes nothing.
-        File.Delete(BotConfig.DefaultValue)
+        File.Delete(BotConfig.WallpaperFile)
         app.OnUi(Sub() BotConfig.OptionsWindow.Hide())
         Using plain As Process = Launch()
             Assert.True(plain.WaitForExit(30000))
         End Using
         ProgramFixture.WaitFor(Function() app.OnUi(Function() BotConfig.OptionsWindow.Visible))
-        Assert.False(File.Exists(BotConfig.DefaultValue))
+        Assert.False(File.Exists(BotConfig.WallpaperFile))
     End Sub
 
     <Fact>
@@ -81,13 +81,13 @@ Public Class MainFormTests
     <Fact>
     Public Sub ChangeButtonWritesTheWallpaperAndTheDesktopValues()
         Dim w As OptionsForm = BotConfig.OptionsWindow
-        If File.Exists(BotConfig.DefaultValue) Then File.Delete(BotConfig.DefaultValue)
+        If File.Exists(BotConfig.WallpaperFile) Then File.Delete(BotConfig.WallpaperFile)
         app.OnUi(Sub() w.ActionButton.PerformClick())
-        Using wallpaper As New Bitmap(New MemoryStream(File.ReadAllBytes(BotConfig.DefaultValue)))
+        Using wallpaper As New Bitmap(New MemoryStream(File.ReadAllBytes(BotConfig.WallpaperFile)))
             Assert.Equal(Screen.PrimaryScreen.Bounds.Size, wallpaper.Size)
         End Using
         Dim desktop As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop")
-        Assert.Equal(BotConfig.DefaultValue, desktop.GetValue("Wallpaper"))
+        Assert.Equal(BotConfig.WallpaperFile, desktop.GetValue("Wallpaper"))
         Assert.Equal("1", desktop.GetValue("TileWallpaper"))
         Assert.Equal("0", desktop.GetValue("WallpaperStyle"))
         Assert.Contains(app.OnUi(Function() w.UserLabel.Text), SampleLoader.SamplePaths.Select(Function(p) Path.GetFileName(p)))

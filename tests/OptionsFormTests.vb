@@ -51,7 +51,7 @@ Public Class OptionsFormTests
                      w.SaveButton.PerformClick()
                  End Sub)
         Dim file As New XmlDocument
-        file.Load(BotConfig.SettingString6)
+        file.Load(BotConfig.OptionsFile)
         Assert.Equal("7", file.SelectSingleNode("/Settings/Interval/@value").Value)
         Assert.Equal("hours", file.SelectSingleNode("/Settings/IntervalUnit/@value").Value)
         Assert.Equal("25", file.SelectSingleNode("/Settings/ScatterMinPercent/@value").Value)

@@ -22,14 +22,14 @@ Public Class RestartTests
     <Fact>
     Public Sub ExitWritesTheFilesThatANewStartReadsBack()
         Dim root As String = ProgramFixture.LastRoot
-        Assert.True(File.Exists(BotConfig.SettingString6))
-        Assert.True(File.Exists(BotConfig.SettingString7))
+        Assert.True(File.Exists(BotConfig.OptionsFile))
+        Assert.True(File.Exists(BotConfig.GalleryFile))
         ' Closing saved what the window showed: the start's -minutes=120 and -idle=1000.
         SettingsManager.LoadSettings()
         Assert.Equal(120, SettingsManager.CurrentSettings.IntervalValue)
         Assert.Equal(AppResources.Strings2.UnitMinutes, SettingsManager.CurrentSettings.TimeUnit)
         Assert.Equal(1000, SettingsManager.CurrentSettings.IdleSeconds)
-        File.Delete(BotConfig.DefaultValue)
+        File.Delete(BotConfig.WallpaperFile)
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppBackgrounds.exe")
         Dim logFile As String = Path.ChangeExtension(exe, ".log")
         File.Delete(logFile)
@@ -42,7 +42,7 @@ Public Class RestartTests
         start.EnvironmentVariables("XDG_CONFIG_HOME") = Path.Combine(root, ".config")
         Using newStart As Process = Process.Start(start)
             Try
-                ProgramFixture.WaitFor(Function() File.Exists(BotConfig.DefaultValue))
+                ProgramFixture.WaitFor(Function() File.Exists(BotConfig.WallpaperFile))
                 Threading.Thread.Sleep(500)
             Finally
                 newStart.Kill()
