@@ -1015,7 +1015,7 @@ Public Class ScreenshotCapturer
     Private disposedValue As Boolean ' To detect redundant calls
 
     ' IDisposable
-    Protected Overridable Sub Dispose5(disposing As Boolean)
+    Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
                 'dispose managed state (managed objects).
@@ -1026,7 +1026,7 @@ Public Class ScreenshotCapturer
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dispose5(True)
+        Dispose(True)
     End Sub
 #End Region
 End Class

@@ -325,7 +325,7 @@ Public Class SettingsStore
     ''' <summary>
     ''' Called from IDisposable.Dispose.
     ''' </summary>
-    Protected Overridable Sub Dispose3(ByVal disposing As Boolean)
+    Protected Overridable Overloads Sub Dispose(ByVal disposing As Boolean)
         If Not Me.IsDisposed Then
             If disposing Then
             End If
@@ -334,11 +334,11 @@ Public Class SettingsStore
     End Sub
 
     ''' <summary>
-    ''' Dispose's of object. Invokes Dispose3(True).
+    ''' Dispose's of object. Invokes Dispose(True).
     ''' </summary>
     Public Overloads Sub Dispose() Implements IDisposable.Dispose
         ' This should be called if explicitly disposed
-        Me.Dispose3(True)
+        Me.Dispose(True)
     End Sub
 
 #End Region
