@@ -36,7 +36,7 @@ Public Class MainForm
         parser.ParseArguments(CommandLine.ToArray(), False)
         If parser.Arguments.Count > 0 Then SettingsManager.ParseEntries(parser)
         ' Folders from the command line went into their own gallery; show them next.
-        If SettingsManager.WatchedFolders.Count > 0 Then SettingsManager.CurrentSettings.LayoutName = Strings2.RecordFolders
+        If SettingsManager.WatchedFolders.Count > 0 Then SettingsManager.CurrentSettings.GalleryName = Strings2.RecordFolders
 
         TrayIcon.Icon = CType(New System.ComponentModel.ComponentResourceManager(GetType(OptionsForm)).GetObject("$this.Icon"), Icon)
         TrayIcon.Text = Application.ProductName
@@ -71,7 +71,7 @@ Public Class MainForm
         CycleTimer.Enabled = False
         Try
             With SettingsManager.CurrentSettings
-                If Not .LoopAudio Then Return
+                If Not .TimedChange Then Return
                 Dim unit As BotConfig.TimeUnit = BotConfig.TimeUnit.Minute
                 If .TimeUnit = Strings2.UnitSeconds Then unit = BotConfig.TimeUnit.Second
                 If .TimeUnit = Strings2.UnitHours Then unit = BotConfig.TimeUnit.Hour
@@ -170,7 +170,7 @@ Public Class MainForm
     End Sub
 
     Private Sub TrayIcon_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles TrayIcon.DoubleClick
-        If SettingsManager.CurrentSettings.ShowHelp Then ChangeNow() Else ShowWallpaperForm()
+        If SettingsManager.CurrentSettings.DoubleClickChanges Then ChangeNow() Else ShowWallpaperForm()
     End Sub
 
     Private Sub OptionsMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OptionsMenuItem.Click

@@ -146,10 +146,10 @@ Partial Public Class OptionsForm
 
             ' The setting is copied before the guard, so it is kept even when the startup entry is
             ' not updated.
-            SettingsManager.CurrentSettings.MuteAudio = OptionThree.Checked
+            SettingsManager.CurrentSettings.RunAtStart = OptionThree.Checked
             If _isInitialized Then Return
 
-            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.MuteAudio, SettingsManager.CurrentSettings.ShowCursor)
+            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.RunAtStart, SettingsManager.CurrentSettings.StartMinimized)
 
         Catch ex As System.Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
@@ -167,10 +167,10 @@ Partial Public Class OptionsForm
 
             ' As with RunAtStartup, the value is stored first and the startup entry is rewritten
             ' only when _isInitialized is not set.
-            SettingsManager.CurrentSettings.ShowCursor = OptionSeven.Checked
+            SettingsManager.CurrentSettings.StartMinimized = OptionSeven.Checked
             If _isInitialized Then Return
 
-            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.MuteAudio, SettingsManager.CurrentSettings.ShowCursor)
+            BotConfig.UpdateStartupEntry(SettingsManager.CurrentSettings.RunAtStart, SettingsManager.CurrentSettings.StartMinimized)
 
         Catch ex As System.Exception
             Log.Write(System.Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
@@ -190,7 +190,7 @@ Partial Public Class OptionsForm
         Try
 
             ' The name becomes current before the lookup, even if no record by that name exists.
-            SettingsManager.CurrentSettings.LayoutName = recordName
+            SettingsManager.CurrentSettings.GalleryName = recordName
             ' Clearing first means a missing record leaves the list empty.
             ItemList.Items.Clear()
             Dim foundRecord As RecordStore.Record = RecordStore.FindRecord(recordName)
@@ -422,7 +422,7 @@ Partial Public Class OptionsForm
                     GetPreviewPicture().Load(borderImagePath)
                     ' The combo text is stored, not the resolved path, and only when the file was
                     ' found.
-                    SettingsManager.CurrentSettings.ClockFormat = GetItemsList().Text
+                    SettingsManager.CurrentSettings.BorderPicture = GetItemsList().Text
                 End If
             End If
 
@@ -448,7 +448,7 @@ Partial Public Class OptionsForm
 
                     If IO.File.Exists(innerImagePath) Then
                         GetBackgroundPicture().Load(innerImagePath)
-                        SettingsManager.CurrentSettings.FontName = GetInnerImageList().Text
+                        SettingsManager.CurrentSettings.CanvasPicture = GetInnerImageList().Text
                     End If
                 End If
             End If
@@ -561,7 +561,7 @@ Partial Public Class OptionsForm
     Private Sub OnOptionNChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DoubleClickCheck.CheckedChanged
 
         If _isDirty Then Return
-        SettingsManager.CurrentSettings.ShowHelp = GetDoubleClickCheck().Checked
+        SettingsManager.CurrentSettings.DoubleClickChanges = GetDoubleClickCheck().Checked
 
     End Sub
 
@@ -569,11 +569,11 @@ Partial Public Class OptionsForm
 
         ' The setting is written only when neither flag is set. The enabled states below follow
         ' the stored setting, not the checkbox.
-        If Not _isInitialized And Not _isDirty Then SettingsManager.CurrentSettings.LoopAudio = GetChangeBackgroundCheck().Checked
+        If Not _isInitialized And Not _isDirty Then SettingsManager.CurrentSettings.TimedChange = GetChangeBackgroundCheck().Checked
 
-        GetChangeBackgroundLabel().Enabled = SettingsManager.CurrentSettings.LoopAudio
-        FirstNumeric.Enabled = SettingsManager.CurrentSettings.LoopAudio
-        PrimaryCombo.Enabled = SettingsManager.CurrentSettings.LoopAudio
+        GetChangeBackgroundLabel().Enabled = SettingsManager.CurrentSettings.TimedChange
+        FirstNumeric.Enabled = SettingsManager.CurrentSettings.TimedChange
+        PrimaryCombo.Enabled = SettingsManager.CurrentSettings.TimedChange
         ' The timer is started on every toggle, whether or not the setting changed.
         My.Forms.MainForm.StartTimer()
 

@@ -59,9 +59,9 @@ Partial Public Class OptionsForm
             _isClosing = True
             SaveSettings()
             BotConfig.OptionsWindow = Nothing
-            ' When LockPosition is on and the user closed this window, only this window closes;
+            ' When HideOnClose is on and the user closed this window, only this window closes;
             ' any other case closes MainForm as well.
-            If SettingsManager.CurrentSettings.LockPosition AndAlso e.CloseReason = CloseReason.UserClosing Then
+            If SettingsManager.CurrentSettings.HideOnClose AndAlso e.CloseReason = CloseReason.UserClosing Then
             Else : My.Forms.MainForm.Close()
             End If
             _isClosing = False
@@ -119,8 +119,8 @@ Partial Public Class OptionsForm
                 BackgroundBotTrialLink.Visible = False
             Else : BackgroundBotTrialLink.Text = String.Format(AppResources.Strings2.TrialStatusFormat, TrialManager.ElapsedDays(), TrialManager.TrialLength(), TrialManager.WarningDays())
             End If
-            ' The fourth tab is kept only when StartMinimized is on.
-            If Not SettingsManager.CurrentSettings.StartMinimized Then MainTabs.TabPages.Remove(FourthTab)
+            ' The fourth tab is kept only when ShowLog is on.
+            If Not SettingsManager.CurrentSettings.ShowLog Then MainTabs.TabPages.Remove(FourthTab)
         Catch ex As Exception
             Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
         End Try
@@ -179,12 +179,12 @@ Partial Public Class OptionsForm
             ' created and made the current layout.
             If RecordStore._records.Count = 0 Then
                 RecordStore.AddRecordWithRule(AppResources.Strings2.DefaultRecordName, Date.Now, Environment.GetFolderPath(Environment.SpecialFolder.MyPictures), False)
-                SettingsManager.CurrentSettings.LayoutName = AppResources.Strings2.DefaultRecordName
+                SettingsManager.CurrentSettings.GalleryName = AppResources.Strings2.DefaultRecordName
             End If
             For Each record As RecordStore.Record In RecordStore._records.Values
                 SecondCombo.Items.Add(record.Name)
                 ' The match ignores case, but the combo shows the name as stored in the settings.
-                If record.Name.ToUpper = SettingsManager.CurrentSettings.LayoutName.ToUpper Then SecondCombo.Text = SettingsManager.CurrentSettings.LayoutName
+                If record.Name.ToUpper = SettingsManager.CurrentSettings.GalleryName.ToUpper Then SecondCombo.Text = SettingsManager.CurrentSettings.GalleryName
             Next
             If SettingsManager.CurrentSettings.IsDirty Then Call SettingsManager.CenterFormPosition(Me, AppResources.Strings2.OptionsFormKey, False)
         Catch ex As Exception
@@ -198,7 +198,7 @@ Partial Public Class OptionsForm
             ' Set while controls are filled from the settings and cleared even on failure.
             _isDirty = True
             With SettingsManager.CurrentSettings
-                ChangeBackgroundCheck.Checked = .LoopAudio
+                ChangeBackgroundCheck.Checked = .TimedChange
                 ' A stored interval is used only with one of the three known units and a value
                 ' above 0; anything else falls back to 30 of the default unit.
                 If .TimeUnit = AppResources.Strings2.IntervalUnit1 Then
@@ -226,63 +226,63 @@ UseDefaultInterval:  FirstNumeric.Value = 30
                 Dim screenIndex As Integer = ExcludeList.SelectedIndex
                 LoadEntryControls(screenIndex)
                 ' Follows whether a startup entry exists, whatever was stored.
-                If BotConfig.HasStartupEntry() Then .MuteAudio = True Else .MuteAudio = False
-                ' OptionSeven can only be checked while MuteAudio is on.
-                If .MuteAudio Then OptionSeven.Checked = .ShowCursor Else OptionSeven.Checked = False
-                ' Each preview size must lie between the default PreviewWidth and the default
-                ' PreviewHeight and be a multiple of 5, or it is reset. With bounds of 10 and 90,
-                ' a width of 47 becomes 10.
-                If .PreviewWidth < SettingsManager.DefaultSettings.PreviewWidth Or .PreviewWidth > SettingsManager.DefaultSettings.PreviewHeight Or .PreviewWidth Mod 5 <> 0 Then .PreviewWidth = SettingsManager.DefaultSettings.PreviewWidth
-                If .PreviewHeight < SettingsManager.DefaultSettings.PreviewWidth Or .PreviewHeight > SettingsManager.DefaultSettings.PreviewHeight Or .PreviewHeight Mod 5 <> 0 Then .PreviewHeight = SettingsManager.DefaultSettings.PreviewHeight
-                ' Width is kept no larger than height; 80 and 20 become 20 and 80.
-                If .PreviewWidth > .PreviewHeight Then
-                    Dim temp As Integer = .PreviewWidth
-                    .PreviewWidth = .PreviewHeight
-                    .PreviewHeight = temp
+                If BotConfig.HasStartupEntry() Then .RunAtStart = True Else .RunAtStart = False
+                ' OptionSeven can only be checked while RunAtStart is on.
+                If .RunAtStart Then OptionSeven.Checked = .StartMinimized Else OptionSeven.Checked = False
+                ' Each scatter percentage must lie between the default ScatterMinPercent and the default
+                ' ScatterMaxPercent and be a multiple of 5, or it is reset. With bounds of 10 and 90,
+                ' a minimum of 47 becomes 10.
+                If .ScatterMinPercent < SettingsManager.DefaultSettings.ScatterMinPercent Or .ScatterMinPercent > SettingsManager.DefaultSettings.ScatterMaxPercent Or .ScatterMinPercent Mod 5 <> 0 Then .ScatterMinPercent = SettingsManager.DefaultSettings.ScatterMinPercent
+                If .ScatterMaxPercent < SettingsManager.DefaultSettings.ScatterMinPercent Or .ScatterMaxPercent > SettingsManager.DefaultSettings.ScatterMaxPercent Or .ScatterMaxPercent Mod 5 <> 0 Then .ScatterMaxPercent = SettingsManager.DefaultSettings.ScatterMaxPercent
+                ' The minimum is kept no larger than the maximum; 80 and 20 become 20 and 80.
+                If .ScatterMinPercent > .ScatterMaxPercent Then
+                    Dim temp As Integer = .ScatterMinPercent
+                    .ScatterMinPercent = .ScatterMaxPercent
+                    .ScatterMaxPercent = temp
                 End If
-                OptionThree.Checked = .MuteAudio
+                OptionThree.Checked = .RunAtStart
                 EncryptCheck.Checked = .ErrorReporter
                 ' A NumericUpDown throws on a value outside its Minimum to Maximum range, which
                 ' ends the whole load there and leaves later controls unset.
                 LimitInput.Value = .IdleSeconds
                 CompressCheck.Checked = .ConfirmExit
                 ShowHiddenCheck.Checked = .HighContrast
-                CacheSizeText.Text = .FadeDuration
-                EnableLogCheck.Checked = .UseAnimation
+                CacheSizeText.Text = .SmallestSize
+                EnableLogCheck.Checked = .LogPictures
                 ConfirmCheck.Checked = .ReduceMotion
                 UseProxyCheck.Checked = .ShowPreview
-                ScatterMinPercentCombo.Text = .PreviewWidth
-                ScatterMaxPercentCombo.Text = .PreviewHeight
-                ShowLogCheck.Checked = .StartMinimized
+                ScatterMinPercentCombo.Text = .ScatterMinPercent
+                ScatterMaxPercentCombo.Text = .ScatterMaxPercent
+                ShowLogCheck.Checked = .ShowLog
                 OptionEight.Checked = .AutoHide
-                OptionOne.Checked = .LockPosition
-                DoubleClickCheck.Checked = .ShowHelp
+                OptionOne.Checked = .HideOnClose
+                DoubleClickCheck.Checked = .DoubleClickChanges
                 EnableCacheCheck.Checked = .DarkMode
                 AutoRefreshCheck.Checked = .EnableHotkeys
-                BorderColorRadio.Checked = .ShowClock
-                BorderImageRadio.Checked = Not .ShowClock
+                BorderColorRadio.Checked = .BorderIsColor
+                BorderImageRadio.Checked = Not .BorderIsColor
                 ' Text is passed ByRef, so VB writes the value back to the property after the call
                 ' returns.
-                AssignValue(ItemsList.Text, .ClockFormat)
-                SecondCaptionLabel.BackColor = .ClockColor
-                LocalRadio.Checked = .ShowSeconds
-                RemoteRadio.Checked = .ShowDate
-                InnerColorRadio.Checked = .ShowBorder
-                InnerImageRadio.Checked = Not .ShowBorder
-                AssignValue(InnerImageList.Text, .FontName)
-                FirstCaptionLabel.BackColor = .BorderColor
-                InnerImageTileRadio.Checked = .AllowDrag
-                InnerImageStretchRadio.Checked = .KeepOnTop
-                BackgroundSameAsBorderCheck.Checked = .ShowStatus
-                OptionFive.Checked = .UseAltMode
-                ThirdNumeric.Value = .OpacityLevel
-                ThirdCaptionLabel.BackColor = .BackgroundColor
-                FourthCaptionLabel.BackColor = .ForegroundColor
-                OptionSix.Checked = .ShowTitle
-                FourthNumeric.Value = .ScaleLevel
-                ErrorLabel.BackColor = .GridColor
-                WarningLabel.BackColor = .GridLineColor
-                VerboseCheck.Checked = .UseGrid
+                AssignValue(ItemsList.Text, .BorderPicture)
+                SecondCaptionLabel.BackColor = .BorderColor
+                LocalRadio.Checked = .BorderPictureTiled
+                RemoteRadio.Checked = .BorderPictureStretched
+                InnerColorRadio.Checked = .CanvasIsColor
+                InnerImageRadio.Checked = Not .CanvasIsColor
+                AssignValue(InnerImageList.Text, .CanvasPicture)
+                FirstCaptionLabel.BackColor = .CanvasColor
+                InnerImageTileRadio.Checked = .CanvasPictureTiled
+                InnerImageStretchRadio.Checked = .CanvasPictureStretched
+                BackgroundSameAsBorderCheck.Checked = .CanvasAsBorder
+                OptionFive.Checked = .OuterLine
+                ThirdNumeric.Value = .OuterLineWidth
+                ThirdCaptionLabel.BackColor = .OuterLineLight
+                FourthCaptionLabel.BackColor = .OuterLineDark
+                OptionSix.Checked = .EdgeLines
+                FourthNumeric.Value = .EdgeLineWidth
+                ErrorLabel.BackColor = .EdgeLineLight
+                WarningLabel.BackColor = .EdgeLineDark
+                VerboseCheck.Checked = .CellOutlines
             End With
             _isDirty = False
         Catch ex As Exception
@@ -294,17 +294,17 @@ UseDefaultInterval:  FirstNumeric.Value = 30
     Private Sub LoadEntryControls(ByVal screenIndex As Integer)
         With SettingsManager.CurrentSettings
             ' Every per-screen array must have an entry at screenIndex.
-            MinSizeInput.Value = .TopMargins(screenIndex)
-            MaxSizeInput.Value = .BottomMargins(screenIndex)
-            LoggingCheck.Checked = .ScreenEnabled(screenIndex)
-            OptionFour.Checked = .ScreenMuted(screenIndex)
+            MinSizeInput.Value = .Rows(screenIndex)
+            MaxSizeInput.Value = .Columns(screenIndex)
+            LoggingCheck.Checked = .Scattered(screenIndex)
+            OptionFour.Checked = .Captions(screenIndex)
             Try
-                ThreadCountInput.Value = .WidthLimits(screenIndex)
-                PortInput.Value = .HeightLimits(screenIndex)
-                RetryCountInput.Value = .LeftLimits(screenIndex)
-                TimeoutInput.Value = .RightLimits(screenIndex)
+                ThreadCountInput.Value = .BorderLeft(screenIndex)
+                PortInput.Value = .BorderTop(screenIndex)
+                RetryCountInput.Value = .BorderRight(screenIndex)
+                TimeoutInput.Value = .BorderBottom(screenIndex)
             Finally : End Try
-            SecondNumeric.Value = .LeftMargins(screenIndex)
+            SecondNumeric.Value = .Spacing(screenIndex)
         End With
         ' Captions number screens from 1 while the arrays count from 0.
         ModeGroup.Text = AppResources.Strings2.ScreenSettingsPrefix & screenIndex + 1 & AppResources.Strings2.ScreenSettingsSuffix
@@ -322,53 +322,53 @@ UseDefaultInterval:  FirstNumeric.Value = 30
         Try
             If BotConfig.LogCalls Then Log.Write(Reflection.MethodBase.GetCurrentMethod().Name, False)
             With SettingsManager.CurrentSettings
-                .LoopAudio = ChangeBackgroundCheck.Checked
+                .TimedChange = ChangeBackgroundCheck.Checked
                 .TimeUnit = PrimaryCombo.Text
                 .IntervalValue = FirstNumeric.Value
                 ' Only the screen selected in the list is written back; the other screens keep the
                 ' values they were loaded with.
                 Dim screenIndex As Integer = ExcludeList.SelectedIndex
                 SaveEntryControls(screenIndex)
-                .MuteAudio = OptionThree.Checked
-                .ShowCursor = OptionSeven.Checked
+                .RunAtStart = OptionThree.Checked
+                .StartMinimized = OptionSeven.Checked
                 .ErrorReporter = EncryptCheck.Checked
                 .IdleSeconds = LimitInput.Value
                 .ConfirmExit = CompressCheck.Checked
                 .HighContrast = ShowHiddenCheck.Checked
-                .FadeDuration = CacheSizeText.Text
-                .UseAnimation = EnableLogCheck.Checked
+                .SmallestSize = CacheSizeText.Text
+                .LogPictures = EnableLogCheck.Checked
                 .ReduceMotion = ConfirmCheck.Checked
                 .ShowPreview = UseProxyCheck.Checked
                 ' The combo text is converted to a number here; if that throws, the save stops and
                 ' the fields after it keep their old values.
-                .PreviewWidth = ScatterMinPercentCombo.Text
-                .PreviewHeight = ScatterMaxPercentCombo.Text
-                .StartMinimized = ShowLogCheck.Checked
+                .ScatterMinPercent = ScatterMinPercentCombo.Text
+                .ScatterMaxPercent = ScatterMaxPercentCombo.Text
+                .ShowLog = ShowLogCheck.Checked
                 .AutoHide = OptionEight.Checked
-                .LockPosition = OptionOne.Checked
-                .ShowHelp = DoubleClickCheck.Checked
+                .HideOnClose = OptionOne.Checked
+                .DoubleClickChanges = DoubleClickCheck.Checked
                 .DarkMode = EnableCacheCheck.Checked
                 .EnableHotkeys = AutoRefreshCheck.Checked
-                .ShowClock = BorderColorRadio.Checked
-                .ClockFormat = ItemsList.Text
-                .ClockColor = SecondCaptionLabel.BackColor
-                .ShowSeconds = LocalRadio.Checked
-                .ShowDate = RemoteRadio.Checked
-                .ShowBorder = InnerColorRadio.Checked
-                .FontName = InnerImageList.Text
-                .BorderColor = FirstCaptionLabel.BackColor
-                .AllowDrag = InnerImageTileRadio.Checked
-                .KeepOnTop = InnerImageStretchRadio.Checked
-                .ShowStatus = BackgroundSameAsBorderCheck.Checked
-                .UseAltMode = OptionFive.Checked
-                .OpacityLevel = ThirdNumeric.Value
-                .BackgroundColor = ThirdCaptionLabel.BackColor
-                .ForegroundColor = FourthCaptionLabel.BackColor
-                .ShowTitle = OptionSix.Checked
-                .ScaleLevel = FourthNumeric.Value
-                .GridColor = ErrorLabel.BackColor
-                .GridLineColor = WarningLabel.BackColor
-                .UseGrid = VerboseCheck.Checked
+                .BorderIsColor = BorderColorRadio.Checked
+                .BorderPicture = ItemsList.Text
+                .BorderColor = SecondCaptionLabel.BackColor
+                .BorderPictureTiled = LocalRadio.Checked
+                .BorderPictureStretched = RemoteRadio.Checked
+                .CanvasIsColor = InnerColorRadio.Checked
+                .CanvasPicture = InnerImageList.Text
+                .CanvasColor = FirstCaptionLabel.BackColor
+                .CanvasPictureTiled = InnerImageTileRadio.Checked
+                .CanvasPictureStretched = InnerImageStretchRadio.Checked
+                .CanvasAsBorder = BackgroundSameAsBorderCheck.Checked
+                .OuterLine = OptionFive.Checked
+                .OuterLineWidth = ThirdNumeric.Value
+                .OuterLineLight = ThirdCaptionLabel.BackColor
+                .OuterLineDark = FourthCaptionLabel.BackColor
+                .EdgeLines = OptionSix.Checked
+                .EdgeLineWidth = FourthNumeric.Value
+                .EdgeLineLight = ErrorLabel.BackColor
+                .EdgeLineDark = WarningLabel.BackColor
+                .CellOutlines = VerboseCheck.Checked
             End With
         Catch ex As Exception
             Log.Write(Reflection.MethodBase.GetCurrentMethod().Name & AppResources.Strings2.ErrorSeparator & ex.Message, False)
@@ -377,26 +377,26 @@ UseDefaultInterval:  FirstNumeric.Value = 30
 
     Private Sub SaveEntryControls(ByVal screenIndex As Integer)
         With SettingsManager.CurrentSettings
-            .TopMargins(screenIndex) = MinSizeInput.Value
-            .BottomMargins(screenIndex) = MaxSizeInput.Value
-            .ScreenEnabled(screenIndex) = LoggingCheck.Checked
-            .ScreenMuted(screenIndex) = OptionFour.Checked
-            .WidthLimits(screenIndex) = ThreadCountInput.Value
-            .HeightLimits(screenIndex) = PortInput.Value
-            .LeftLimits(screenIndex) = RetryCountInput.Value
-            .RightLimits(screenIndex) = TimeoutInput.Value
-            .LeftMargins(screenIndex) = SecondNumeric.Value
+            .Rows(screenIndex) = MinSizeInput.Value
+            .Columns(screenIndex) = MaxSizeInput.Value
+            .Scattered(screenIndex) = LoggingCheck.Checked
+            .Captions(screenIndex) = OptionFour.Checked
+            .BorderLeft(screenIndex) = ThreadCountInput.Value
+            .BorderTop(screenIndex) = PortInput.Value
+            .BorderRight(screenIndex) = RetryCountInput.Value
+            .BorderBottom(screenIndex) = TimeoutInput.Value
+            .Spacing(screenIndex) = SecondNumeric.Value
         End With
     End Sub
 
     Public Sub UpdateFileLabels()
-        ' SortOrder -1 means no sample is current; any other value must be a valid index into
+        ' PictureIndex -1 means no sample is current; any other value must be a valid index into
         ' SamplePaths.
-        If SettingsManager.CurrentSettings.SortOrder > -1 Then
-            ' Shows the current index against the highest index. With 5 paths and SortOrder 2,
+        If SettingsManager.CurrentSettings.PictureIndex > -1 Then
+            ' Shows the current index against the highest index. With 5 paths and PictureIndex 2,
             ' that is 2 and 4.
-            NetworkLabel.Text = AppResources.Strings2.SampleCountPrefix & SettingsManager.CurrentSettings.SortOrder.ToString(AppResources.Strings2.CountFormat) & AppResources.Strings2.SampleCountSeparator & (SampleLoader.SamplePaths.Count - 1).ToString(AppResources.Strings2.CountFormat)
-            UserLabel.Text = Path.GetFileName(SampleLoader.SamplePaths(SettingsManager.CurrentSettings.SortOrder))
+            NetworkLabel.Text = AppResources.Strings2.SampleCountPrefix & SettingsManager.CurrentSettings.PictureIndex.ToString(AppResources.Strings2.CountFormat) & AppResources.Strings2.SampleCountSeparator & (SampleLoader.SamplePaths.Count - 1).ToString(AppResources.Strings2.CountFormat)
+            UserLabel.Text = Path.GetFileName(SampleLoader.SamplePaths(SettingsManager.CurrentSettings.PictureIndex))
         Else
             NetworkLabel.Text = AppResources.Strings2.EmptyText
             UserLabel.Text = AppResources.Strings2.EmptyText
@@ -471,12 +471,12 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
             Else
                 Dim swatch As Label = sender
                 Select Case swatch.Name
-                    Case SecondCaptionLabel.Name : SecondCaptionLabel.BackColor = SettingsManager.DefaultSettings.ClockColor
-                    Case FirstCaptionLabel.Name : FirstCaptionLabel.BackColor = SettingsManager.DefaultSettings.BorderColor
-                    Case ErrorLabel.Name : ErrorLabel.BackColor = SettingsManager.DefaultSettings.GridColor
-                    Case WarningLabel.Name : WarningLabel.BackColor = SettingsManager.DefaultSettings.GridLineColor
-                    Case ThirdCaptionLabel.Name : ThirdCaptionLabel.BackColor = SettingsManager.DefaultSettings.BackgroundColor
-                    Case FourthCaptionLabel.Name : FourthCaptionLabel.BackColor = SettingsManager.DefaultSettings.ForegroundColor
+                    Case SecondCaptionLabel.Name : SecondCaptionLabel.BackColor = SettingsManager.DefaultSettings.BorderColor
+                    Case FirstCaptionLabel.Name : FirstCaptionLabel.BackColor = SettingsManager.DefaultSettings.CanvasColor
+                    Case ErrorLabel.Name : ErrorLabel.BackColor = SettingsManager.DefaultSettings.EdgeLineLight
+                    Case WarningLabel.Name : WarningLabel.BackColor = SettingsManager.DefaultSettings.EdgeLineDark
+                    Case ThirdCaptionLabel.Name : ThirdCaptionLabel.BackColor = SettingsManager.DefaultSettings.OuterLineLight
+                    Case FourthCaptionLabel.Name : FourthCaptionLabel.BackColor = SettingsManager.DefaultSettings.OuterLineDark
                 End Select
             End If
             ' Runs after a cancelled dialog as well.

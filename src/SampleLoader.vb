@@ -49,7 +49,7 @@ Public Class SampleLoader
                     result.Path = SamplePaths(index)
                     result.ScaledWidth = scaledWidth
                     result.ScaledHeight = scaledHeight
-                    SettingsManager.CurrentSettings.SortOrder = index
+                    SettingsManager.CurrentSettings.PictureIndex = index
                     Return result
                 End Using
             Catch ex As Exception
@@ -57,12 +57,12 @@ Public Class SampleLoader
                 Log.Write(SamplePaths(index) & AppResources.Strings2.ErrorSeparator & ex.Message)
             End Try
         Next
-        Log.Write("No picture of the gallery could be read: " & SettingsManager.CurrentSettings.LayoutName)
+        Log.Write("No picture of the gallery could be read: " & SettingsManager.CurrentSettings.GalleryName)
         Return Nothing
     End Function
 
     Private Shared Sub GatherPaths()
-        Dim record As RecordStore.Record = RecordStore.FindRecord(SettingsManager.CurrentSettings.LayoutName)
+        Dim record As RecordStore.Record = RecordStore.FindRecord(SettingsManager.CurrentSettings.GalleryName)
         Dim key As String = String.Join(vbLf, SettingsManager.WatchedFiles)
         If record IsNot Nothing Then
             key &= vbLf & record.Name & vbLf & String.Join(vbLf, record.Tags) & vbLf & String.Join(vbLf, record.Aliases)

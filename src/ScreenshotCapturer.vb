@@ -84,7 +84,7 @@ Public Class ScreenshotCapturer
             Using bmpComposite As Bitmap = New Bitmap(rect.Width, rect.Height)
                 Using g As Graphics = Graphics.FromImage(bmpComposite)
 
-                    g.Clear(SettingsManager.CurrentSettings.ClockColor)
+                    g.Clear(SettingsManager.CurrentSettings.BorderColor)
 
                     ' Remove every screen's saved canvas before any screen is drawn, so free
                     ' placement starts from an empty canvas.
@@ -104,16 +104,16 @@ Public Class ScreenshotCapturer
                         Log.Write(strMsgSetRenderThread & CStr(iScreenNumber + 1), False)
 
                         'just temp vars...
-                        Dim intCanvasBorderL As Integer = SettingsManager.CurrentSettings.WidthLimits(iScreenNumber)
-                        Dim intCanvasBorderT As Integer = SettingsManager.CurrentSettings.HeightLimits(iScreenNumber)
-                        Dim intCanvasBorderR As Integer = SettingsManager.CurrentSettings.LeftLimits(iScreenNumber)
-                        Dim intCanvasBorderB As Integer = SettingsManager.CurrentSettings.RightLimits(iScreenNumber)
+                        Dim intCanvasBorderL As Integer = SettingsManager.CurrentSettings.BorderLeft(iScreenNumber)
+                        Dim intCanvasBorderT As Integer = SettingsManager.CurrentSettings.BorderTop(iScreenNumber)
+                        Dim intCanvasBorderR As Integer = SettingsManager.CurrentSettings.BorderRight(iScreenNumber)
+                        Dim intCanvasBorderB As Integer = SettingsManager.CurrentSettings.BorderBottom(iScreenNumber)
 
-                        Dim intImageRows As Integer = SettingsManager.CurrentSettings.TopMargins(iScreenNumber)
-                        Dim intImageCols As Integer = SettingsManager.CurrentSettings.BottomMargins(iScreenNumber)
+                        Dim intImageRows As Integer = SettingsManager.CurrentSettings.Rows(iScreenNumber)
+                        Dim intImageCols As Integer = SettingsManager.CurrentSettings.Columns(iScreenNumber)
 
-                        Dim intLayoutImagePadding As Integer = SettingsManager.CurrentSettings.LeftMargins(iScreenNumber)
-                        Dim bNoExifOrientPaddingL As Boolean = SettingsManager.CurrentSettings.ScreenEnabled(iScreenNumber)
+                        Dim intLayoutImagePadding As Integer = SettingsManager.CurrentSettings.Spacing(iScreenNumber)
+                        Dim bNoExifOrientPaddingL As Boolean = SettingsManager.CurrentSettings.Scattered(iScreenNumber)
 
                         Dim strSaveBgTempJpg As String = strMsgUnknown
                         ' The per-screen file inserts the screen index before the extension,
@@ -228,7 +228,7 @@ Public Class ScreenshotCapturer
                                     'add to the list
                                     alTiles.Add(lxg)
 
-                                    If SettingsManager.CurrentSettings.UseAnimation Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & lxg.Path, False)
+                                    If SettingsManager.CurrentSettings.LogPictures Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & lxg.Path, False)
 
                                 End Using
                                 '-
@@ -454,11 +454,11 @@ Public Class ScreenshotCapturer
 
                         Using gSingleScreen As Graphics = Graphics.FromImage(imgComposite)
 
-                            gSingleScreen.Clear(SettingsManager.CurrentSettings.ClockColor)
+                            gSingleScreen.Clear(SettingsManager.CurrentSettings.BorderColor)
                             gSingleScreen.InterpolationMode = InterpolationMode.HighQualityBicubic
 
                             'only draw a background picture if the user hasn't chosen a plain colour backdrop and a picture is set...
-                            If Not SettingsManager.CurrentSettings.ShowClock AndAlso SettingsManager.CurrentSettings.ClockFormat <> strMsgUnknown Then
+                            If Not SettingsManager.CurrentSettings.BorderIsColor AndAlso SettingsManager.CurrentSettings.BorderPicture <> strMsgUnknown Then
 
                                 'get a validated path
                                 Dim strBg As String
@@ -466,7 +466,7 @@ Public Class ScreenshotCapturer
 
                                 If strBg <> strMsgUnknown Then
 
-                                    Dim bmpBg As Bitmap = mtdLoadWholeDesktopHT(strBg, intOriginWidth, intOriginHeight, SettingsManager.CurrentSettings.ShowSeconds)
+                                    Dim bmpBg As Bitmap = mtdLoadWholeDesktopHT(strBg, intOriginWidth, intOriginHeight, SettingsManager.CurrentSettings.BorderPictureTiled)
 
                                     If bmpBg IsNot Nothing Then
                                         gSingleScreen.DrawImage(bmpBg, 0, 0)
@@ -490,21 +490,21 @@ Public Class ScreenshotCapturer
                             Using gCanvas As Graphics = Graphics.FromImage(imgTileWallpaper)
 
                                 'draw a coloured canvas background only if no background picture was drawn
-                                If Not SettingsManager.CurrentSettings.ShowStatus AndAlso SettingsManager.CurrentSettings.ShowBorder AndAlso Not bNoExifOrientPaddingL AndAlso Not bBgDrawn Then
-                                    gCanvas.Clear(SettingsManager.CurrentSettings.BorderColor)
+                                If Not SettingsManager.CurrentSettings.CanvasAsBorder AndAlso SettingsManager.CurrentSettings.CanvasIsColor AndAlso Not bNoExifOrientPaddingL AndAlso Not bBgDrawn Then
+                                    gCanvas.Clear(SettingsManager.CurrentSettings.CanvasColor)
                                 End If
 
                                 'canvas background picture
                                 Dim bCentreBgDrawn As Boolean
                                 ' A canvas picture is used only when neither a colour
                                 ' rectangle nor transparency is chosen.
-                                If Not SettingsManager.CurrentSettings.ShowBorder AndAlso Not SettingsManager.CurrentSettings.ShowStatus AndAlso SettingsManager.CurrentSettings.FontName <> strMsgUnknown Then
+                                If Not SettingsManager.CurrentSettings.CanvasIsColor AndAlso Not SettingsManager.CurrentSettings.CanvasAsBorder AndAlso SettingsManager.CurrentSettings.CanvasPicture <> strMsgUnknown Then
 
                                     Dim strBgCentre As String = mtdCalcWallpaperBgCentre()
 
                                     If strBgCentre <> strMsgUnknown Then
 
-                                        Dim bmpBgCentre As Bitmap = mtdLoadWholeDesktopHT(strBgCentre, intImgCentrePadX, intImgCentrePadY, SettingsManager.CurrentSettings.AllowDrag)
+                                        Dim bmpBgCentre As Bitmap = mtdLoadWholeDesktopHT(strBgCentre, intImgCentrePadX, intImgCentrePadY, SettingsManager.CurrentSettings.CanvasPictureTiled)
 
                                         If bmpBgCentre IsNot Nothing Then
                                             gCanvas.DrawImage(bmpBgCentre, 0, 0)
@@ -532,20 +532,20 @@ Public Class ScreenshotCapturer
                                     GC.Collect()
 
                                     With eachImg
-                                        If SettingsManager.CurrentSettings.ScreenMuted(iScreenNumber) Then
+                                        If SettingsManager.CurrentSettings.Captions(iScreenNumber) Then
                                             ' The caption sits directly below the photo.
                                             mtdTextNameSizeLayoutCentre(imgTileWallpaper, .Attempts + .Top, .Margin + .Right + .ScaledHeight, strMsgLayoutFont, 10, Color.Gainsboro, Path.GetFileName(alTiles.Item(q).Path))
                                         End If
 
-                                        If SettingsManager.CurrentSettings.ShowTitle Then
+                                        If SettingsManager.CurrentSettings.EdgeLines Then
                                             ' Size minus one makes the right and bottom lines,
                                             ' drawn at x + w and y + h, land on the photo's last
                                             ' column and row.
-                                            mtdDrawEdgeBorderClone(gCanvas, SettingsManager.CurrentSettings.GridColor, SettingsManager.CurrentSettings.GridLineColor, SettingsManager.CurrentSettings.ScaleLevel, .Attempts + .Top, .Margin + .Right, .ScaledWidth - 1, .ScaledHeight - 1)
+                                            mtdDrawEdgeBorderClone(gCanvas, SettingsManager.CurrentSettings.EdgeLineLight, SettingsManager.CurrentSettings.EdgeLineDark, SettingsManager.CurrentSettings.EdgeLineWidth, .Attempts + .Top, .Margin + .Right, .ScaledWidth - 1, .ScaledHeight - 1)
                                         End If
 
                                         'draw clone margin
-                                        If Not bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.UseGrid Then
+                                        If Not bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.CellOutlines Then
                                             If bOrphanCase AndAlso intImageRows * intImageCols = 4 Then
                                                 mtdDrawEdgeBorderClone(gCanvas, Color.DarkGray, Color.DarkGray, 1, .Attempts, .Margin, .ScaledWidth, .ScaledHeight)
                                             Else
@@ -562,7 +562,7 @@ Public Class ScreenshotCapturer
 
                                 Next
 
-                                If bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.ScreenMuted(iScreenNumber) Then
+                                If bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.Captions(iScreenNumber) Then
                                     ' In free placement, only the last placed tile's file name
                                     ' is captioned.
                                     mtdTextNameSizeCentre(imgComposite, intCanvasBorderL, intImgCentrePadY - 20 - 5, strMsgLayoutFont, 10, Color.Gainsboro, Path.GetFileName(alTiles.Item(alTiles.Count - 1).Path))
@@ -602,9 +602,9 @@ Public Class ScreenshotCapturer
                             End Using
 
                             ' The outer border is drawn after the canvas so it lies on top.
-                            If SettingsManager.CurrentSettings.UseAltMode Then
+                            If SettingsManager.CurrentSettings.OuterLine Then
                                 '//add an outer border around the canvas
-                                mtdDrawEdgeBorderClone(gSingleScreen, SettingsManager.CurrentSettings.BackgroundColor, SettingsManager.CurrentSettings.ForegroundColor, SettingsManager.CurrentSettings.OpacityLevel, intCanvasBorderL, intCanvasBorderT, intImgCentrePadX, intImgCentrePadY)
+                                mtdDrawEdgeBorderClone(gSingleScreen, SettingsManager.CurrentSettings.OuterLineLight, SettingsManager.CurrentSettings.OuterLineDark, SettingsManager.CurrentSettings.OuterLineWidth, intCanvasBorderL, intCanvasBorderT, intImgCentrePadX, intImgCentrePadY)
                             End If
                         End Using
                         '-
@@ -615,7 +615,7 @@ Public Class ScreenshotCapturer
                         g.DrawImage(imgComposite, New Rectangle((intOriginLeftPrimary + rect.Width) Mod rect.Width, (intOriginTopPrimary + rect.Height) Mod rect.Height, intOriginWidth, intOriginHeight))
 
                         ' This counts rows x cols per screen, in free placement too.
-                        SettingsManager.CurrentSettings.ElapsedTicks += CLng(intImageRows * intImageCols)
+                        SettingsManager.CurrentSettings.PicturesShown += CLng(intImageRows * intImageCols)
 
                         Dim i As Integer
                         For i = 0 To alTiles.Count - 1
@@ -664,12 +664,12 @@ Public Class ScreenshotCapturer
 
         ' Try the app's BG folder first, unless the value contains "<Previous>". A return of
         ' strMsgUnknown means no picture, and the caller skips drawing.
-        If Not SettingsManager.CurrentSettings.ClockFormat.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.ClockFormat)) Then
-            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.ClockFormat)
-        ElseIf File.Exists(SettingsManager.CurrentSettings.ClockFormat) Then
-            strReturnVar = SettingsManager.CurrentSettings.ClockFormat
+        If Not SettingsManager.CurrentSettings.BorderPicture.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.BorderPicture)) Then
+            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.BorderPicture)
+        ElseIf File.Exists(SettingsManager.CurrentSettings.BorderPicture) Then
+            strReturnVar = SettingsManager.CurrentSettings.BorderPicture
         Else
-            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.ClockFormat)
+            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.BorderPicture)
         End If
 
         Return strReturnVar
@@ -681,12 +681,12 @@ Public Class ScreenshotCapturer
 
         Dim strReturnVar As String = strMsgUnknown
 
-        If Not SettingsManager.CurrentSettings.FontName.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.FontName)) Then
-            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.FontName)
-        ElseIf File.Exists(SettingsManager.CurrentSettings.FontName) Then
-            strReturnVar = SettingsManager.CurrentSettings.FontName
+        If Not SettingsManager.CurrentSettings.CanvasPicture.Contains("<Previous>") AndAlso File.Exists(Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.CanvasPicture)) Then
+            strReturnVar = Path.Combine(BotConfig.BackgroundFolder, SettingsManager.CurrentSettings.CanvasPicture)
+        ElseIf File.Exists(SettingsManager.CurrentSettings.CanvasPicture) Then
+            strReturnVar = SettingsManager.CurrentSettings.CanvasPicture
         Else
-            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.FontName)
+            Log.Write(strMsgBGChoiceInvalid & SettingsManager.CurrentSettings.CanvasPicture)
         End If
 
         Return strReturnVar
@@ -795,19 +795,19 @@ Public Class ScreenshotCapturer
 
             'free placement: random size within the configured percentages
 
-            canvasW = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.PreviewWidth * 0.01)), CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.PreviewHeight * 0.01)))), -1))
-            canvasH = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.PreviewWidth * 0.01)), CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.PreviewHeight * 0.01)))), -1))
+            canvasW = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.ScatterMinPercent * 0.01)), CInt(intImgCentrePadX * (SettingsManager.CurrentSettings.ScatterMaxPercent * 0.01)))), -1))
+            canvasH = Convert.ToInt32(BotConfig.RoundDecimal(New Decimal(rng.Next(CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.ScatterMinPercent * 0.01)), CInt(intImgCentrePadY * (SettingsManager.CurrentSettings.ScatterMaxPercent * 0.01)))), -1))
 
             ' The minimum is applied after rounding, so it always wins over the percentage
             ' range.
-            If canvasW < SettingsManager.CurrentSettings.FadeDuration Then
-                canvasW = SettingsManager.CurrentSettings.FadeDuration
-                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
+            If canvasW < SettingsManager.CurrentSettings.SmallestSize Then
+                canvasW = SettingsManager.CurrentSettings.SmallestSize
+                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinWidth & CStr(SettingsManager.CurrentSettings.SmallestSize), False)
             End If
 
-            If canvasH < SettingsManager.CurrentSettings.FadeDuration Then
-                canvasH = SettingsManager.CurrentSettings.FadeDuration
-                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.FadeDuration), False)
+            If canvasH < SettingsManager.CurrentSettings.SmallestSize Then
+                canvasH = SettingsManager.CurrentSettings.SmallestSize
+                If BotConfig.LogDetails Then Log.Write(strMsgRandomPadMinHeight & CStr(SettingsManager.CurrentSettings.SmallestSize), False)
             End If
 
         End If
@@ -921,7 +921,7 @@ Public Class ScreenshotCapturer
             Dim b As New Bitmap(strFileSourcePath)
 
             Using g As Graphics = Graphics.FromImage(imgBg)
-                g.Clear(SettingsManager.CurrentSettings.BorderColor)
+                g.Clear(SettingsManager.CurrentSettings.CanvasColor)
 
                 ' Tiles run from 0 up to and including the full width and height, so the last
                 ' row and column are clipped. The stretch branch below ignores the aspect

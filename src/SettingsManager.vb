@@ -7,61 +7,61 @@ Public Class SettingsManager
     ''' references, though, so the copy shares its arrays with the source.
     ''' </summary>
     Public Structure SettingsSnapshot
-        Public LayoutName As String
-        Public SortOrder As Integer
+        Public GalleryName As String
+        Public PictureIndex As Integer
         Public TimeUnit As String
         Public IntervalValue As Integer
-        Public TopMargins() As Integer
-        Public BottomMargins() As Integer
-        Public LeftMargins() As Integer
-        Public ScreenEnabled() As Boolean
-        Public ScreenMuted() As Boolean
-        Public WidthLimits() As Integer
-        Public HeightLimits() As Integer
-        Public LeftLimits() As Integer
-        Public RightLimits() As Integer
-        Public ShowClock As Boolean
-        Public ClockFormat As String
-        Public ClockColor As Color
-        Public ShowSeconds As Boolean
-        Public ShowDate As Boolean
-        Public ShowBorder As Boolean
-        Public FontName As String
+        Public Rows() As Integer
+        Public Columns() As Integer
+        Public Spacing() As Integer
+        Public Scattered() As Boolean
+        Public Captions() As Boolean
+        Public BorderLeft() As Integer
+        Public BorderTop() As Integer
+        Public BorderRight() As Integer
+        Public BorderBottom() As Integer
+        Public BorderIsColor As Boolean
+        Public BorderPicture As String
         Public BorderColor As Color
-        Public AllowDrag As Boolean
-        Public KeepOnTop As Boolean
-        Public ShowStatus As Boolean
+        Public BorderPictureTiled As Boolean
+        Public BorderPictureStretched As Boolean
+        Public CanvasIsColor As Boolean
+        Public CanvasPicture As String
+        Public CanvasColor As Color
+        Public CanvasPictureTiled As Boolean
+        Public CanvasPictureStretched As Boolean
+        Public CanvasAsBorder As Boolean
         Public IsActive As Boolean
-        Public UseAltMode As Boolean
-        Public OpacityLevel As Integer
-        Public BackgroundColor As Color
-        Public ForegroundColor As Color
-        Public ShowTitle As Boolean
-        Public ScaleLevel As Integer
-        Public GridColor As Color
-        Public GridLineColor As Color
-        Public UseGrid As Boolean
+        Public OuterLine As Boolean
+        Public OuterLineWidth As Integer
+        Public OuterLineLight As Color
+        Public OuterLineDark As Color
+        Public EdgeLines As Boolean
+        Public EdgeLineWidth As Integer
+        Public EdgeLineLight As Color
+        Public EdgeLineDark As Color
+        Public CellOutlines As Boolean
         Public PlayAudio As Boolean
-        Public LoopAudio As Boolean
-        Public MuteAudio As Boolean
-        Public ShowCursor As Boolean
+        Public TimedChange As Boolean
+        Public RunAtStart As Boolean
+        Public StartMinimized As Boolean
         Public ErrorReporter As Boolean
         Public IdleSeconds As Integer
         Public EnableHotkeys As Boolean
         Public ConfirmExit As Boolean
-        Public StartMinimized As Boolean
+        Public ShowLog As Boolean
         Public AutoHide As Boolean
         Public DarkMode As Boolean
         Public HighContrast As Boolean
-        Public FadeDuration As Integer
-        Public UseAnimation As Boolean
+        Public SmallestSize As Integer
+        Public LogPictures As Boolean
         Public ReduceMotion As Boolean
         Public ShowPreview As Boolean
-        Public PreviewWidth As Integer
-        Public PreviewHeight As Integer
-        Public LockPosition As Boolean
-        Public ShowHelp As Boolean
-        Public ElapsedTicks As Long
+        Public ScatterMinPercent As Integer
+        Public ScatterMaxPercent As Integer
+        Public HideOnClose As Boolean
+        Public DoubleClickChanges As Boolean
+        Public PicturesShown As Long
         Public LastTicks As Long
         Public IsDirty As Boolean
         Public DefaultX As Integer
@@ -180,25 +180,25 @@ Public Class SettingsManager
             ' slots, e.g. 3 slots for 2 monitors, and the loops use only 0 to Count - 1. The
             ' arrays are sized once, from the monitor count at the first call, because initPrg
             ' blocks a second allocation.
-            DefaultSettings.TopMargins = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.BottomMargins = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.LeftMargins = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.ScreenEnabled = New Boolean(Screen.AllScreens.Count) {}
-            DefaultSettings.ScreenMuted = New Boolean(Screen.AllScreens.Count) {}
-            DefaultSettings.WidthLimits = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.HeightLimits = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.LeftLimits = New Integer(Screen.AllScreens.Count) {}
-            DefaultSettings.RightLimits = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.Rows = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.Columns = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.Spacing = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.Scattered = New Boolean(Screen.AllScreens.Count) {}
+            DefaultSettings.Captions = New Boolean(Screen.AllScreens.Count) {}
+            DefaultSettings.BorderLeft = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.BorderTop = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.BorderRight = New Integer(Screen.AllScreens.Count) {}
+            DefaultSettings.BorderBottom = New Integer(Screen.AllScreens.Count) {}
 
-            CurrentSettings.TopMargins = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.BottomMargins = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.LeftMargins = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.ScreenEnabled = New Boolean(Screen.AllScreens.Count) {}
-            CurrentSettings.ScreenMuted = New Boolean(Screen.AllScreens.Count) {}
-            CurrentSettings.WidthLimits = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.HeightLimits = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.LeftLimits = New Integer(Screen.AllScreens.Count) {}
-            CurrentSettings.RightLimits = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.Rows = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.Columns = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.Spacing = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.Scattered = New Boolean(Screen.AllScreens.Count) {}
+            CurrentSettings.Captions = New Boolean(Screen.AllScreens.Count) {}
+            CurrentSettings.BorderLeft = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.BorderTop = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.BorderRight = New Integer(Screen.AllScreens.Count) {}
+            CurrentSettings.BorderBottom = New Integer(Screen.AllScreens.Count) {}
 
             initPrg = True
             Return True
@@ -214,67 +214,67 @@ Public Class SettingsManager
 
             With DefaultSettings
                 'set the default values
-                .LayoutName = Strings2.DefaultLayoutName()
-                .SortOrder = -1
+                .GalleryName = Strings2.DefaultLayoutName()
+                .PictureIndex = -1
                 .TimeUnit = Strings2.UnitMinutes()
                 .IntervalValue = 30
 
                 ' This needs allocatearrays to have run. With the arrays still Nothing, this loop
                 ' throws, the error is logged and initSet stays False.
                 For i As Integer = 0 To Screen.AllScreens.Count - 1
-                    .TopMargins(i) = 3
-                    .BottomMargins(i) = 4
-                    .LeftMargins(i) = 20
-                    .ScreenEnabled(i) = False
-                    .ScreenMuted(i) = False
-                    .WidthLimits(i) = 80
-                    .HeightLimits(i) = 40
-                    .LeftLimits(i) = 80
-                    .RightLimits(i) = 40
+                    .Rows(i) = 3
+                    .Columns(i) = 4
+                    .Spacing(i) = 20
+                    .Scattered(i) = False
+                    .Captions(i) = False
+                    .BorderLeft(i) = 80
+                    .BorderTop(i) = 40
+                    .BorderRight(i) = 80
+                    .BorderBottom(i) = 40
                 Next
 
-                .ShowClock = True
-                .ClockFormat = Strings2.NullString()
-                .ClockColor = bkdefincolour
-                .ShowSeconds = True
-                .ShowDate = False
-                .ShowBorder = True
-                .FontName = Strings2.NullString()
-                .BorderColor = scdefincolour
-                .AllowDrag = True
-                .KeepOnTop = False
-                .ShowStatus = True
+                .BorderIsColor = True
+                .BorderPicture = Strings2.NullString()
+                .BorderColor = bkdefincolour
+                .BorderPictureTiled = True
+                .BorderPictureStretched = False
+                .CanvasIsColor = True
+                .CanvasPicture = Strings2.NullString()
+                .CanvasColor = scdefincolour
+                .CanvasPictureTiled = True
+                .CanvasPictureStretched = False
+                .CanvasAsBorder = True
                 .PlayAudio = False
-                .LoopAudio = True
-                .MuteAudio = False
-                .ShowCursor = False
+                .TimedChange = True
+                .RunAtStart = False
+                .StartMinimized = False
                 .ErrorReporter = True
                 .IdleSeconds = 0
                 .EnableHotkeys = True
                 .ConfirmExit = False
-                .StartMinimized = False
+                .ShowLog = False
                 .AutoHide = False
                 .DarkMode = False
                 .HighContrast = False
-                .FadeDuration = 48
-                .UseAnimation = True
+                .SmallestSize = 48
+                .LogPictures = True
                 .ReduceMotion = False
                 .ShowPreview = True
-                .PreviewWidth = 20
-                .PreviewHeight = 40
-                .LockPosition = False
-                .ShowHelp = False
-                .ElapsedTicks = 0
+                .ScatterMinPercent = 20
+                .ScatterMaxPercent = 40
+                .HideOnClose = False
+                .DoubleClickChanges = False
+                .PicturesShown = 0
                 .LastTicks = 0
-                .UseAltMode = False
-                .OpacityLevel = 1
-                .BackgroundColor = cfdefincolour
-                .ForegroundColor = caefcolour
-                .ShowTitle = True
-                .ScaleLevel = 1
-                .GridColor = caefcolour
-                .GridLineColor = cfdefincolour
-                .UseGrid = False
+                .OuterLine = False
+                .OuterLineWidth = 1
+                .OuterLineLight = cfdefincolour
+                .OuterLineDark = caefcolour
+                .EdgeLines = True
+                .EdgeLineWidth = 1
+                .EdgeLineLight = caefcolour
+                .EdgeLineDark = cfdefincolour
+                .CellOutlines = False
                 .IsDirty = False
 
                 'set the default position at the bottom right of the working area
@@ -300,65 +300,65 @@ Public Class SettingsManager
     Private Shared Sub copydefaults()
         Try
             With CurrentSettings
-                .LayoutName = DefaultSettings.LayoutName
-                .SortOrder = DefaultSettings.SortOrder
+                .GalleryName = DefaultSettings.GalleryName
+                .PictureIndex = DefaultSettings.PictureIndex
                 .TimeUnit = DefaultSettings.TimeUnit
                 .IntervalValue = DefaultSettings.IntervalValue
 
                 For i As Integer = 0 To Screen.AllScreens.Count - 1
                     ' Every screen takes the value of slot 0, since initialise gives all screens
                     ' the same defaults.
-                    .TopMargins(i) = DefaultSettings.TopMargins(0)
-                    .BottomMargins(i) = DefaultSettings.BottomMargins(0)
-                    .LeftMargins(i) = DefaultSettings.LeftMargins(0)
-                    .ScreenEnabled(i) = DefaultSettings.ScreenEnabled(0)
-                    .ScreenMuted(i) = DefaultSettings.ScreenMuted(0)
-                    .WidthLimits(i) = DefaultSettings.WidthLimits(0)
-                    .HeightLimits(i) = DefaultSettings.HeightLimits(0)
-                    .LeftLimits(i) = DefaultSettings.LeftLimits(0)
-                    .RightLimits(i) = DefaultSettings.RightLimits(0)
+                    .Rows(i) = DefaultSettings.Rows(0)
+                    .Columns(i) = DefaultSettings.Columns(0)
+                    .Spacing(i) = DefaultSettings.Spacing(0)
+                    .Scattered(i) = DefaultSettings.Scattered(0)
+                    .Captions(i) = DefaultSettings.Captions(0)
+                    .BorderLeft(i) = DefaultSettings.BorderLeft(0)
+                    .BorderTop(i) = DefaultSettings.BorderTop(0)
+                    .BorderRight(i) = DefaultSettings.BorderRight(0)
+                    .BorderBottom(i) = DefaultSettings.BorderBottom(0)
                 Next
 
-                .ShowClock = DefaultSettings.ShowClock
-                .ClockFormat = DefaultSettings.ClockFormat
-                .ClockColor = DefaultSettings.ClockColor
-                .ShowSeconds = DefaultSettings.ShowSeconds
-                .ShowDate = DefaultSettings.ShowDate
-                .ShowBorder = DefaultSettings.ShowBorder
-                .FontName = DefaultSettings.FontName
+                .BorderIsColor = DefaultSettings.BorderIsColor
+                .BorderPicture = DefaultSettings.BorderPicture
                 .BorderColor = DefaultSettings.BorderColor
-                .AllowDrag = DefaultSettings.AllowDrag
-                .KeepOnTop = DefaultSettings.KeepOnTop
-                .ShowStatus = DefaultSettings.ShowStatus
+                .BorderPictureTiled = DefaultSettings.BorderPictureTiled
+                .BorderPictureStretched = DefaultSettings.BorderPictureStretched
+                .CanvasIsColor = DefaultSettings.CanvasIsColor
+                .CanvasPicture = DefaultSettings.CanvasPicture
+                .CanvasColor = DefaultSettings.CanvasColor
+                .CanvasPictureTiled = DefaultSettings.CanvasPictureTiled
+                .CanvasPictureStretched = DefaultSettings.CanvasPictureStretched
+                .CanvasAsBorder = DefaultSettings.CanvasAsBorder
                 .PlayAudio = DefaultSettings.PlayAudio
-                .LoopAudio = DefaultSettings.LoopAudio
-                .MuteAudio = DefaultSettings.MuteAudio
-                .ShowCursor = DefaultSettings.ShowCursor
+                .TimedChange = DefaultSettings.TimedChange
+                .RunAtStart = DefaultSettings.RunAtStart
+                .StartMinimized = DefaultSettings.StartMinimized
                 .ErrorReporter = DefaultSettings.ErrorReporter
                 .IdleSeconds = DefaultSettings.IdleSeconds
                 .EnableHotkeys = DefaultSettings.EnableHotkeys
                 .ConfirmExit = DefaultSettings.ConfirmExit
-                .StartMinimized = DefaultSettings.StartMinimized
+                .ShowLog = DefaultSettings.ShowLog
                 .AutoHide = DefaultSettings.AutoHide
                 .DarkMode = DefaultSettings.DarkMode
                 .HighContrast = DefaultSettings.HighContrast
-                .FadeDuration = DefaultSettings.FadeDuration
-                .UseAnimation = DefaultSettings.UseAnimation
+                .SmallestSize = DefaultSettings.SmallestSize
+                .LogPictures = DefaultSettings.LogPictures
                 .ReduceMotion = DefaultSettings.ReduceMotion
                 .ShowPreview = DefaultSettings.ShowPreview
-                .PreviewWidth = DefaultSettings.PreviewWidth
-                .PreviewHeight = DefaultSettings.PreviewHeight
-                .LockPosition = DefaultSettings.LockPosition
-                .ShowHelp = DefaultSettings.ShowHelp
-                .UseAltMode = DefaultSettings.UseAltMode
-                .OpacityLevel = DefaultSettings.OpacityLevel
-                .BackgroundColor = DefaultSettings.BackgroundColor
-                .ForegroundColor = DefaultSettings.ForegroundColor
-                .ShowTitle = DefaultSettings.ShowTitle
-                .ScaleLevel = DefaultSettings.ScaleLevel
-                .GridColor = DefaultSettings.GridColor
-                .GridLineColor = DefaultSettings.GridLineColor
-                .UseGrid = DefaultSettings.UseGrid
+                .ScatterMinPercent = DefaultSettings.ScatterMinPercent
+                .ScatterMaxPercent = DefaultSettings.ScatterMaxPercent
+                .HideOnClose = DefaultSettings.HideOnClose
+                .DoubleClickChanges = DefaultSettings.DoubleClickChanges
+                .OuterLine = DefaultSettings.OuterLine
+                .OuterLineWidth = DefaultSettings.OuterLineWidth
+                .OuterLineLight = DefaultSettings.OuterLineLight
+                .OuterLineDark = DefaultSettings.OuterLineDark
+                .EdgeLines = DefaultSettings.EdgeLines
+                .EdgeLineWidth = DefaultSettings.EdgeLineWidth
+                .EdgeLineLight = DefaultSettings.EdgeLineLight
+                .EdgeLineDark = DefaultSettings.EdgeLineDark
+                .CellOutlines = DefaultSettings.CellOutlines
                 .IsDirty = False
 
                 If BotConfig.OptionsWindow IsNot Nothing Then
@@ -395,8 +395,8 @@ Public Class SettingsManager
             With CurrentSettings
 
                 .IsDirty = DefaultSettings.IsDirty
-                .LayoutName = ReadString(Strings2.KeyLayoutName(), Strings2.DefaultLayoutName())
-                .SortOrder = CInt(ReadString(Strings2.KeySortOrder(), CStr(DefaultSettings.SortOrder)))
+                .GalleryName = ReadString(Strings2.KeyLayoutName(), Strings2.DefaultLayoutName())
+                .PictureIndex = CInt(ReadString(Strings2.KeySortOrder(), CStr(DefaultSettings.PictureIndex)))
                 .TimeUnit = ReadString(Strings2.KeyTimeUnit(), DefaultSettings.TimeUnit)
                 .IntervalValue = CInt(ReadString(Strings2.KeyInterval(), CStr(DefaultSettings.IntervalValue)))
                 ' Any unit other than seconds, minutes or hours falls back to minutes.
@@ -409,58 +409,58 @@ Public Class SettingsManager
                     ' Per-screen keys are the key name followed by the screen index, e.g. index 1
                     ' for the second monitor. Every screen falls back to the default held in slot
                     ' 0.
-                    .TopMargins(v) = CInt(ReadString(Strings2.KeyTopMargin() & CStr(v), CStr(DefaultSettings.TopMargins(0))))
-                    .BottomMargins(v) = CInt(ReadString(Strings2.KeyBottomMargin() & CStr(v), CStr(DefaultSettings.BottomMargins(0))))
-                    .LeftMargins(v) = CInt(ReadString(Strings2.KeyLeftMargin() & CStr(v), CStr(DefaultSettings.LeftMargins(0))))
-                    .ScreenEnabled(v) = ReadBool(Strings2.KeyScreenEnabled() & CStr(v), DefaultSettings.ScreenEnabled(0))
-                    .ScreenMuted(v) = ReadBool(Strings2.KeyScreenMuted() & CStr(v), DefaultSettings.ScreenMuted(0))
-                    .WidthLimits(v) = CInt(ReadString(Strings2.KeyWidthLimit() & CStr(v), CStr(DefaultSettings.WidthLimits(0))))
-                    .HeightLimits(v) = CInt(ReadString(Strings2.KeyHeightLimit() & CStr(v), CStr(DefaultSettings.HeightLimits(0))))
-                    .LeftLimits(v) = CInt(ReadString(Strings2.KeyLeftLimit() & CStr(v), CStr(DefaultSettings.LeftLimits(0))))
-                    .RightLimits(v) = CInt(ReadString(Strings2.KeyRightLimit() & CStr(v), CStr(DefaultSettings.RightLimits(0))))
+                    .Rows(v) = CInt(ReadString(Strings2.KeyTopMargin() & CStr(v), CStr(DefaultSettings.Rows(0))))
+                    .Columns(v) = CInt(ReadString(Strings2.KeyBottomMargin() & CStr(v), CStr(DefaultSettings.Columns(0))))
+                    .Spacing(v) = CInt(ReadString(Strings2.KeyLeftMargin() & CStr(v), CStr(DefaultSettings.Spacing(0))))
+                    .Scattered(v) = ReadBool(Strings2.KeyScreenEnabled() & CStr(v), DefaultSettings.Scattered(0))
+                    .Captions(v) = ReadBool(Strings2.KeyScreenMuted() & CStr(v), DefaultSettings.Captions(0))
+                    .BorderLeft(v) = CInt(ReadString(Strings2.KeyWidthLimit() & CStr(v), CStr(DefaultSettings.BorderLeft(0))))
+                    .BorderTop(v) = CInt(ReadString(Strings2.KeyHeightLimit() & CStr(v), CStr(DefaultSettings.BorderTop(0))))
+                    .BorderRight(v) = CInt(ReadString(Strings2.KeyLeftLimit() & CStr(v), CStr(DefaultSettings.BorderRight(0))))
+                    .BorderBottom(v) = CInt(ReadString(Strings2.KeyRightLimit() & CStr(v), CStr(DefaultSettings.BorderBottom(0))))
                 Next
 
-                .ShowClock = ReadBool(Strings2.KeyShowClock(), DefaultSettings.ShowClock)
-                .ClockFormat = ReadString(Strings2.KeyClockFormat(), DefaultSettings.ClockFormat)
-                .ClockColor = ReadColor(Strings2.KeyClockColor(), DefaultSettings.ClockColor)
-                .ShowSeconds = ReadBool(Strings2.KeyShowSeconds(), DefaultSettings.ShowSeconds)
-                .ShowDate = ReadBool(Strings2.KeyShowDate(), DefaultSettings.ShowDate)
-                .ShowBorder = ReadBool(Strings2.KeyShowBorder(), DefaultSettings.ShowBorder)
-                .FontName = ReadString(Strings2.KeyFontName(), DefaultSettings.FontName)
-                .BorderColor = ReadColor(Strings2.KeyBorderColor(), DefaultSettings.BorderColor)
-                .AllowDrag = ReadBool(Strings2.KeyAllowDrag(), DefaultSettings.AllowDrag)
-                .KeepOnTop = ReadBool(Strings2.KeyKeepOnTop(), DefaultSettings.KeepOnTop)
-                .ShowStatus = ReadBool(Strings2.KeyShowStatus(), DefaultSettings.ShowStatus)
-                .UseAltMode = ReadBool(Strings2.KeyUseAltMode(), DefaultSettings.UseAltMode)
-                .OpacityLevel = CInt(ReadString(Strings2.KeyOpacityLevel(), CStr(DefaultSettings.OpacityLevel)))
-                .BackgroundColor = ReadColor(Strings2.KeyBackgroundColor(), DefaultSettings.BackgroundColor)
-                .ForegroundColor = ReadColor(Strings2.KeyForegroundColor(), DefaultSettings.ForegroundColor)
-                .ShowTitle = ReadBool(Strings2.KeyShowTitle(), DefaultSettings.ShowTitle)
-                .ScaleLevel = CInt(ReadString(Strings2.KeyScaleLevel(), CStr(DefaultSettings.ScaleLevel)))
-                .GridColor = ReadColor(Strings2.KeyGridColor(), DefaultSettings.GridColor)
-                .GridLineColor = ReadColor(Strings2.KeyGridLineColor(), DefaultSettings.GridLineColor)
-                .UseGrid = ReadBool(Strings2.KeyUseGrid(), DefaultSettings.UseGrid)
+                .BorderIsColor = ReadBool(Strings2.KeyShowClock(), DefaultSettings.BorderIsColor)
+                .BorderPicture = ReadString(Strings2.KeyClockFormat(), DefaultSettings.BorderPicture)
+                .BorderColor = ReadColor(Strings2.KeyClockColor(), DefaultSettings.BorderColor)
+                .BorderPictureTiled = ReadBool(Strings2.KeyShowSeconds(), DefaultSettings.BorderPictureTiled)
+                .BorderPictureStretched = ReadBool(Strings2.KeyShowDate(), DefaultSettings.BorderPictureStretched)
+                .CanvasIsColor = ReadBool(Strings2.KeyShowBorder(), DefaultSettings.CanvasIsColor)
+                .CanvasPicture = ReadString(Strings2.KeyFontName(), DefaultSettings.CanvasPicture)
+                .CanvasColor = ReadColor(Strings2.KeyBorderColor(), DefaultSettings.CanvasColor)
+                .CanvasPictureTiled = ReadBool(Strings2.KeyAllowDrag(), DefaultSettings.CanvasPictureTiled)
+                .CanvasPictureStretched = ReadBool(Strings2.KeyKeepOnTop(), DefaultSettings.CanvasPictureStretched)
+                .CanvasAsBorder = ReadBool(Strings2.KeyShowStatus(), DefaultSettings.CanvasAsBorder)
+                .OuterLine = ReadBool(Strings2.KeyUseAltMode(), DefaultSettings.OuterLine)
+                .OuterLineWidth = CInt(ReadString(Strings2.KeyOpacityLevel(), CStr(DefaultSettings.OuterLineWidth)))
+                .OuterLineLight = ReadColor(Strings2.KeyBackgroundColor(), DefaultSettings.OuterLineLight)
+                .OuterLineDark = ReadColor(Strings2.KeyForegroundColor(), DefaultSettings.OuterLineDark)
+                .EdgeLines = ReadBool(Strings2.KeyShowTitle(), DefaultSettings.EdgeLines)
+                .EdgeLineWidth = CInt(ReadString(Strings2.KeyScaleLevel(), CStr(DefaultSettings.EdgeLineWidth)))
+                .EdgeLineLight = ReadColor(Strings2.KeyGridColor(), DefaultSettings.EdgeLineLight)
+                .EdgeLineDark = ReadColor(Strings2.KeyGridLineColor(), DefaultSettings.EdgeLineDark)
+                .CellOutlines = ReadBool(Strings2.KeyUseGrid(), DefaultSettings.CellOutlines)
                 .PlayAudio = ReadBool(Strings2.KeyPlayAudio(), DefaultSettings.PlayAudio)
-                .LoopAudio = ReadBool(Strings2.KeyLoopAudio(), DefaultSettings.LoopAudio)
-                .MuteAudio = ReadBool(Strings2.KeyMuteAudio(), DefaultSettings.MuteAudio)
-                .ShowCursor = ReadBool(Strings2.KeyShowCursor(), DefaultSettings.ShowCursor)
+                .TimedChange = ReadBool(Strings2.KeyLoopAudio(), DefaultSettings.TimedChange)
+                .RunAtStart = ReadBool(Strings2.KeyMuteAudio(), DefaultSettings.RunAtStart)
+                .StartMinimized = ReadBool(Strings2.KeyShowCursor(), DefaultSettings.StartMinimized)
                 .ErrorReporter = ReadBool(Strings2.KeyErrorReporter(), DefaultSettings.ErrorReporter)
                 .IdleSeconds = CInt(ReadString(Strings2.KeyIdleSeconds(), CStr(DefaultSettings.IdleSeconds)))
                 .EnableHotkeys = ReadBool(Strings2.KeyEnableHotkeys(), DefaultSettings.EnableHotkeys)
                 .ConfirmExit = ReadBool(Strings2.KeyConfirmExit(), DefaultSettings.ConfirmExit)
-                .StartMinimized = ReadBool(Strings2.KeyStartMinimized(), DefaultSettings.StartMinimized)
+                .ShowLog = ReadBool(Strings2.KeyStartMinimized(), DefaultSettings.ShowLog)
                 .AutoHide = ReadBool(Strings2.KeyAutoHide(), DefaultSettings.AutoHide)
                 .DarkMode = ReadBool(Strings2.KeyDarkMode(), DefaultSettings.DarkMode)
                 .HighContrast = ReadBool(Strings2.KeyHighContrast(), DefaultSettings.HighContrast)
-                .FadeDuration = CInt(ReadString(Strings2.KeyFadeDuration(), CStr(DefaultSettings.FadeDuration)))
-                .UseAnimation = ReadBool(Strings2.KeyUseAnimation(), DefaultSettings.UseAnimation)
+                .SmallestSize = CInt(ReadString(Strings2.KeyFadeDuration(), CStr(DefaultSettings.SmallestSize)))
+                .LogPictures = ReadBool(Strings2.KeyUseAnimation(), DefaultSettings.LogPictures)
                 .ReduceMotion = ReadBool(Strings2.KeyReduceMotion(), DefaultSettings.ReduceMotion)
                 .ShowPreview = ReadBool(Strings2.KeyShowPreview(), DefaultSettings.ShowPreview)
-                .PreviewWidth = CInt(ReadString(Strings2.KeyPreviewWidth(), CStr(DefaultSettings.PreviewWidth)))
-                .PreviewHeight = CInt(ReadString(Strings2.KeyPreviewHeight(), CStr(DefaultSettings.PreviewHeight)))
-                .LockPosition = ReadBool(Strings2.KeyLockPosition(), DefaultSettings.LockPosition)
-                .ShowHelp = ReadBool(Strings2.KeyShowHelp(), DefaultSettings.ShowHelp)
-                .ElapsedTicks = CLng(ReadString(Strings2.KeyElapsedTicks(), CStr(DefaultSettings.ElapsedTicks)))
+                .ScatterMinPercent = CInt(ReadString(Strings2.KeyPreviewWidth(), CStr(DefaultSettings.ScatterMinPercent)))
+                .ScatterMaxPercent = CInt(ReadString(Strings2.KeyPreviewHeight(), CStr(DefaultSettings.ScatterMaxPercent)))
+                .HideOnClose = ReadBool(Strings2.KeyLockPosition(), DefaultSettings.HideOnClose)
+                .DoubleClickChanges = ReadBool(Strings2.KeyShowHelp(), DefaultSettings.DoubleClickChanges)
+                .PicturesShown = CLng(ReadString(Strings2.KeyElapsedTicks(), CStr(DefaultSettings.PicturesShown)))
                 .LastTicks = CLng(ReadString(Strings2.KeyLastTicks(), CStr(DefaultSettings.LastTicks)))
 
             End With
@@ -667,64 +667,64 @@ Public Class SettingsManager
             'hold the file writes until all values are in the memory object
             initLock = True
 
-            WriteString(Strings2.KeyLayoutName(), CurrentSettings.LayoutName, DefaultSettings.LayoutName)
-            WriteString(Strings2.KeySortOrder(), CStr(CurrentSettings.SortOrder), CStr(DefaultSettings.SortOrder))
+            WriteString(Strings2.KeyLayoutName(), CurrentSettings.GalleryName, DefaultSettings.GalleryName)
+            WriteString(Strings2.KeySortOrder(), CStr(CurrentSettings.PictureIndex), CStr(DefaultSettings.PictureIndex))
             WriteString(Strings2.KeyTimeUnit(), CurrentSettings.TimeUnit, DefaultSettings.TimeUnit)
             WriteString(Strings2.KeyInterval(), CStr(CurrentSettings.IntervalValue), CStr(DefaultSettings.IntervalValue))
 
             For i As Integer = 0 To Screen.AllScreens.Count - 1
-                WriteString(Strings2.KeyTopMargin() & CStr(i), CStr(CurrentSettings.TopMargins(i)), CStr(DefaultSettings.TopMargins(0)))
-                WriteString(Strings2.KeyBottomMargin() & CStr(i), CStr(CurrentSettings.BottomMargins(i)), CStr(DefaultSettings.BottomMargins(0)))
-                WriteString(Strings2.KeyLeftMargin() & CStr(i), CStr(CurrentSettings.LeftMargins(i)), CStr(DefaultSettings.LeftMargins(0)))
-                WriteBool(Strings2.KeyScreenEnabled() & CStr(i), CurrentSettings.ScreenEnabled(i), DefaultSettings.ScreenEnabled(0))
-                WriteBool(Strings2.KeyScreenMuted() & CStr(i), CurrentSettings.ScreenMuted(i), DefaultSettings.ScreenMuted(0))
-                WriteString(Strings2.KeyWidthLimit() & CStr(i), CStr(CurrentSettings.WidthLimits(i)), CStr(DefaultSettings.WidthLimits(0)))
-                WriteString(Strings2.KeyHeightLimit() & CStr(i), CStr(CurrentSettings.HeightLimits(i)), CStr(DefaultSettings.HeightLimits(0)))
-                WriteString(Strings2.KeyLeftLimit() & CStr(i), CStr(CurrentSettings.LeftLimits(i)), CStr(DefaultSettings.LeftLimits(0)))
-                WriteString(Strings2.KeyRightLimit() & CStr(i), CStr(CurrentSettings.RightLimits(i)), CStr(DefaultSettings.RightLimits(0)))
+                WriteString(Strings2.KeyTopMargin() & CStr(i), CStr(CurrentSettings.Rows(i)), CStr(DefaultSettings.Rows(0)))
+                WriteString(Strings2.KeyBottomMargin() & CStr(i), CStr(CurrentSettings.Columns(i)), CStr(DefaultSettings.Columns(0)))
+                WriteString(Strings2.KeyLeftMargin() & CStr(i), CStr(CurrentSettings.Spacing(i)), CStr(DefaultSettings.Spacing(0)))
+                WriteBool(Strings2.KeyScreenEnabled() & CStr(i), CurrentSettings.Scattered(i), DefaultSettings.Scattered(0))
+                WriteBool(Strings2.KeyScreenMuted() & CStr(i), CurrentSettings.Captions(i), DefaultSettings.Captions(0))
+                WriteString(Strings2.KeyWidthLimit() & CStr(i), CStr(CurrentSettings.BorderLeft(i)), CStr(DefaultSettings.BorderLeft(0)))
+                WriteString(Strings2.KeyHeightLimit() & CStr(i), CStr(CurrentSettings.BorderTop(i)), CStr(DefaultSettings.BorderTop(0)))
+                WriteString(Strings2.KeyLeftLimit() & CStr(i), CStr(CurrentSettings.BorderRight(i)), CStr(DefaultSettings.BorderRight(0)))
+                WriteString(Strings2.KeyRightLimit() & CStr(i), CStr(CurrentSettings.BorderBottom(i)), CStr(DefaultSettings.BorderBottom(0)))
             Next
 
-            WriteBool(Strings2.KeyShowClock(), CurrentSettings.ShowClock, DefaultSettings.ShowClock)
-            WriteString(Strings2.KeyClockFormat(), CurrentSettings.ClockFormat, DefaultSettings.ClockFormat)
-            WriteColor(Strings2.KeyClockColor(), CurrentSettings.ClockColor, DefaultSettings.ClockColor)
-            WriteBool(Strings2.KeyShowSeconds(), CurrentSettings.ShowSeconds, DefaultSettings.ShowSeconds)
-            WriteBool(Strings2.KeyShowDate(), CurrentSettings.ShowDate, DefaultSettings.ShowDate)
-            WriteBool(Strings2.KeyShowBorder(), CurrentSettings.ShowBorder, DefaultSettings.ShowBorder)
-            WriteString(Strings2.KeyFontName(), CurrentSettings.FontName, DefaultSettings.FontName)
-            WriteColor(Strings2.KeyBorderColor(), CurrentSettings.BorderColor, DefaultSettings.BorderColor)
-            WriteBool(Strings2.KeyAllowDrag(), CurrentSettings.AllowDrag, DefaultSettings.AllowDrag)
-            WriteBool(Strings2.KeyKeepOnTop(), CurrentSettings.KeepOnTop, DefaultSettings.KeepOnTop)
-            WriteBool(Strings2.KeyShowStatus(), CurrentSettings.ShowStatus, DefaultSettings.ShowStatus)
-            WriteBool(Strings2.KeyUseAltMode(), CurrentSettings.UseAltMode, DefaultSettings.UseAltMode)
-            WriteString(Strings2.KeyOpacityLevel(), CStr(CurrentSettings.OpacityLevel), CStr(DefaultSettings.OpacityLevel))
-            WriteColor(Strings2.KeyBackgroundColor(), CurrentSettings.BackgroundColor, DefaultSettings.BackgroundColor)
-            WriteColor(Strings2.KeyForegroundColor(), CurrentSettings.ForegroundColor, DefaultSettings.ForegroundColor)
-            WriteBool(Strings2.KeyShowTitle(), CurrentSettings.ShowTitle, DefaultSettings.ShowTitle)
-            WriteString(Strings2.KeyScaleLevel(), CStr(CurrentSettings.ScaleLevel), CStr(DefaultSettings.ScaleLevel))
-            WriteColor(Strings2.KeyGridColor(), CurrentSettings.GridColor, DefaultSettings.GridColor)
-            WriteColor(Strings2.KeyGridLineColor(), CurrentSettings.GridLineColor, DefaultSettings.GridLineColor)
-            WriteBool(Strings2.KeyUseGrid(), CurrentSettings.UseGrid, DefaultSettings.UseGrid)
+            WriteBool(Strings2.KeyShowClock(), CurrentSettings.BorderIsColor, DefaultSettings.BorderIsColor)
+            WriteString(Strings2.KeyClockFormat(), CurrentSettings.BorderPicture, DefaultSettings.BorderPicture)
+            WriteColor(Strings2.KeyClockColor(), CurrentSettings.BorderColor, DefaultSettings.BorderColor)
+            WriteBool(Strings2.KeyShowSeconds(), CurrentSettings.BorderPictureTiled, DefaultSettings.BorderPictureTiled)
+            WriteBool(Strings2.KeyShowDate(), CurrentSettings.BorderPictureStretched, DefaultSettings.BorderPictureStretched)
+            WriteBool(Strings2.KeyShowBorder(), CurrentSettings.CanvasIsColor, DefaultSettings.CanvasIsColor)
+            WriteString(Strings2.KeyFontName(), CurrentSettings.CanvasPicture, DefaultSettings.CanvasPicture)
+            WriteColor(Strings2.KeyBorderColor(), CurrentSettings.CanvasColor, DefaultSettings.CanvasColor)
+            WriteBool(Strings2.KeyAllowDrag(), CurrentSettings.CanvasPictureTiled, DefaultSettings.CanvasPictureTiled)
+            WriteBool(Strings2.KeyKeepOnTop(), CurrentSettings.CanvasPictureStretched, DefaultSettings.CanvasPictureStretched)
+            WriteBool(Strings2.KeyShowStatus(), CurrentSettings.CanvasAsBorder, DefaultSettings.CanvasAsBorder)
+            WriteBool(Strings2.KeyUseAltMode(), CurrentSettings.OuterLine, DefaultSettings.OuterLine)
+            WriteString(Strings2.KeyOpacityLevel(), CStr(CurrentSettings.OuterLineWidth), CStr(DefaultSettings.OuterLineWidth))
+            WriteColor(Strings2.KeyBackgroundColor(), CurrentSettings.OuterLineLight, DefaultSettings.OuterLineLight)
+            WriteColor(Strings2.KeyForegroundColor(), CurrentSettings.OuterLineDark, DefaultSettings.OuterLineDark)
+            WriteBool(Strings2.KeyShowTitle(), CurrentSettings.EdgeLines, DefaultSettings.EdgeLines)
+            WriteString(Strings2.KeyScaleLevel(), CStr(CurrentSettings.EdgeLineWidth), CStr(DefaultSettings.EdgeLineWidth))
+            WriteColor(Strings2.KeyGridColor(), CurrentSettings.EdgeLineLight, DefaultSettings.EdgeLineLight)
+            WriteColor(Strings2.KeyGridLineColor(), CurrentSettings.EdgeLineDark, DefaultSettings.EdgeLineDark)
+            WriteBool(Strings2.KeyUseGrid(), CurrentSettings.CellOutlines, DefaultSettings.CellOutlines)
             WriteBool(Strings2.KeyPlayAudio(), CurrentSettings.PlayAudio, DefaultSettings.PlayAudio)
-            WriteBool(Strings2.KeyLoopAudio(), CurrentSettings.LoopAudio, DefaultSettings.LoopAudio)
-            WriteBool(Strings2.KeyMuteAudio(), CurrentSettings.MuteAudio, DefaultSettings.MuteAudio)
-            WriteBool(Strings2.KeyShowCursor(), CurrentSettings.ShowCursor, DefaultSettings.ShowCursor)
+            WriteBool(Strings2.KeyLoopAudio(), CurrentSettings.TimedChange, DefaultSettings.TimedChange)
+            WriteBool(Strings2.KeyMuteAudio(), CurrentSettings.RunAtStart, DefaultSettings.RunAtStart)
+            WriteBool(Strings2.KeyShowCursor(), CurrentSettings.StartMinimized, DefaultSettings.StartMinimized)
             WriteBool(Strings2.KeyErrorReporter(), CurrentSettings.ErrorReporter, DefaultSettings.ErrorReporter)
             WriteString(Strings2.KeyIdleSeconds(), CStr(CurrentSettings.IdleSeconds), CStr(DefaultSettings.IdleSeconds))
             WriteBool(Strings2.KeyEnableHotkeys(), CurrentSettings.EnableHotkeys, DefaultSettings.EnableHotkeys)
             WriteBool(Strings2.KeyConfirmExit(), CurrentSettings.ConfirmExit, DefaultSettings.ConfirmExit)
-            WriteBool(Strings2.KeyStartMinimized(), CurrentSettings.StartMinimized, DefaultSettings.StartMinimized)
+            WriteBool(Strings2.KeyStartMinimized(), CurrentSettings.ShowLog, DefaultSettings.ShowLog)
             WriteBool(Strings2.KeyAutoHide(), CurrentSettings.AutoHide, DefaultSettings.AutoHide)
             WriteBool(Strings2.KeyDarkMode(), CurrentSettings.DarkMode, DefaultSettings.DarkMode)
             WriteBool(Strings2.KeyHighContrast(), CurrentSettings.HighContrast, DefaultSettings.HighContrast)
-            WriteString(Strings2.KeyFadeDuration(), CStr(CurrentSettings.FadeDuration), CStr(DefaultSettings.FadeDuration))
-            WriteBool(Strings2.KeyUseAnimation(), CurrentSettings.UseAnimation, DefaultSettings.UseAnimation)
+            WriteString(Strings2.KeyFadeDuration(), CStr(CurrentSettings.SmallestSize), CStr(DefaultSettings.SmallestSize))
+            WriteBool(Strings2.KeyUseAnimation(), CurrentSettings.LogPictures, DefaultSettings.LogPictures)
             WriteBool(Strings2.KeyReduceMotion(), CurrentSettings.ReduceMotion, DefaultSettings.ReduceMotion)
             WriteBool(Strings2.KeyShowPreview(), CurrentSettings.ShowPreview, DefaultSettings.ShowPreview)
-            WriteString(Strings2.KeyPreviewWidth(), CStr(CurrentSettings.PreviewWidth), CStr(DefaultSettings.PreviewWidth))
-            WriteString(Strings2.KeyPreviewHeight(), CStr(CurrentSettings.PreviewHeight), CStr(DefaultSettings.PreviewHeight))
-            WriteBool(Strings2.KeyLockPosition(), CurrentSettings.LockPosition, DefaultSettings.LockPosition)
-            WriteBool(Strings2.KeyShowHelp(), CurrentSettings.ShowHelp, DefaultSettings.ShowHelp)
-            WriteString(Strings2.KeyElapsedTicks(), CStr(CurrentSettings.ElapsedTicks), CStr(DefaultSettings.ElapsedTicks))
+            WriteString(Strings2.KeyPreviewWidth(), CStr(CurrentSettings.ScatterMinPercent), CStr(DefaultSettings.ScatterMinPercent))
+            WriteString(Strings2.KeyPreviewHeight(), CStr(CurrentSettings.ScatterMaxPercent), CStr(DefaultSettings.ScatterMaxPercent))
+            WriteBool(Strings2.KeyLockPosition(), CurrentSettings.HideOnClose, DefaultSettings.HideOnClose)
+            WriteBool(Strings2.KeyShowHelp(), CurrentSettings.DoubleClickChanges, DefaultSettings.DoubleClickChanges)
+            WriteString(Strings2.KeyElapsedTicks(), CStr(CurrentSettings.PicturesShown), CStr(DefaultSettings.PicturesShown))
             WriteString(Strings2.KeyLastTicks(), CStr(CurrentSettings.LastTicks), CStr(DefaultSettings.LastTicks))
 
             ' The window position is saved only when IsDirty is set, and inside the lock, so it
@@ -743,7 +743,7 @@ Public Class SettingsManager
     End Sub
     Public Shared Function BuildSummary() As String
 
-        Dim strSummary As String = String.Format(Strings2.SummaryFormat(), CurrentSettings.LayoutName, CurrentSettings.ScreenEnabled, CurrentSettings.ScreenMuted, CurrentSettings.TopMargins, CurrentSettings.BottomMargins, CurrentSettings.ShowTitle, CurrentSettings.UseAltMode, CurrentSettings.BackgroundColor.ToString, CurrentSettings.ForegroundColor.ToString)
+        Dim strSummary As String = String.Format(Strings2.SummaryFormat(), CurrentSettings.GalleryName, CurrentSettings.Scattered, CurrentSettings.Captions, CurrentSettings.Rows, CurrentSettings.Columns, CurrentSettings.EdgeLines, CurrentSettings.OuterLine, CurrentSettings.OuterLineLight.ToString, CurrentSettings.OuterLineDark.ToString)
 
         Return strSummary
 

@@ -19,8 +19,8 @@ Public Class ComposerTests
     ''' </summary>
     Private Function Compose(ByVal folder As String, ByVal rows As Integer, ByVal cols As Integer, ByVal scattered As Boolean, ByVal saveNew As Boolean, ByRef composite As Bitmap) As Boolean
         Dim saved As SettingsManager.SettingsSnapshot = SettingsManager.CurrentSettings
-        Dim arrays As Integer()() = {saved.TopMargins.ToArray(), saved.BottomMargins.ToArray(), saved.LeftMargins.ToArray(), saved.WidthLimits.ToArray(), saved.HeightLimits.ToArray(), saved.LeftLimits.ToArray(), saved.RightLimits.ToArray()}
-        Dim flags As Boolean()() = {saved.ScreenEnabled.ToArray(), saved.ScreenMuted.ToArray()}
+        Dim arrays As Integer()() = {saved.Rows.ToArray(), saved.Columns.ToArray(), saved.Spacing.ToArray(), saved.BorderLeft.ToArray(), saved.BorderTop.ToArray(), saved.BorderRight.ToArray(), saved.BorderBottom.ToArray()}
+        Dim flags As Boolean()() = {saved.Scattered.ToArray(), saved.Captions.ToArray()}
         Dim galleryName As String = Path.GetFileName(folder)
         ' Only the gallery's own pictures: the file from the start's command line is left out.
         Dim watched As String() = SettingsManager.WatchedFiles.ToArray()
@@ -29,13 +29,13 @@ Public Class ComposerTests
             Return app.OnUi(Function()
                                 If Not RecordStore.HasRecord(galleryName) Then RecordStore.AddRecordWithRule(galleryName, Date.Now, folder, False)
                                 With SettingsManager.CurrentSettings
-                                    .LayoutName = galleryName
-                                    .TopMargins(0) = rows : .BottomMargins(0) = cols : .LeftMargins(0) = 20
-                                    .ScreenEnabled(0) = scattered : .ScreenMuted(0) = False
-                                    .WidthLimits(0) = 40 : .HeightLimits(0) = 30 : .LeftLimits(0) = 40 : .RightLimits(0) = 30
-                                    .ShowClock = True : .ClockColor = border : .ShowStatus = True
-                                    .ShowTitle = False : .UseGrid = False : .UseAltMode = False
-                                    .PreviewWidth = 20 : .PreviewHeight = 30 : .FadeDuration = 48
+                                    .GalleryName = galleryName
+                                    .Rows(0) = rows : .Columns(0) = cols : .Spacing(0) = 20
+                                    .Scattered(0) = scattered : .Captions(0) = False
+                                    .BorderLeft(0) = 40 : .BorderTop(0) = 30 : .BorderRight(0) = 40 : .BorderBottom(0) = 30
+                                    .BorderIsColor = True : .BorderColor = border : .CanvasAsBorder = True
+                                    .EdgeLines = False : .CellOutlines = False : .OuterLine = False
+                                    .ScatterMinPercent = 20 : .ScatterMaxPercent = 30 : .SmallestSize = 48
                                 End With
                                 Using capturer As New ScreenshotCapturer
                                     Return capturer.CaptureToFile(BotConfig.WallpaperFile, saveNew)
@@ -46,9 +46,9 @@ Public Class ComposerTests
             SettingsManager.WatchedFiles.AddRange(watched)
             app.OnUi(Sub()
                          Dim restored As SettingsManager.SettingsSnapshot = saved
-                         restored.TopMargins = arrays(0) : restored.BottomMargins = arrays(1) : restored.LeftMargins = arrays(2)
-                         restored.WidthLimits = arrays(3) : restored.HeightLimits = arrays(4) : restored.LeftLimits = arrays(5) : restored.RightLimits = arrays(6)
-                         restored.ScreenEnabled = flags(0) : restored.ScreenMuted = flags(1)
+                         restored.Rows = arrays(0) : restored.Columns = arrays(1) : restored.Spacing = arrays(2)
+                         restored.BorderLeft = arrays(3) : restored.BorderTop = arrays(4) : restored.BorderRight = arrays(5) : restored.BorderBottom = arrays(6)
+                         restored.Scattered = flags(0) : restored.Captions = flags(1)
                          SettingsManager.CurrentSettings = restored
                      End Sub)
         End Try

@@ -29,7 +29,7 @@ Public Class MainFormTests
         ' The window's boxes hold them, so the load went on to rows, columns and borders.
         Assert.Equal(app.StartStored, app.StartShown)
         ' The folder went into the command line's gallery, which became the current one.
-        Assert.Equal(AppResources.Strings2.RecordFolders, app.StartSettings.LayoutName)
+        Assert.Equal(AppResources.Strings2.RecordFolders, app.StartSettings.GalleryName)
         Assert.Contains(app.Pictures, RecordStore.FindRecord(AppResources.Strings2.RecordFolders).Rules.Select(Function(r) r.Name))
         Assert.Contains(app.ExtraFile, SettingsManager.WatchedFiles)
         Assert.Contains(AppResources.Strings2.RecordFolders, app.OnUi(Function() BotConfig.OptionsWindow.SecondCombo.Items.Cast(Of String)().ToArray()))

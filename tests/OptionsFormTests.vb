@@ -46,7 +46,7 @@ Public Class OptionsFormTests
                      w.PrimaryCombo.Text = AppResources.Strings2.UnitHours
                      w.ScatterMinPercentCombo.Text = "25"
                      w.ScatterMaxPercentCombo.Text = "35"
-                     SettingsManager.CurrentSettings.SortOrder = 1
+                     SettingsManager.CurrentSettings.PictureIndex = 1
                      w.MainTabs.SelectedTab = w.ThirdTab
                      w.SaveButton.PerformClick()
                  End Sub)
@@ -59,15 +59,15 @@ Public Class OptionsFormTests
         Assert.Equal("1", file.SelectSingleNode("/Settings/PictureIndex/@value").Value)
         app.OnUi(Sub()
                      SettingsManager.CurrentSettings.IntervalValue = 1
-                     SettingsManager.CurrentSettings.PreviewWidth = 0
+                     SettingsManager.CurrentSettings.ScatterMinPercent = 0
                      SettingsManager.LoadSettings()
                  End Sub)
         Assert.Equal(7, SettingsManager.CurrentSettings.IntervalValue)
         Assert.Equal("hours", SettingsManager.CurrentSettings.TimeUnit)
-        Assert.Equal(25, SettingsManager.CurrentSettings.PreviewWidth)
-        Assert.Equal(35, SettingsManager.CurrentSettings.PreviewHeight)
+        Assert.Equal(25, SettingsManager.CurrentSettings.ScatterMinPercent)
+        Assert.Equal(35, SettingsManager.CurrentSettings.ScatterMaxPercent)
         ' The last picture shown loads as it was saved.
-        Assert.Equal(1, SettingsManager.CurrentSettings.SortOrder)
+        Assert.Equal(1, SettingsManager.CurrentSettings.PictureIndex)
         app.OnUi(Sub()
                      w.FirstNumeric.Value = app.StartSettings.IntervalValue
                      w.PrimaryCombo.Text = app.StartSettings.TimeUnit
@@ -75,23 +75,23 @@ Public Class OptionsFormTests
                  End Sub)
         ' Default options: no picture is current; the next load reads the file again.
         app.OnUi(Sub() SettingsManager.LoadSettings(True))
-        Assert.Equal(-1, SettingsManager.CurrentSettings.SortOrder)
+        Assert.Equal(-1, SettingsManager.CurrentSettings.PictureIndex)
         app.OnUi(Sub() SettingsManager.LoadSettings())
         Assert.Equal(app.StartSettings.IntervalValue, SettingsManager.CurrentSettings.IntervalValue)
     End Sub
 
     <Fact>
     Public Sub BuildingTheWindowLeavesTimedChangesAsTheyWereSet()
-        Dim timed As Boolean = SettingsManager.CurrentSettings.LoopAudio
+        Dim timed As Boolean = SettingsManager.CurrentSettings.TimedChange
         Try
             app.OnUi(Sub()
-                         SettingsManager.CurrentSettings.LoopAudio = False
+                         SettingsManager.CurrentSettings.TimedChange = False
                          Using another As New OptionsForm
                          End Using
                      End Sub)
-            Assert.False(SettingsManager.CurrentSettings.LoopAudio)
+            Assert.False(SettingsManager.CurrentSettings.TimedChange)
         Finally
-            SettingsManager.CurrentSettings.LoopAudio = timed
+            SettingsManager.CurrentSettings.TimedChange = timed
         End Try
     End Sub
 
@@ -127,7 +127,7 @@ Public Class OptionsFormTests
         Assert.True(RecordStore.HasRecord("Trips"))
         Assert.False(RecordStore.HasRecord("Holiday"))
         ' The renamed gallery stays the current one, with its folder, and a change draws from it.
-        Assert.Equal("Trips", SettingsManager.CurrentSettings.LayoutName)
+        Assert.Equal("Trips", SettingsManager.CurrentSettings.GalleryName)
         Assert.Equal({app.Pictures}, app.OnUi(Function() w.ItemList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()))
         app.OnUi(Sub() BotConfig.MainWindow.ChangeBackground(False))
         Assert.Contains(Path.Combine(app.Pictures, "red.png"), SampleLoader.SamplePaths)

@@ -59,7 +59,7 @@ Public Class PathFilterFormTests
         SettingsManager.WatchedFiles.Clear()
         Try
             Dim picked As SampleLoader.SampleResult = app.OnUi(Function()
-                                                                   SettingsManager.CurrentSettings.LayoutName = "Animals"
+                                                                   SettingsManager.CurrentSettings.GalleryName = "Animals"
                                                                    Return New SampleLoader().LoadSample(0, 20, 20)
                                                                End Function)
             Assert.Equal({Path.Combine(folder, "cat_1.png")}, SampleLoader.SamplePaths)
@@ -81,7 +81,7 @@ Public Class PathFilterFormTests
                      w.SecondCombo.Text = "Starts"
                  End Sub)
         Dim pictures As Func(Of String()) = Function() app.OnUi(Function()
-                                                                    SettingsManager.CurrentSettings.LayoutName = "Starts"
+                                                                    SettingsManager.CurrentSettings.GalleryName = "Starts"
                                                                     Call New SampleLoader().LoadSample(0, 20, 20)
                                                                     Return SampleLoader.SamplePaths.ToArray()
                                                                 End Function)

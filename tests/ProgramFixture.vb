@@ -33,7 +33,7 @@ Public Class ProgramFixture
         Dim w As OptionsForm = BotConfig.OptionsWindow
         StartShown = OnUi(Function() {w.FirstNumeric, w.LimitInput, w.MinSizeInput, w.MaxSizeInput, w.ThreadCountInput, w.PortInput, w.RetryCountInput, w.TimeoutInput}.Select(Function(n) CInt(n.Value)).ToArray())
         With StartSettings
-            StartStored = {.IntervalValue, .IdleSeconds, .TopMargins(0), .BottomMargins(0), .WidthLimits(0), .HeightLimits(0), .LeftLimits(0), .RightLimits(0)}
+            StartStored = {.IntervalValue, .IdleSeconds, .Rows(0), .Columns(0), .BorderLeft(0), .BorderTop(0), .BorderRight(0), .BorderBottom(0)}
         End With
     End Sub
 
