@@ -16,9 +16,9 @@ Partial Friend Class BotApplication
             ' Settings are reparsed only when arguments were passed.
             If parser.Arguments.Count > 0 Then SettingsManager.ParseEntries(parser)
 
-            If SettingsManager.PauseWhenFullscreen Then
+            If SettingsManager.ChangeRequested Then
                 My.Forms.MainForm.ChangeBackground(True)
-                SettingsManager.PauseWhenFullscreen = False
+                SettingsManager.ChangeRequested = False
             Else
                 BotConfig.MainWindow.ShowWallpaperForm()
             End If

@@ -42,9 +42,9 @@ Public Class MainForm
         TrayIcon.Text = Application.ProductName
         TrayIcon.Visible = True
 
-        If SettingsManager.PauseWhenFullscreen Then ChangeBackground(False)
-        SettingsManager.PauseWhenFullscreen = False
-        If Not (SettingsManager.MinimizeOnStart OrElse SettingsManager.ShowTrayIcon) Then ShowWallpaperForm()
+        If SettingsManager.ChangeRequested Then ChangeBackground(False)
+        SettingsManager.ChangeRequested = False
+        If Not (SettingsManager.MinimizeOnStart OrElse SettingsManager.StartInTray) Then ShowWallpaperForm()
         StartTimer()
     End Sub
 

@@ -77,10 +77,10 @@ Public Class SettingsManager
     Private Shared initPrg As Boolean
     Private Shared initSet As Boolean
 
-    Public Shared RunOnSystemStart As Boolean
+    Public Shared IncludeSubfolders As Boolean
     Public Shared MinimizeOnStart As Boolean
-    Public Shared PauseWhenFullscreen As Boolean
-    Public Shared ShowTrayIcon As Boolean
+    Public Shared ChangeRequested As Boolean
+    Public Shared StartInTray As Boolean
     Public Shared AutoStartEnabled As Boolean
 
     Private Shared lastRead As DateTime
@@ -575,14 +575,14 @@ Public Class SettingsManager
                 End If
 
                 ' This looks ahead one entry. An on, yes or off command right after this one sets
-                ' RunOnSystemStart before this entry is handled, so a folder followed by on
+                ' IncludeSubfolders before this entry is handled, so a folder followed by on
                 ' records its rule as enabled. The flag then holds for every later entry until
                 ' another on, yes or off appears. The next command is compared as typed, without
                 ' lowering.
                 If strNxtCMD = Strings2.CmdOn() OrElse strNxtCMD = Strings2.CmdYes() Then
-                    RunOnSystemStart = True
+                    IncludeSubfolders = True
                 ElseIf strNxtCMD = Strings2.CmdOff() Then
-                    RunOnSystemStart = False
+                    IncludeSubfolders = False
                 End If
 
                 If strCMD = Strings2.CmdFolder() Then
@@ -592,7 +592,7 @@ Public Class SettingsManager
                         WatchedFolders.Add(strArg)
 
                         RecordStore.AddRecord(Strings2.RecordFolders())
-                        RecordStore.SetRuleEnabled(Strings2.RecordFolders(), strArg, CStr(RunOnSystemStart))
+                        RecordStore.SetRuleEnabled(Strings2.RecordFolders(), strArg, CStr(IncludeSubfolders))
 
                     Else
                         Log.Write(Strings2.MsgFolderNotFound() & strArg)
@@ -644,10 +644,10 @@ Public Class SettingsManager
                     MinimizeOnStart = True
 
                 ElseIf strCMD = Strings2.CmdTray() Then
-                    ShowTrayIcon = True
+                    StartInTray = True
 
                 ElseIf strCMD = Strings2.CmdPauseFullscreen() Then
-                    PauseWhenFullscreen = True
+                    ChangeRequested = True
 
                 ElseIf strCMD = Strings2.CmdAutoStart() Then
                     AutoStartEnabled = True

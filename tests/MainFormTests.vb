@@ -41,7 +41,7 @@ Public Class MainFormTests
         Using second As Process = Launch("-change", "-minimized")
             Assert.True(second.WaitForExit(30000))
         End Using
-        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.WallpaperFile) AndAlso Not SettingsManager.PauseWhenFullscreen)
+        ProgramFixture.WaitFor(Function() File.Exists(BotConfig.WallpaperFile) AndAlso Not SettingsManager.ChangeRequested)
         Assert.True(SettingsManager.MinimizeOnStart)
 
         ' A later plain second launch brings the hidden window back and changes nothing.
