@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Edits the include and exclude words of the selected gallery: a picture's path must contain one
-''' of its Tags, when there are any, and none of its Aliases.
+''' of its IncludeWords, when there are any, and none of its ExcludeWords.
 ''' </summary>
 Public Class PathFilterForm
 
@@ -17,21 +17,21 @@ Public Class PathFilterForm
             OkButton.Enabled = False
         Else
             Me.Text = AppResources.Strings2.V & RecordStore._selected.Name & ": include and exclude words"
-            IncludeTextBox.Lines = RecordStore._selected.Tags.ToArray()
-            ExcludeTextBox.Lines = RecordStore._selected.Aliases.ToArray()
+            IncludeTextBox.Lines = RecordStore._selected.IncludeWords.ToArray()
+            ExcludeTextBox.Lines = RecordStore._selected.ExcludeWords.ToArray()
         End If
     End Sub
 
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click
         Dim record As RecordStore.Record = RecordStore._selected
         If record Is Nothing Then Return
-        record.Tags.Clear()
-        record.Aliases.Clear()
+        record.IncludeWords.Clear()
+        record.ExcludeWords.Clear()
         For Each word As String In IncludeTextBox.Lines
-            record.AddTag(word.Trim())
+            record.AddIncludeWord(word.Trim())
         Next
         For Each word As String In ExcludeTextBox.Lines
-            record.AddAlias(word.Trim())
+            record.AddExcludeWord(word.Trim())
         Next
         RecordStore._changed = True
         Me.DialogResult = DialogResult.OK

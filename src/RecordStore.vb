@@ -79,7 +79,7 @@ Public Class RecordStore
     ''' duplicate check here. An exact duplicate key makes SortedList.Add throw, which returns
     ''' False.
     ''' </summary>
-    Public Shared Function AddRecordWithData(ByVal recordName As String, ByVal recordDate As Date, ByVal rules As List(Of Record.Rule), ByVal tags As List(Of String), ByVal aliases As List(Of String)) As Boolean
+    Public Shared Function AddRecordWithData(ByVal recordName As String, ByVal recordDate As Date, ByVal rules As List(Of Record.Rule), ByVal includeWords As List(Of String), ByVal excludeWords As List(Of String)) As Boolean
         Try
             Dim record As New Record
             record.Name = recordName
@@ -88,11 +88,11 @@ Public Class RecordStore
             For Each rule As Record.Rule In rules
                 record.Rules.Add(rule)
             Next
-            For Each strMOnit As String In tags
-                record.Tags.Add(strMOnit)
+            For Each strMOnit As String In includeWords
+                record.IncludeWords.Add(strMOnit)
             Next
-            For Each strMIgnor As String In aliases
-                record.Aliases.Add(strMIgnor)
+            For Each strMIgnor As String In excludeWords
+                record.ExcludeWords.Add(strMIgnor)
             Next
             _records.Add(recordName, record)
             Return True
@@ -244,28 +244,28 @@ Public Class RecordStore
                     rulesTmp.Add(unh)
                 Next
 
-                Dim tagsTmp As New List(Of String)
+                Dim includeWordsTmp As New List(Of String)
                 For Each XnaOnit As XmlNode In xnaTmp.SelectNodes(AppResources.Strings2.GalleryTagElement)
                     If CBool(HasAttribute(XnaOnit, AppResources.Strings2.BC)) Then
                         Dim tag As String = GetAttribute(XnaOnit, AppResources.Strings2.BC)
-                        tagsTmp.Add(tag)
+                        includeWordsTmp.Add(tag)
                     Else
                         Continue For
                     End If
                 Next
 
-                Dim aliasesTmp As New List(Of String)
+                Dim excludeWordsTmp As New List(Of String)
                 For Each XnaIgnor As XmlNode In xnaTmp.SelectNodes(AppResources.Strings2.BE)
                     If CBool(HasAttribute(XnaIgnor, AppResources.Strings2.BC)) Then
                         Dim ignor As String = GetAttribute(XnaIgnor, AppResources.Strings2.BC)
-                        aliasesTmp.Add(ignor)
+                        excludeWordsTmp.Add(ignor)
                     Else
                         Continue For
                     End If
                 Next
                 ' The result is ignored, so a record with a duplicate name is silently
                 ' skipped.
-                AddRecordWithData(strMTmp, CDate(dtMtmp), rulesTmp, tagsTmp, aliasesTmp)
+                AddRecordWithData(strMTmp, CDate(dtMtmp), rulesTmp, includeWordsTmp, excludeWordsTmp)
             Next
 
         Catch ex As Exception
@@ -324,13 +324,13 @@ Public Class RecordStore
                         .WriteEndElement()
                     Next
 
-                    For Each strMOnit As String In record.Tags
+                    For Each strMOnit As String In record.IncludeWords
                         .WriteStartElement(AppResources.Strings2.GalleryTagElement)
                         .WriteAttributeString(AppResources.Strings2.BC, strMOnit)
                         .WriteEndElement()
                     Next
 
-                    For Each strMIgnor As String In record.Aliases
+                    For Each strMIgnor As String In record.ExcludeWords
                         .WriteStartElement(AppResources.Strings2.BE)
                         .WriteAttributeString(AppResources.Strings2.BC, strMIgnor)
                         .WriteEndElement()
@@ -392,8 +392,8 @@ Public Class RecordStore
         Public [Date] As Date
 
         Property Rules As New List(Of Rule)
-        Property Tags As New List(Of String)
-        Property Aliases As New List(Of String)
+        Property IncludeWords As New List(Of String)
+        Property ExcludeWords As New List(Of String)
 
         Public Overrides Function ToString() As String
             Return Name
@@ -440,14 +440,14 @@ Public Class RecordStore
             Return True
         End Function
 
-        Public Function AddTag(ByVal tag As String) As Boolean
+        Public Function AddIncludeWord(ByVal word As String) As Boolean
             Try
-                If tag = AppResources.Strings2.H Then
+                If word = AppResources.Strings2.H Then
                     Return False
                 End If
                 ' Contains is case-sensitive, so "x" and "X" can both be stored. _changed is
-                ' set even when the tag was already present.
-                If Not Tags.Contains(tag) Then Tags.Add(tag)
+                ' set even when the word was already present.
+                If Not IncludeWords.Contains(word) Then IncludeWords.Add(word)
                 RecordStore._changed = True
                 Return True
             Catch ex As Exception
@@ -455,12 +455,12 @@ Public Class RecordStore
             End Try
         End Function
 
-        Public Function AddAlias(ByVal aliasName As String) As Boolean
+        Public Function AddExcludeWord(ByVal word As String) As Boolean
             Try
-                If aliasName = AppResources.Strings2.H Then
+                If word = AppResources.Strings2.H Then
                     Return False
                 End If
-                If Not Aliases.Contains(aliasName) Then Aliases.Add(aliasName)
+                If Not ExcludeWords.Contains(word) Then ExcludeWords.Add(word)
                 RecordStore._changed = True
                 Return True
             Catch ex As Exception

@@ -65,7 +65,7 @@ Public Class SampleLoader
         Dim record As RecordStore.Record = RecordStore.FindRecord(SettingsManager.CurrentSettings.GalleryName)
         Dim key As String = String.Join(vbLf, SettingsManager.WatchedFiles)
         If record IsNot Nothing Then
-            key &= vbLf & record.Name & vbLf & String.Join(vbLf, record.Tags) & vbLf & String.Join(vbLf, record.Aliases)
+            key &= vbLf & record.Name & vbLf & String.Join(vbLf, record.IncludeWords) & vbLf & String.Join(vbLf, record.ExcludeWords)
             For Each rule As RecordStore.Record.Rule In record.Rules
                 key &= vbLf & rule.Name & rule.Enabled
             Next
@@ -76,7 +76,7 @@ Public Class SampleLoader
         If record IsNot Nothing Then
             Dim searcher As New FileSearcher
             For Each rule As RecordStore.Record.Rule In record.Rules
-                searcher.Search(rule.Name, "*.*", rule.Enabled, record.Tags, record.Aliases)
+                searcher.Search(rule.Name, "*.*", rule.Enabled, record.IncludeWords, record.ExcludeWords)
             Next
             found.AddRange(searcher.Files)
         End If

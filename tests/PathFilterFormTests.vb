@@ -39,12 +39,12 @@ Public Class PathFilterFormTests
                  End Sub)
         EditWords("cat", "dog", True)
         Dim record As RecordStore.Record = RecordStore.FindRecord("Animals")
-        Assert.Equal({"cat"}, record.Tags)
-        Assert.Equal({"dog"}, record.Aliases)
+        Assert.Equal({"cat"}, record.IncludeWords)
+        Assert.Equal({"dog"}, record.ExcludeWords)
         Assert.True(RecordStore._changed)
 
         EditWords("bird", "", False)
-        Assert.Equal({"cat"}, RecordStore.FindRecord("Animals").Tags)
+        Assert.Equal({"cat"}, RecordStore.FindRecord("Animals").IncludeWords)
 
         app.OnUi(Sub()
                      RecordStore.Save()
@@ -52,8 +52,8 @@ Public Class PathFilterFormTests
                      RecordStore.Load()
                  End Sub)
         record = RecordStore.FindRecord("Animals")
-        Assert.Equal({"cat"}, record.Tags)
-        Assert.Equal({"dog"}, record.Aliases)
+        Assert.Equal({"cat"}, record.IncludeWords)
+        Assert.Equal({"dog"}, record.ExcludeWords)
 
         Dim watched As String() = SettingsManager.WatchedFiles.ToArray()
         SettingsManager.WatchedFiles.Clear()
