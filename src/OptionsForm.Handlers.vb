@@ -7,7 +7,7 @@ Partial Public Class OptionsForm
 
 #Region "Playlists"
 
-    Private Sub EditItem(ByVal sender As Object, ByVal e As EventArgs) Handles GalleryRenameButton.Click
+    Private Sub RenameGallery(ByVal sender As Object, ByVal e As EventArgs) Handles GalleryRenameButton.Click
 
         Try
 
@@ -59,7 +59,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub DeleteItem(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
+    Private Sub DeleteGallery(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
 
         Try
 
@@ -140,7 +140,7 @@ Partial Public Class OptionsForm
 
 #Region "Form controls: Playing"
 
-    Private Sub OnOptionOneChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionThree.CheckedChanged
+    Private Sub OnRunAtStartChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionThree.CheckedChanged
 
         Try
 
@@ -161,7 +161,7 @@ Partial Public Class OptionsForm
 
 #Region "Form controls: Desktop"
 
-    Private Sub OnOptionTwoChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionSeven.CheckedChanged
+    Private Sub OnStartMinimizedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionSeven.CheckedChanged
 
         Try
 
@@ -178,7 +178,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnItemSelected(ByVal sender As Object, ByVal e As EventArgs) Handles SecondCombo.SelectedIndexChanged
+    Private Sub OnGallerySelected(ByVal sender As Object, ByVal e As EventArgs) Handles SecondCombo.SelectedIndexChanged
         If SecondCombo.SelectedItem Is Nothing Then Return
 
         LoadEntries(SecondCombo.Text)
@@ -217,7 +217,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OpenInfoDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpButton.Click
+    Private Sub OpenWordsDialog(ByVal sender As Object, ByVal e As EventArgs) Handles HelpButton.Click
 
         Try
 
@@ -254,7 +254,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnReloadClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
+    Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
 
         Try
             ' Control values are copied into the settings before they are saved, otherwise stale
@@ -377,7 +377,7 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnTabIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ExcludeList.SelectedIndexChanged
+    Private Sub OnScreenSelected(ByVal sender As Object, ByVal e As EventArgs) Handles ExcludeList.SelectedIndexChanged
 
         If _isInitialized = False Then
             ' Values shown for the previously selected entry are written back before the new
@@ -516,11 +516,11 @@ Partial Public Class OptionsForm
         ApplyImageSettings()
     End Sub
 
-    Private Sub ShowAboutInfo(ByVal sender As Object, ByVal e As EventArgs) Handles BorderImageBrowseButton.Click
+    Private Sub ShowBorderPictureFolder(ByVal sender As Object, ByVal e As EventArgs) Handles BorderImageBrowseButton.Click
         MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.BackgroundFolder, MsgBoxStyle.Information)
     End Sub
 
-    Private Sub ShowPathInfo(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageBrowseButton.Click
+    Private Sub ShowCanvasPictureFolder(ByVal sender As Object, ByVal e As EventArgs) Handles InnerImageBrowseButton.Click
         MsgBox(AppResources.Strings2.ImageFolderInfo & Environment.NewLine & BotConfig.BackgroundFolder, MsgBoxStyle.Information)
     End Sub
 
@@ -558,14 +558,14 @@ Partial Public Class OptionsForm
 
     End Sub
 
-    Private Sub OnOptionNChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DoubleClickCheck.CheckedChanged
+    Private Sub OnDoubleClickChangesChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DoubleClickCheck.CheckedChanged
 
         If _isDirty Then Return
         SettingsManager.CurrentSettings.DoubleClickChanges = GetDoubleClickCheck().Checked
 
     End Sub
 
-    Private Sub OnGroupToggled(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeBackgroundCheck.CheckedChanged
+    Private Sub OnTimedChangeToggled(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeBackgroundCheck.CheckedChanged
 
         ' The setting is written only when neither flag is set. The enabled states below follow
         ' the stored setting, not the checkbox.

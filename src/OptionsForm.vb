@@ -505,7 +505,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleSettingsClick(ByVal sender As Object, ByVal e As EventArgs) Handles ApplyButton.Click
+    Private Sub HandleAddFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles ApplyButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
             Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Add)
@@ -595,7 +595,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
         End Try
     End Sub
 
-    Private Sub HandleListEdit(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
+    Private Sub HandleRemoveFolderClick(ByVal sender As Object, ByVal e As EventArgs) Handles CancelButton.Click
         Try
             ' With a single item in the list and none selected, that item is selected for the
             ' user.
@@ -620,7 +620,7 @@ SkipRun:    My.Forms.MainForm.ResumeCycle()
     End Sub
 
 
-    Private Sub HandleAddClick(ByVal sender As Object, ByVal e As EventArgs) Handles BrowseButton.Click
+    Private Sub HandleNewGalleryClick(ByVal sender As Object, ByVal e As EventArgs) Handles BrowseButton.Click
         Try
             My.Forms.MainForm.PauseCycle()
             Using dialog As FolderDialog = New FolderDialog(FolderDialog.FolderDialogMode.Confirm)
