@@ -113,7 +113,7 @@ Public Class ScreenshotCapturer
                         Dim intImageCols As Integer = SettingsManager.CurrentSettings.Columns(iScreenNumber)
 
                         Dim intLayoutImagePadding As Integer = SettingsManager.CurrentSettings.Spacing(iScreenNumber)
-                        Dim bNoExifOrientPaddingL As Boolean = SettingsManager.CurrentSettings.Scattered(iScreenNumber)
+                        Dim bScattered As Boolean = SettingsManager.CurrentSettings.Scattered(iScreenNumber)
 
                         Dim strSaveBgTempJpg As String = strMsgUnknown
                         ' The per-screen file inserts the screen index before the extension,
@@ -123,7 +123,7 @@ Public Class ScreenshotCapturer
 
                         ' Grid mode removes this screen's saved canvas, so a later
                         ' free-placement run does not pick up an old one.
-                        If Not bNoExifOrientPaddingL AndAlso File.Exists(strSaveBgTempJpg) Then BotConfig.TryDeleteFile(strSaveBgTempJpg)
+                        If Not bScattered AndAlso File.Exists(strSaveBgTempJpg) Then BotConfig.TryDeleteFile(strSaveBgTempJpg)
 
                         Dim scrn As Screen = Screen.AllScreens(iScreenNumber)
 
@@ -137,7 +137,7 @@ Public Class ScreenshotCapturer
 
                         intCanvasBgFreeformRows = intImageRows
                         intCanvasBgFreeformCols = intImageCols
-                        bCanvasBgPicture = bNoExifOrientPaddingL
+                        bCanvasBgPicture = bScattered
                         intCanvasOverlayBorderThickness = intLayoutImagePadding
                         ' The canvas is the screen minus its borders: 1920 - 40 - 40 = 1840.
                         intImgCentrePadX = intOriginWidth - intCanvasBorderL - intCanvasBorderR
@@ -173,27 +173,27 @@ Public Class ScreenshotCapturer
 
                                 intRowCounter = intRowCounter + 1
 
-                                Using mi As New SampleLoader
+                                Using loader As New SampleLoader
 
                                     'pass vars as they're returned by the random calc function...
-                                    If bNoExifOrientPaddingL Or (r = 0) And (c = 0) Then mtdCalcRandomPad(intTileW, intTileH, arrMaxWidths, arrMaxHeights)
-                                    Dim lxg As SampleLoader.SampleResult = mi.LoadSample(iScreenNumber, intTileW, intTileH)
+                                    If bScattered Or (r = 0) And (c = 0) Then mtdCalcRandomPad(intTileW, intTileH, arrMaxWidths, arrMaxHeights)
+                                    Dim sample As SampleLoader.SampleResult = loader.LoadSample(iScreenNumber, intTileW, intTileH)
 
                                     ' One failed photo aborts the whole render. The function
                                     ' returns False and no composite file is written.
-                                    If lxg Is Nothing Then
+                                    If sample Is Nothing Then
                                         For Each loaded As SampleLoader.SampleResult In alTiles : loaded.Image.Dispose() : Next
                                         Return False
                                     End If
 
                                     '-
-                                    With lxg
+                                    With sample
                                         'for each image adjust xy pos
                                         .Index = intRowCounter
                                         .Offset = r
                                         .Left = c
 
-                                        If Not bNoExifOrientPaddingL Then
+                                        If Not bScattered Then
                                             '// with tiles... do the default loop logic
                                             .Attempts = arrMaxWidths(c)
                                             .Margin = arrMaxHeights(r)
@@ -206,12 +206,12 @@ Public Class ScreenshotCapturer
                                             .Right = (intTileH - .ScaledHeight) \ 2
                                         Else
                                             '// no tiles: find a free place on the canvas
-                                            Using goo As New RegionFinder
+                                            Using finder As New RegionFinder
                                                 ' Free placement searches for a blank area on the
                                                 ' canvas as it stands now. That canvas holds photos
                                                 ' from earlier runs, but not the photos chosen in
                                                 ' this run, which are drawn later.
-                                                Dim pt As Point = goo.FindBlankRegion(imgTileWallpaper, .ScaledWidth, .ScaledHeight)
+                                                Dim pt As Point = finder.FindBlankRegion(imgTileWallpaper, .ScaledWidth, .ScaledHeight)
                                                 .Attempts = pt.X
                                                 .Margin = pt.Y
                                             End Using
@@ -226,9 +226,9 @@ Public Class ScreenshotCapturer
                                     '-
 
                                     'add to the list
-                                    alTiles.Add(lxg)
+                                    alTiles.Add(sample)
 
-                                    If SettingsManager.CurrentSettings.LogPictures Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & lxg.Path, False)
+                                    If SettingsManager.CurrentSettings.LogPictures Then Log.Write(strMsgRenderTile & (intRowCounter + 1).ToString(strMsgTileNumberFormat) & strMsgRenderTileSeparator & sample.Path, False)
 
                                 End Using
                                 '-
@@ -251,7 +251,7 @@ Public Class ScreenshotCapturer
                         Dim intHorizSpaceRemainder As Integer
                         Dim intVertSpaceRemainder As Integer
 
-                        If Not bNoExifOrientPaddingL Then
+                        If Not bScattered Then
 
                             intRowCounter = -1
                             iMaxW = 0
@@ -479,7 +479,7 @@ Public Class ScreenshotCapturer
                             Dim bBgOverlay As Boolean = True
 
                             'keep the loaded canvas when placing freely, otherwise start a new one
-                            If bNoExifOrientPaddingL Then
+                            If bScattered Then
                                 ' Free placement keeps the loaded or blank canvas from above.
                                 ' Grid mode always starts a fresh one.
                                 If imgTileWallpaper Is Nothing Then imgTileWallpaper = New Bitmap(intImgCentrePadX, intImgCentrePadY)
@@ -490,7 +490,7 @@ Public Class ScreenshotCapturer
                             Using gCanvas As Graphics = Graphics.FromImage(imgTileWallpaper)
 
                                 'draw a coloured canvas background only if no background picture was drawn
-                                If Not SettingsManager.CurrentSettings.CanvasAsBorder AndAlso SettingsManager.CurrentSettings.CanvasIsColor AndAlso Not bNoExifOrientPaddingL AndAlso Not bBgDrawn Then
+                                If Not SettingsManager.CurrentSettings.CanvasAsBorder AndAlso SettingsManager.CurrentSettings.CanvasIsColor AndAlso Not bScattered AndAlso Not bBgDrawn Then
                                     gCanvas.Clear(SettingsManager.CurrentSettings.CanvasColor)
                                 End If
 
@@ -545,7 +545,7 @@ Public Class ScreenshotCapturer
                                         End If
 
                                         'draw clone margin
-                                        If Not bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.CellOutlines Then
+                                        If Not bScattered AndAlso SettingsManager.CurrentSettings.CellOutlines Then
                                             If bOrphanCase AndAlso intImageRows * intImageCols = 4 Then
                                                 mtdDrawEdgeBorderClone(gCanvas, Color.DarkGray, Color.DarkGray, 1, .Attempts, .Margin, .ScaledWidth, .ScaledHeight)
                                             Else
@@ -562,14 +562,14 @@ Public Class ScreenshotCapturer
 
                                 Next
 
-                                If bNoExifOrientPaddingL AndAlso SettingsManager.CurrentSettings.Captions(iScreenNumber) Then
+                                If bScattered AndAlso SettingsManager.CurrentSettings.Captions(iScreenNumber) Then
                                     ' In free placement, only the last placed tile's file name
                                     ' is captioned.
                                     mtdTextNameSizeCentre(imgComposite, intCanvasBorderL, intImgCentrePadY - 20 - 5, strMsgLayoutFont, 10, Color.Gainsboro, Path.GetFileName(alTiles.Item(alTiles.Count - 1).Path))
                                 End If
 
                                 'save the canvas so the next run can add to it
-                                If bNoExifOrientPaddingL Then imgTileWallpaper.Save(strSaveBgTempJpg, ImageFormat.Png)
+                                If bScattered Then imgTileWallpaper.Save(strSaveBgTempJpg, ImageFormat.Png)
 
                                 ' The trial band is 24 px tall (twice font size 12), black at
                                 ' alpha 64 of 255, along the canvas bottom.
