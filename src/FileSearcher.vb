@@ -12,7 +12,7 @@ Public Sub New()
 End Sub
 
 ''' <summary>
-''' Nested calls mark themselves by putting Strings2.bM() in front of the path. Only the outermost
+''' Nested calls mark themselves by putting Strings2.NestedSearchMark() in front of the path. Only the outermost
 ''' call resets ExcludedCount, sorts and logs. Files is never cleared, so repeated searches on one
 ''' instance add up.
 ''' </summary>

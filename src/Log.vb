@@ -56,7 +56,7 @@ Public Shared Sub Write(ByVal value As String, Optional ByVal isMessageBoxText A
 	Try
 
 		Dim logMessage As String
-		' A single character found in Strings2.bQ() (past index 0) becomes an 80-character
+		' A single character found in Strings2.SeparatorChars() (past index 0) becomes an 80-character
 		' separator line with no timestamp.
 		If value.Length = 1 AndAlso AppResources.Strings2.SeparatorChars().IndexOf(value) > 0 Then
 			logMessage = New String(CChar(value), 80)
@@ -163,7 +163,7 @@ End Sub
 
 Public Shared ReadOnly Property LogFile() As String
 	Get
-		' The name is resolved once and cached. A date pattern (Strings2.bt()) is filled with the
+		' The name is resolved once and cached. A date pattern (Strings2.DatePatternMark()) is filled with the
 		' time of first access, so one run keeps writing to one file.
 		If logFileName = AppResources.Strings2.H() Then
 			logFileName = GetAppSetting(AppResources.Strings2.LogFileSettingKey(), AppResources.Strings2.H())
@@ -178,7 +178,7 @@ Public Shared ReadOnly Property LogFile() As String
 			If logFileName.Contains(AppResources.Strings2.DatePatternMark()) Then
 				logFileName = String.Format(logFileName, DateTime.Now)
 			End If
-			' Names that do not start with Strings2.bU() and contain no Strings2.bL() are taken as
+			' Names that do not start with Strings2.NetworkPathPrefix() and contain no Strings2.bL() are taken as
 			' relative to the executable's folder.
 			If Not logFileName.StartsWith(AppResources.Strings2.NetworkPathPrefix()) AndAlso Not logFileName.Contains(AppResources.Strings2.bL()) Then
 				logFileName = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath), logFileName)

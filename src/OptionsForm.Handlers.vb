@@ -5,7 +5,7 @@ Partial Public Class OptionsForm
 
     'Required by the Windows Form Designer
 
-#Region "Playlists"
+#Region "Galleries"
 
     Private Sub RenameGallery(ByVal sender As Object, ByVal e As EventArgs) Handles GalleryRenameButton.Click
 
@@ -138,7 +138,7 @@ Partial Public Class OptionsForm
 
 #End Region
 
-#Region "Form controls: Playing"
+#Region "Form controls: Options"
 
     Private Sub OnRunAtStartChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptionThree.CheckedChanged
 

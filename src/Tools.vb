@@ -28,7 +28,7 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 				words(i) = words(i - 1) & AppResources.Strings2.WordJoiner() & words(i)
 				words(i - 1) = AppResources.Strings2.H()
 			End If
-			' j counts the Strings2.bi() marks in the previous word. An odd count means the group
+			' j counts the Strings2.DoubleQuote() marks in the previous word. An odd count means the group
 			' is still open, so the current word is joined onto it.
 			j = words(i - 1).Length - words(i - 1).Replace(AppResources.Strings2.DoubleQuote(), AppResources.Strings2.H()).Length
 			If j Mod 2 Then
@@ -50,7 +50,7 @@ Public Sub ParseArguments(ByVal words As String(), ByVal bWithoutFirstItem As Bo
 			If words(i).StartsWith(AppResources.Strings2.SwitchPrefix()) OrElse words(i).StartsWith(AppResources.Strings2.ax()) Then
 				words(i) = words(i).Substring(1)
 				withParameter = True
-				' Strings2.bk() is the preferred separator, and Strings2.bL() is used only when bk
+				' Strings2.NameValueSeparator() is the preferred separator, and Strings2.bL() is used only when it
 				' is absent. A separator at index 0 leaves the whole word as the name.
 				Dim j1 = (words(i)).IndexOf(AppResources.Strings2.NameValueSeparator())
 				Dim j2 = (words(i)).IndexOf(AppResources.Strings2.bL())
