@@ -47,7 +47,7 @@ Public Function NextNonRepeating(ByVal lowest As Int32, ByVal highest As Int32) 
 			For i As Int32 = (lowest) To (highest)
 				Me.pool(i) = i
 			Next
-			zufallsindex = randomGenerator.Next(lowest, Me.pool.Count - 1 + 1)
+			zufallsindex = randomGenerator.Next(lowest, Me.pool.Count)
 			zufallszahl = Me.pool(zufallsindex)
 		End If
 

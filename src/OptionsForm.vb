@@ -220,7 +220,7 @@ Partial Public Class OptionsForm
                     Else : GoTo UseDefaultInterval
                     End If
                 Else
-UseDefaultInterval:  FirstNumeric.Value = 30
+UseDefaultInterval:  FirstNumeric.Value = SettingsManager.DefaultSettings.IntervalValue
                     PrimaryCombo.Text = AppResources.Strings2.DefaultIntervalUnit
                 End If
                 Dim screenIndex As Integer = ExcludeList.SelectedIndex

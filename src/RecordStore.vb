@@ -372,7 +372,7 @@ Public Class RecordStore
     Private Shared Function HasAttribute(ByRef node As XmlNode, ByVal attributeName As String) As String
         For Each item As XmlAttribute In node.Attributes
             If item.Name.ToUpper = attributeName.ToUpper Then
-                Return CStr(CBool(True))
+                Return CStr(True)
             End If
         Next
         Return CStr(False)

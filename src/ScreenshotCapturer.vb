@@ -824,9 +824,6 @@ Public Class ScreenshotCapturer
 
         Try
 
-            Dim ActualWidth As Integer = intActualW
-            Dim ActualHeight As Integer = intActualH
-
             Dim RatioMaxWidth As Single = CType(intMaxW, Single) / CType(intActualW, Single)
             Dim RatioMaxHeight As Single = CType(intMaxH, Single) / CType(intActualH, Single)
             Dim nRatio As Single = If(RatioMaxWidth < RatioMaxHeight, RatioMaxWidth, RatioMaxHeight)
