@@ -20,7 +20,7 @@ Partial Friend Class BotApplication
                 My.Forms.MainForm.ChangeBackground(True)
                 SettingsManager.ChangeRequested = False
             Else
-                BotConfig.MainWindow.ShowWallpaperForm()
+                BotConfig.MainWindow.ShowOptionsWindow()
             End If
         Catch ex As Exception
             Global.App.Backgrounds.Log.Write(Reflection.MethodBase.GetCurrentMethod.Name & AppResources.Strings2.LogSeparator() & ex.Message)

@@ -44,7 +44,7 @@ Public Class MainForm
 
         If SettingsManager.ChangeRequested Then ChangeBackground(False)
         SettingsManager.ChangeRequested = False
-        If Not (SettingsManager.MinimizeOnStart OrElse SettingsManager.StartInTray) Then ShowWallpaperForm()
+        If Not (SettingsManager.MinimizeOnStart OrElse SettingsManager.StartInTray) Then ShowOptionsWindow()
         StartTimer()
     End Sub
 
@@ -142,7 +142,7 @@ Public Class MainForm
     ''' <summary>
     ''' Opens the options window, or brings it back to the front when it is open.
     ''' </summary>
-    Public Sub ShowWallpaperForm()
+    Public Sub ShowOptionsWindow()
         If BotConfig.OptionsWindow Is Nothing OrElse BotConfig.OptionsWindow.IsDisposed Then
             BotConfig.OptionsWindow = New OptionsForm
             AddHandler BotConfig.OptionsWindow.Resize, AddressOf OptionsWindow_Resize
@@ -170,11 +170,11 @@ Public Class MainForm
     End Sub
 
     Private Sub TrayIcon_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles TrayIcon.DoubleClick
-        If SettingsManager.CurrentSettings.DoubleClickChanges Then ChangeNow() Else ShowWallpaperForm()
+        If SettingsManager.CurrentSettings.DoubleClickChanges Then ChangeNow() Else ShowOptionsWindow()
     End Sub
 
     Private Sub OptionsMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OptionsMenuItem.Click
-        ShowWallpaperForm()
+        ShowOptionsWindow()
     End Sub
 
     Private Sub ChangeMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeMenuItem.Click

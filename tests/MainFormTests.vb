@@ -72,7 +72,7 @@ Public Class MainFormTests
             Assert.InRange(app.OnUi(Function() BotConfig.MainWindow.CycleTimer.Interval), expected - 2000, expected + 2000)
         Finally
             app.OnUi(Sub()
-                         BotConfig.MainWindow.ShowWallpaperForm()
+                         BotConfig.MainWindow.ShowOptionsWindow()
                          BotConfig.OptionsWindow.OptionOne.Checked = False
                      End Sub)
         End Try
